@@ -1,0 +1,24 @@
+using System.Windows.Forms;
+
+namespace RENBEBEX.Classes.Controls
+{
+    /// <summary>
+    /// General is 0 and None is 3, so an unset ResidentInfoTabs reads as General, not None.
+    /// </summary>
+    public enum ResidentInfoTabs
+    {
+        General,
+        Allergy,
+        MedicalAlerts,
+        None
+    }
+
+    public interface IResidentBarData
+    {
+        string GetResidentID();
+        string GetResidentName();
+        int GetResidentAllergyFlag();
+        string GetResidentMedicalAlerts();
+        void DisplayResidentInfo(Form FormCurrent, ResidentInfoTabs TabDesired);
+    }
+}
