@@ -56,9 +56,6 @@ public class Session
 	private static SessionStates m_SessionStates=SessionStates.None;
 	private static RENBEBEX.Classes.Table.List m_UserRoles = null;
 
-	public enum SessionStates
-	{	Valid, None, TimedOut, LoggedOut, NotAvailable	}
-
 	public static string SessionInfoEncrypted="";
 
 	public static bool CNAIncludeAllDaysFlag=false;

@@ -13,7 +13,8 @@ namespace RENBEBEX.Classes
         Valid,
         TimedOut,
         LoggedOut,
-        None
+        None,
+        Terminated
     }
 
     public enum UserTypes

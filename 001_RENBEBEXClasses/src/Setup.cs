@@ -154,7 +154,7 @@ namespace RENBEBEX.Classes
 			{
 				if (m_AppPath == null)
 				{
-					m_AppPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase);
+					m_AppPath = System.IO.Path.GetDirectoryName(new Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath);
 				}
 				return m_AppPath;
 			}
@@ -349,11 +349,9 @@ namespace RENBEBEX.Classes
 			{
 				if (!blnDesignerDetermined)
 				{
-					// Off Windows CE this reports true, so desktop runs are treated as the
-					// designer.
-					if (System.Environment.OSVersion.Platform != PlatformID.WinCE)
+					// True only while a forms designer hosts the control.
+					if (System.ComponentModel.LicenseManager.UsageMode == System.ComponentModel.LicenseUsageMode.Designtime)
 					{
-						// Only use this override in the desktop PC environment
 						m_InDesigner = true;
 					}
 					blnDesignerDetermined = true;

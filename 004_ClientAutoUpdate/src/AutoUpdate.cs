@@ -18,8 +18,8 @@ namespace ClientAutoUpdate
 
 		#region Constants
 
-		// The path of the ZenleZa program directory on the device
-		public const string ZENLEZA_PPC_DIRECTORY = "\\Program Files\\ZenleZa\\";
+		// The path of the ZenleZa program directory: the updater is deployed beside the program
+		public static readonly string ZENLEZA_PPC_DIRECTORY = Path.GetDirectoryName(Assembly.GetExecutingAssembly().ManifestModule.FullyQualifiedName) + Path.DirectorySeparatorChar;
 		// The file path used to download the client update files with
 		private const string DOWNLOAD_PATH = "hh/ZenleZaPocketPC.cab";
 		// The name of the downloaded compressed file

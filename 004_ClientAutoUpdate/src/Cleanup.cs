@@ -76,15 +76,15 @@ namespace ClientAutoUpdate {
                 String filePath;
                 /* Hide some files. */
                 foreach (String fileName in m_HiddenFiles) {
-                    filePath = String.Format("{0}{1}", "\\Program Files\\ZenleZa\\", fileName);
+                    filePath = String.Format("{0}{1}", AutoUpdate.ZENLEZA_PPC_DIRECTORY, fileName);
                     FileInfo fileInfo = new FileInfo(filePath);
-                    fileInfo.Attributes |= FileAttributes.Hidden;
+                    if (fileInfo.Exists) fileInfo.Attributes |= FileAttributes.Hidden;
                 }
                 /* Delete the decompressed zip file. */
                 File.Delete(m_DecompressedFileName);
-                m_SuccessEvent();
+                m_SuccessEvent.Invoke();
             } catch (Exception x) {
-                m_FailureEvent(x.Message);
+                m_FailureEvent.Invoke(x.Message);
             }
             lock (this) {
                 m_Thread = null;

@@ -96,9 +96,9 @@ namespace ClientAutoUpdate {
                 output.Close();
                 output = null;
                 File.Delete(m_CompressedFileName);
-                m_SuccessEvent();
+                m_SuccessEvent.Invoke();
             } catch (Exception x) {
-                m_FailureEvent(x.Message);
+                m_FailureEvent.Invoke(x.Message);
             } finally {
                 if (inputStream != null) {
                     try {

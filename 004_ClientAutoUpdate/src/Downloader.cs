@@ -95,9 +95,9 @@ namespace ClientAutoUpdate {
                 inStream = null;
                 file.Close();
                 file = null;
-                m_SuccessEvent();
+                m_SuccessEvent.Invoke();
             } catch (Exception x) {
-                m_FailureEvent(x.Message);
+                m_FailureEvent.Invoke(x.Message);
             } finally {
                 if (file != null) {
                     try {

@@ -11,7 +11,7 @@ namespace ClientAutoUpdate {
     /// restart. In order to restart ZenleZa, the Start method must be called.
     /// </summary>
     public class Restarter {
-        private const String ZENLEZA_APP = "ZenleZa.exe";
+        private const String ZENLEZA_APP = "RENBEBEXMain.exe";
 
         /* The invoker used to send events to report the success of the restart. */
         private readonly NoParamEventInvoker m_SuccessEvent;
@@ -65,12 +65,12 @@ namespace ClientAutoUpdate {
         private void PerformRestart() {
             String filePath;
             try {
-                filePath = String.Format("{0}{1}", "\\Program Files\\ZenleZa\\", 
+                filePath = String.Format("{0}{1}", AutoUpdate.ZENLEZA_PPC_DIRECTORY, 
                                          ZENLEZA_APP);
                 m_ZenleZaProcess = Process.Start(filePath, "");
-                m_SuccessEvent();
+                m_SuccessEvent.Invoke();
             } catch (Exception x) {
-                m_FailureEvent(x.Message);
+                m_FailureEvent.Invoke(x.Message);
             }
             lock (this) {
                 m_Thread = null;

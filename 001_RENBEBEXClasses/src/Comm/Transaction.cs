@@ -87,6 +87,25 @@ public class Transaction
 		}
 	}
 
+	/// Server pools, APIs and commands of the later call shapes; like the counts, they size the lists.
+	public enum WebPool { }
+	public enum API { Resident }
+	public enum Command { GetList }
+
+	/// Positions of DrugSearchQuery's parameters.
+	public static class Fac_Rx_DrugMast_List
+	{	public const int PageNum = 2;
+		public static class Criteria
+		{	public const int DrugDesc = 3, RxOTC = 4, NondrugDrug = 5, DiscontinuedFlag = 6;
+		}
+		public static class Return
+		{	public const int SearchingMoreFlag = 4, ArrayOfData = 5;
+		}
+	}
+
+	public Transaction(string strTrans,int iPrmsToServer):this(strTrans,iPrmsToServer,iPrmsToServer)
+	{	}
+
 	/// Constructor sets first client param = string transaction name, sets default first pointer
 	public Transaction(string strTrans,int iPrmsToServer,int iPrmsFromServer)
 	{	m_ParamsInput = new ArrayList(iPrmsToServer);

@@ -9,6 +9,7 @@ namespace RENBEBEX.Classes.Controls
 	{
 		Truncate = 1,
 		Ellipsis = 2,
+		Scrolling_List = Ellipsis
 	}
 
 	public enum ComboBoxListHPlacement
@@ -16,13 +17,27 @@ namespace RENBEBEX.Classes.Controls
 		PinBoth,
 		PinRight,
 		PinLeft,
-		Float
+		Float,
+		LeftComboLeft = PinLeft,
+		LeftComboRight = PinRight,
+		Right = PinRight,
+		ListBoxDropLeftExtend = PinRight
 	}
 
 	public enum ComboBoxListVPlacement
 	{
 		PinBelow,
 		PinAbove,
-		Float
+		Float,
+		Below = PinBelow,
+		BelowControl = PinBelow,
+		Bottom = PinBelow,
+		down = PinBelow,
+		VTop = PinBelow,
+		ListBoxDropDown = PinBelow,
+		Automatic = PinBelow,
+		AbovePreferred = PinBelow,
+		Above = PinAbove,
+		Top = PinAbove
 	}
 }

@@ -4,13 +4,16 @@ namespace RENBEBEX.Classes.Controls
 {
     /// <summary>
     /// General is 0 and None is 3, so an unset ResidentInfoTabs reads as General, not None.
+    /// Summary and MAR open the details on its first tab, General.
     /// </summary>
     public enum ResidentInfoTabs
     {
         General,
         Allergy,
         MedicalAlerts,
-        None
+        None,
+        Summary = General,
+        MAR = General
     }
 
     public interface IResidentBarData

@@ -9,6 +9,9 @@ namespace RENBEBEX.Classes.Table
 	{
 		public int iColumnPointer;
 
+		public ColumnImageSimple()
+		{
+		}
 
 		/// <summary>
 		/// iColumnPointer is the index into the row whose value this column shows.

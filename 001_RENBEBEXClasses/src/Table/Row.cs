@@ -13,6 +13,8 @@ namespace RENBEBEX.Classes.Table
     public class Row : List<string>
     {
 
+        public enum ResidentStatuses { Active = 0 }
+
         public Columns Columns;
         public bool Selectable = true;
 
