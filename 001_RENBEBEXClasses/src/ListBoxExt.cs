@@ -1295,6 +1295,8 @@ namespace RENBEBEX.Classes
 			/// </summary>
 			protected override void Dispose( bool bDisposing )
 			{
+				// The base runs first: it still reads ForeColor and BackColor, which need ListData.
+				base.Dispose( bDisposing );
 				if (bDisposing)
 				{
 					this.HScroll = null;
@@ -1312,8 +1314,6 @@ namespace RENBEBEX.Classes
                         this.Painter.Dispose();  this.Painter = null;
                     }
 				}
-
-				base.Dispose( bDisposing );
 			}
 			#endregion
 

@@ -42,7 +42,7 @@ Public Class BarcodeHandler
 
     End Function
 
-    Public Sub UnhandledBarcode(ByVal form As Controls.FormExt, ByVal BarcodeType As BarcodeTypes, ByVal BarcodeText As String) Implements IBarcodeHandler.UnhandledBarcode
+    Public Sub UnhandledBarcode(ByVal form As Controls.FormExt, ByVal BarcodeType As BarcodeTypes, ByVal BarcodeText As String)
         Dim message As String
         If BarcodeType = BarcodeTypes.Resident Then
             message = "The bar code scanned appears to be for a resident.  Resident bar codes are not supported on this page."

@@ -1,3 +1,11 @@
+' The same codes as the forms' nested AdministrationRecordTypeCodes.
+Public Enum AdminRecordTypes
+    None
+    Ancillary
+    Medication
+    Treatment
+End Enum
+
 Public Enum AltTypes
     TherapyClass
     PBM
@@ -26,6 +34,10 @@ Public Enum ClinicalOrderStatuses
     Denied = 6
 End Enum
 
+Public Enum ClinicalOrderDesignation
+    Rehab = 16
+End Enum
+
 ''' <summary>
 ''' Medication is 1, and the non-medication types start at 11. The values are explicit, so new types
 ''' need their own numbers.
@@ -41,6 +53,24 @@ Public Enum ClinicalOrderTypes
     Treatment = 17
 End Enum
 
+Public Enum ClinicalOrderType
+    Rehab = ClinicalOrderTypes.Rehabilitation
+End Enum
+
+Public Enum DeviceType
+    Handheld = 1
+End Enum
+
+Public Enum DOTMode
+    Normal = 0
+    BackOrder = 1
+End Enum
+
+' DUR levels run 1 to 8; 9 means there is no DUR information to load.
+Public Enum DURIcons
+    CannotLoad = 9
+End Enum
+
 ''' <summary>
 ''' Values are implicit, so each member's position is its index. NumFields equals the count of
 ''' fields above it (2), so new fields go above it.
@@ -49,6 +79,20 @@ Public Enum DxRow
     DxCode
     DxDescription
     NumFields
+End Enum
+
+' Other makes Clinical Findings required, like hold reason "1".
+Public Enum enumDCReasonCodes
+    Other = 1
+End Enum
+
+' Response code of the order saves; "2" elsewhere means a server message shown alone.
+Public Enum ErrorCodes
+    Transaction_Successful = 0
+    General_Failure = 1
+    ReturnAndApprove = 3
+    SignatureRequired = 4
+    InsufficientDAWPermission = 5
 End Enum
 
 Public Enum InfoRequestTypes
@@ -79,6 +123,12 @@ Public Enum OffFormularyTrackingTypes
     ShowNotRequired = 0
     ShowRequired = 1
     DoNotShow = 2
+End Enum
+
+' frmOrderInfo's OrderFromLibrary: 0 for a clinical order ID, else a library item ID.
+Public Enum OrderDetailsSource
+    lbxHxSearchRow = 0
+    lbxLibrarySearchRow = 1
 End Enum
 
 ''' <summary>
@@ -133,6 +183,22 @@ Public Enum OrderSelectTypes
     NewNonMed
 End Enum
 
+' Parameter counts for Transaction(name, in[, out]), and parameter slots.
+Public Enum ParamType
+    ParamNumInSame = 4
+    ParamNumIn = 5
+End Enum
+
+Public Enum ParamReturnType
+    List = 4
+End Enum
+
+Public Enum ParamPosition
+    Param2 = 2
+    Param3 = 3
+    Param4 = 4
+End Enum
+
 Public Enum PermissionLevels
     None
     Request
@@ -166,3 +232,14 @@ Public Enum VendorRow
     OriginalRequired
     NumFields
 End Enum
+
+Public Class POCKET
+    ' SessionLogin parameter 4: READY or the next forced login step.
+    Public Enum Session_Status
+        READY = 0
+        FORCE_CHANGE_PW = 1
+        FORCE_EULA = 2
+        FORCE_SIG = 3
+        FORCE_DAW = 4
+    End Enum
+End Class

@@ -492,11 +492,6 @@ Public Class Order
 
     End Function
 
-    Public Enum AltTypes
-        TherapyClass = 0
-        PBM = 1
-    End Enum
-
     ''' <summary>
     ''' Codes 50 and 70 share one text but have separate icons in GetFormIcon. Any unlisted code
     ''' reads "Invalid Status".
@@ -638,11 +633,11 @@ Public Class Order
     Private Sub DisplayDURInfo(ByVal FormCurrent As System.Windows.Forms.Form, ByVal MsgBoxType As Integer) Implements Classes.Controls.IDrugBarData.DisplayDURInfo
     End Sub
 
-    Public Sub DisplayFormInfo(ByVal FormCurrent As Windows.Forms.Form)
+    Public Sub DisplayFormInfo(ByVal FormCurrent As Windows.Forms.Form) Implements Classes.Controls.IDrugBarData.DisplayFormInfo
         MsgBox(FormText, MsgBoxStyle.OkOnly, "Formulary Status")
     End Sub
 
-    Public Sub DisplayDrugInfo(ByVal FormCurrent As Windows.Forms.Form)
+    Public Sub DisplayDrugInfo(ByVal FormCurrent As Windows.Forms.Form) Implements Classes.Controls.IDrugBarData.DisplayDrugInfo
         ' Only a FormExt is locked before the drug info form opens; other forms stay unlocked.
         If TypeOf FormCurrent Is Controls.FormExt Then
             CType(FormCurrent, Controls.FormExt).FormLock()
@@ -651,17 +646,17 @@ Public Class Order
         Main.frmDrugInfo.DisplayDrugInfo(Me.ClinicalOrderRx_MedID, Me.DrugDesc)
     End Sub
 
-    Public Function GetDrugDesc() As String
+    Public Function GetDrugDesc() As String Implements Classes.Controls.IDrugBarData.GetDrugDesc
         Return Me.DrugDesc
     End Function
 
 
-    Public Function GetDURIcon() As String
+    Public Function GetDURIcon() As String Implements Classes.Controls.IDrugBarData.GetDURIcon
         ' DURIcon 3 gives "IconDur3.gif".
         GetDURIcon = "IconDur" & Me.DURIcon & ".gif"
     End Function
 
-    Private Function GetFormIcon1(Optional ByVal UseRxDAW As Boolean = False) As String Implements Classes.Controls.IDrugBarData.GetFormIcon
+    Private Function GetFormIcon1(ByVal UseRxDAW As Boolean) As String Implements Classes.Controls.IDrugBarData.GetFormIcon
         Return Me.GetFormIcon(UseRxDAW)
     End Function
 

@@ -93,7 +93,7 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
             ' usable. Validations are suspended only once the lock succeeded.
             If Not LockForm() Then Exit Sub
             If typeof(formcurrent) is FormExt then CType(FormCurrent, Classes.Controls.FormExt).SuspendValidations()
-            Classes.FormRunner.DisplayForm(GetType(frmHome), Classes.FormRunner.LastHandler.BackToLast)
+            Classes.FormRunner.DisplayForm(GetType(frmHome), Classes.FormRunner.LastHandler.Close)
         End Sub
         Public Sub ChangeResidentPage()
             'don't allow change resident to be displayed if form locked
@@ -107,7 +107,7 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
             If typeof(FormCurrent) is FormExt then CType(FormCurrent, Classes.Controls.FormExt).SuspendValidations()
             ' The last handler must be set before the resident is cleared and the search form is
             ' shown.
-            Classes.FormRunner.CurrentFormRunner.SetLastHandler(Classes.FormRunner.LastHandler.BackToLast)
+            Classes.FormRunner.CurrentFormRunner.SetLastHandler(Classes.FormRunner.LastHandler.Close)
 
             'no resident specified; show the resident select form
             'in html, activities will check if the resident is null or if the resident is acceptable to allow access;

@@ -6,6 +6,12 @@ Imports System
 ''' last assigned, and nothing resets itself when the resident or order changes.
 ''' </summary>
 Public Class clsAdminRecord
+    Public Enum AdministrationRecordType
+        Ancillary = 1
+        Medication
+        Treatment
+    End Enum
+
     'Administration record variables
     Private m_AdministrationRecordID As Long = 0
     Private m_ResidentID As Long = 0

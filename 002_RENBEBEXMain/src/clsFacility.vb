@@ -33,7 +33,6 @@ Public Class clsFacility
     End Sub
 End Class
 
-Public Delegate Sub UnitShiftEvent(UnitShift As clsUnitShift)
 Public Class UnitShiftInvoker
     Inherits Classes.Event.EventInvoker
     Dim Callback As UnitShiftEvent

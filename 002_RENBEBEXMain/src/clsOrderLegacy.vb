@@ -212,12 +212,12 @@ Public Class clsOrderLegacy
 
         frmDrugInfo.DisplayDrugInfo(MedID, DrugDesc)
     End Sub
-    Public Function GetDrugDesc() As String
+    Public Function GetDrugDesc() As String Implements IDrugBarData.GetDrugDesc
         Dim sRet As String = DrugDesc
         Return sRet
     End Function
 
-    Public Function GetDURIcon() As String
+    Public Function GetDURIcon() As String Implements IDrugBarData.GetDURIcon
         Dim sRet As String = "IconDur" & DURIcon & ".gif"
         Return sRet
     End Function

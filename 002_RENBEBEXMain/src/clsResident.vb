@@ -289,7 +289,7 @@ Public Class clsResident
     '* Display ResidentInfo
     '***********************
     Public Sub DisplayResidentInfo(ByVal FormCurrent As Form, _
-                                   ByVal TabDesired As ResidentInfoTabs)
+                                   ByVal TabDesired As ResidentInfoTabs) Implements Controls.IResidentBarData.DisplayResidentInfo
         ' The calling form is locked, or disabled if it is not a FormExt, before the next
         ' screen opens.
         If TypeOf (FormCurrent) Is Controls.FormExt Then

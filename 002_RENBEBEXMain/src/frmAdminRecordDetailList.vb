@@ -81,7 +81,7 @@ Partial Public Class frmAdminRecordDetailList
         ' name text at width 148, then the STAT/Now icon and the hold icon.
         lbxARList.Columns = New Table.Columns()
         lbxARList.Columns.Add(colDueNotDocIcon)
-        lbxARList.Columns.Add(New Table.ColumnTextSimple("ResidentName", HorizontalAlign.Far, 148))
+        lbxARList.Columns.Add(New Table.ColumnTextSimple("ResidentName", ARListQueryColumns.AdminTime, 148))
         lbxARList.Columns.Add(colStatOrNowIcon)
         lbxARList.Columns.Add(colHoldIcon)
 

@@ -160,7 +160,7 @@ Public Class frmDrugAlt
 
         btnDUR.Enabled = (myOrderHeader.DURIcon < 9)
 
-        If (myOrderHeader.AltType = Order.AltTypes.PBM) Then
+        If (myOrderHeader.AltType = AltTypes.PBM) Then
             rdoPBM.Enabled = True
             rdoPBM.Checked = True
         Else

@@ -33,7 +33,7 @@ Public Class frmDrugInfo
 
             ' Open the Info Form
             Dim formRunner As FormRunner = FormRunner.GetFormRunner(GetType(frmDrugInfo))
-            formRunner.SetLastHandler(FormRunner.LastHandler.EventHandler)
+            formRunner.SetLastHandler(FormRunner.LastHandler.HideAndShow)
             formRunner.SetOnFormDisplay(AddressOf OnInfoFormDisplay)
             formRunner.DisplayForm()
         End Sub

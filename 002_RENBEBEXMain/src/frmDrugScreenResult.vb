@@ -55,7 +55,7 @@ Partial Public Class frmDrugScreenResult
             Dim formRunner As Classes.FormRunner
             formRunner = Classes.FormRunner.GetFormRunner(GetType(frmDrugScreenResult))
             ' 050609 drop into the select screen if EXIT pressed
-            formRunner.SetLastHandler(Classes.FormRunner.LastHandler.DisplaySelect)
+            formRunner.SetLastHandler(Classes.FormRunner.LastHandler.HideAndShow)
             ' The handler is registered before DisplayForm so it is in place when the form is
             ' shown.
             formRunner.SetOnFormDisplay(AddressOf OnResultFormDisplay)

@@ -27,7 +27,7 @@ Public Class frmExitConfirm
         Public Sub Invoke(ByVal sender As Object, ByVal e As System.EventArgs)
             'set up event to fire when form is displayed
             Dim frmrInfo As FormRunner = FormRunner.GetFormRunner(GetType(frmExitConfirm))
-            frmrInfo.SetLastHandler(Classes.FormRunner.LastHandler.IsExit)
+            frmrInfo.SetLastHandler(Classes.FormRunner.LastHandler.HideAndShow)
             ' Layout is done in the display callback, where the runner's form instance is
             ' available.
             frmrInfo.SetOnFormDisplay(AddressOf OnInfoFormDisplay)

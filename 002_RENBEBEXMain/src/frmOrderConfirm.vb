@@ -478,7 +478,7 @@ Public Class frmOrderConfirm
         End If
 
         'PBM Message
-        If myOrder.AltType = Order.AltTypes.PBM Then    'pbm info, show state only if Alt had been run.  DefaultStatus can't be 40 (pbm state) 'added no alt isn't run.
+        If myOrder.AltType = AltTypes.PBM Then    'pbm info, show state only if Alt had been run.  DefaultStatus can't be 40 (pbm state) 'added no alt isn't run.
             If Len(sMessage) > 0 Then
                 sMessage &= ControlChars.NewLine & ControlChars.NewLine
             End If
@@ -933,6 +933,10 @@ Public Class frmOrderConfirm
         Private frm As frmOrderConfirm
         Private iActiveColumn As Integer = 4   '4 because that column has the 1 or a 0 in the order confirm table
 
+        Public Sub New(ByVal frm As frmOrderConfirm)
+            Me.frm = frm
+        End Sub
+
         Public Overrides Function RetrieveExternal(ByVal row As RENBEBEX.Classes.Table.Row) As String
             If Helper.ConvBool(row(iActiveColumn), False) Then
                 Return "IconCheck.gif"
@@ -941,7 +945,7 @@ Public Class frmOrderConfirm
             End If
         End Function
 
-        Private Sub SendToToggleIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub SendToToggleIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim row As RENBEBEX.Classes.Table.Row
             ' This flips column 4, which GetVendorListDestinations reads. OnNewContents redraws
             ' the list so the icon follows the value.

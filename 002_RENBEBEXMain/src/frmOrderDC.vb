@@ -216,7 +216,7 @@ Partial Public Class frmOrderDC
         ' Reset so control events raised while the retrieve fills the form are ignored until the
         ' response is applied.
         bPrePopDone = False
-        If CInt(Session.Users_Type) = RENBEBEX.Classes.Collections.UserType.Physician Then
+        If CInt(Session.Users_Type) = UserTypes.Physician Then
             Physician_ID = Convert.ToInt64(Session.User_ID)
             UserIsPhysician = True
         Else
@@ -328,13 +328,13 @@ Partial Public Class frmOrderDC
                     myOrder.ClinicalOrderRx_MedID = Helper.ConvInt(drugRow(OrderDetailDrugDataFields.MedID), 0)
                     myOrder.DrugDesc = Helper.ConvString(drugRow(OrderDetailDrugDataFields.DrugDesc), "")
                     ' Missing or unreadable icon values default to 9. DUR is enabled only when the
-                    ' icon is below DURIcon.CannotLoad.
+                    ' icon is below DURIcons.CannotLoad.
                     myOrder.DURIcon = Helper.ConvInt(drugRow(OrderDetailDrugDataFields.DURIcon), 9)
                     myOrder.FormData = Helper.ConvString(drugRow(OrderDetailDrugDataFields.FormData), "")
                     myOrder.ClassID = Helper.ConvInt(drugRow(OrderDetailDrugDataFields.ClassID), 0)
                     myOrder.ClinicalOrder_OrderSelectType = Helper.ConvInt(drugRow(OrderDetailDrugDataFields.OrderSelectType), 0)
 
-                    btnDUR.Enabled = (Helper.ConvInt(drugRow(OrderDetailDrugDataFields.DURIcon), 9) < DURIcon.CannotLoad)
+                    btnDUR.Enabled = (Helper.ConvInt(drugRow(OrderDetailDrugDataFields.DURIcon), 9) < DURIcons.CannotLoad)
                     DrugBarCurrent.DrugData = myOrder
                     DrugBarCurrent.Visible = True
                     DrugBarCurrent.BringToFront()
@@ -514,7 +514,7 @@ Partial Public Class frmOrderDC
             myOrder.DCReason = CInt(passwdDx(0))
 
             ' Red marks Findings as required, matching the Other rule in ValidateForm.
-            If myOrder.DCReason = RENBEBEX.Classes.Collections.enumDCReasonCodes.Other Then
+            If myOrder.DCReason = enumDCReasonCodes.Other Then
                 lblFindings.ForeColor = Color.Red
             Else
                 lblFindings.ForeColor = Color.Gray
@@ -686,7 +686,7 @@ Partial Public Class frmOrderDC
         ' Messages accumulate so one prompt lists every missing item.
         If myOrder.DCReason = 0 Then
             sMessage &= "- You must enter a reason for discontinuing this order." & ControlChars.CrLf
-        ElseIf myOrder.DCReason = RENBEBEX.Classes.Collections.enumDCReasonCodes.Other And txtFindings.Text = "" Then
+        ElseIf myOrder.DCReason = enumDCReasonCodes.Other And txtFindings.Text = "" Then
             sMessage &= "- If you select 'Other' as the reason for discontinuing this order, you must enter Clinical Findings." & ControlChars.CrLf
         End If
 
@@ -793,7 +793,7 @@ Partial Public Class frmOrderDC
                 bRetryComplete = True
                 MsgBox(errorMessage, MsgBoxStyle.Exclamation, "Order Confirmation Warning")
                 Dim callingFormRunner As FormRunner = FormRunner.GetFormRunner(GetType(frmOrderSignature))
-                callingFormRunner.SetLastHandler(FormRunner.LastHandler.Default)
+                callingFormRunner.SetLastHandler(FormRunner.LastHandler.HideAndShow)
                 callingFormRunner.DisplayForm()
             Case ErrorCodes.InsufficientDAWPermission
                 bRetryComplete = True
@@ -801,7 +801,7 @@ Partial Public Class frmOrderDC
                 ' The error text itself is kept as the DAW token for the DAW form.
                 Session.DAW_Token = errorMessage
                 Dim callingFormRunner As FormRunner = FormRunner.GetFormRunner(GetType(frmOrderDAW))
-                callingFormRunner.SetLastHandler(FormRunner.LastHandler.Default)
+                callingFormRunner.SetLastHandler(FormRunner.LastHandler.HideAndShow)
                 callingFormRunner.DisplayForm()
             Case Else
                 If errorMessage = "" Then

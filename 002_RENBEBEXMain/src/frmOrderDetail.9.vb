@@ -241,6 +241,9 @@ Partial Public Class frmOrderDetail
         Inherits Table.ColumnImageRowBased
 
         Private frm As frmOrderDetail
+        Public Sub New(ByVal frm As frmOrderDetail)
+            Me.frm = frm
+        End Sub
 
         Public Overrides Function RetrieveExternal(ByVal row As Table.Row) As String
             ' Only rows flagged "1" in column 7 get a remove icon, and the click handler ignores
@@ -252,7 +255,7 @@ Partial Public Class frmOrderDetail
             End If
         End Function
 
-        Private Sub SchedSelectedRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub SchedSelectedRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim row As Table.Row = e.List(e.RowPointer)
             If row(7) = "1" Then
                 ' Remove that schedule from the Selected List
@@ -271,11 +274,14 @@ Partial Public Class frmOrderDetail
         Inherits Table.ColumnImageRowBased
 
         Private frm As frmOrderDetail
+        Public Sub New(ByVal frm As frmOrderDetail)
+            Me.frm = frm
+        End Sub
         Public Overrides Function RetrieveExternal(ByVal row As Table.Row) As String
             Return "IconUnchecked.gif"
         End Function
 
-        Private Sub SchedEnterTimeRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub SchedEnterTimeRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim rowPointer As Table.Row = e.List(e.RowPointer)
 
             Dim iDescriptionField As Integer = 0
@@ -293,11 +299,14 @@ Partial Public Class frmOrderDetail
         Inherits Table.ColumnImageRowBased
 
         Private frm As frmOrderDetail
+        Public Sub New(ByVal frm As frmOrderDetail)
+            Me.frm = frm
+        End Sub
         Public Overrides Function RetrieveExternal(ByVal row As Table.Row) As String
             Return "IconUnchecked.gif"
         End Function
 
-        Private Sub SchedEnterDateRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub SchedEnterDateRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim rowPointer As Table.Row = e.List(e.RowPointer)
             Dim iDescriptionField As Integer = 0
             Dim sDescriptionValue As String = e.List.Item(e.RowPointer).Item(iDescriptionField)
@@ -315,11 +324,14 @@ Partial Public Class frmOrderDetail
         Inherits Table.ColumnImageRowBased
 
         Private frm As frmOrderDetail
+        Public Sub New(ByVal frm As frmOrderDetail)
+            Me.frm = frm
+        End Sub
         Public Overrides Function RetrieveExternal(ByVal row As Table.Row) As String
             Return "IconUnchecked.gif"
         End Function
 
-        Private Sub MonitorSelectedRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub MonitorSelectedRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim rowPointer As Table.Row = e.List(e.RowPointer)
             Dim iDescriptionField As Integer = 0
             Dim sDescriptionValue As String = e.List.Item(e.RowPointer).Item(iDescriptionField)
@@ -409,11 +421,14 @@ Partial Public Class frmOrderDetail
         Inherits Table.ColumnImageRowBased
 
         Private frm As frmOrderDetail
+        Public Sub New(ByVal frm As frmOrderDetail)
+            Me.frm = frm
+        End Sub
         Public Overrides Function RetrieveExternal(ByVal row As Table.Row) As String
             Return "IconUnchecked.gif"
         End Function
 
-        Private Sub DxSelectedRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub DxSelectedRemoveIcon_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim rowPointer As Table.Row = e.List(e.RowPointer)
             Dim iDescriptionField As Integer = 0
             Dim sDescriptionValue As String = e.List.Item(e.RowPointer).Item(iDescriptionField)

@@ -243,7 +243,7 @@ Public Class frmOrderHold
 
     End Sub
 
-    Public Sub FormRedisplayed() Implements Classes.Toolbar.IToolbarChangeResident.FormRedisplayed
+    Public Sub FormRedisplayed() Implements Classes.FormTypes.IFormReusable.FormRedisplayed
     End Sub
 
     ''' <summary>

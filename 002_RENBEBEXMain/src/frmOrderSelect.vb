@@ -1469,6 +1469,9 @@ Partial Public Class frmOrderSelect
     Partial Public Class DURColumn
         Inherits ColumnImageRowBased
         Private frm As frmOrderSelect
+        Public Sub New(ByVal frm As frmOrderSelect)
+            Me.frm = frm
+        End Sub
 
         Public Overrides Function RetrieveExternal(ByVal row As Row) As String
             If IsNothing(row.Item(4)) Then
@@ -1479,7 +1482,7 @@ Partial Public Class frmOrderSelect
             Return ("IconDur" & row.Item(4).ToString & ".gif")
         End Function
 
-        Private Sub DUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As ColumnMouseEventArgs)
+        Private Sub DUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim iDURIcon As Integer
             Dim selectedRow As Row
 

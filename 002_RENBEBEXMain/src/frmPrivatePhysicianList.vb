@@ -25,7 +25,7 @@ Partial Public Class frmPrivatePhysicianList
         lbxPhysician.Columns.Add(New ColumnTextSimple("Name", DrawMode.Normal, 100))
         ' Runs after InitializeComponent so Width is the designer's 232, giving the Specialty
         ' column 232 - 136 = 96 pixels beside the 100-pixel Name column.
-        lbxPhysician.Columns.Add(New ColumnTextSimple("Specialty", DrawMode.ReduceFirst, lbxPhysician.Width - 136))
+        lbxPhysician.Columns.Add(New ColumnTextSimple("Specialty", enumRow.Specialty, lbxPhysician.Width - 136))
 
     End Sub
 

@@ -487,7 +487,7 @@ Partial Public Class frmResidentAllergyDetail
     ''' When the keyboard opens, a focused comment box is stretched over the visible desktop. The
     ''' bounds are saved on every keyboard-up, even when the comment box is not focused.
     ''' </summary>
-    Public Sub SIPEnabledChanged()
+    Public Sub SIPEnabledChanged() Implements Classes.FormTypes.IFormFullScreenEdit.SIPEnabledChanged
         If Not TypeOf (FormRunner.CurrentFormRunner().form) Is frmResidentAllergyDetail Then
             Return
         End If

@@ -35,7 +35,7 @@ Public Class frmResidentAllergyList
             ' reach the form.
             myFormRunner.SetOnFormDisplay(AddressOf OnFormDisplay)
 
-            If bComingFromResidentBar Then myFormRunner.SetLastHandler(FormRunner.LastHandler.LastPage)
+            If bComingFromResidentBar Then myFormRunner.SetLastHandler(FormRunner.LastHandler.HideAndShow)
 
             myFormRunner.DisplayForm()
         End Sub

@@ -168,7 +168,7 @@ Partial Public Class frmResidentCNACategoryList
             FinishedTrans()
             Main.MainHelper.PermissionDenied(trans.getErrorText)
             FormLock()
-            FormRunner.DisplayForm(GetType(Main.frmHome), FormRunner.LastHandler.None)
+            FormRunner.DisplayForm(GetType(Main.frmHome), FormRunner.LastHandler.Close)
             Exit Sub
         End If
         Dim listCNACategory, listResidentLOA, listCNAQuestion As Table.List
@@ -364,7 +364,7 @@ Partial Public Class frmResidentCNACategoryList
             ' open the summary instead.
             Case 0
                 'Goto summary form when summary selected
-                FormRunner.DisplayForm(GetType(frmResidentCNASummary), FormRunner.LastHandler.Caller)
+                FormRunner.DisplayForm(GetType(frmResidentCNASummary), FormRunner.LastHandler.HideAndShow)
             Case Else
                 'Goto Category detail 
                 frmResidentCNADocCategory.DisplayResidentCNADocCategoryForm(CNAData)

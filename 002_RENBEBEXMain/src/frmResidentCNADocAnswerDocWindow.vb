@@ -33,7 +33,7 @@ Partial Public Class frmResidentCNADocAnswerDocWindow
             'Set display function to call before form is displayed
             frmRunner.SetOnFormDisplay(AddressOf OnResidentCNADocAnswerDocWindowDisplay)
 
-            frmRunner.SetLastHandler(RENBEBEX.Classes.FormRunner.LastHandler.Exit)
+            frmRunner.SetLastHandler(RENBEBEX.Classes.FormRunner.LastHandler.Close)
 
             'Display the form
             frmRunner.DisplayForm()

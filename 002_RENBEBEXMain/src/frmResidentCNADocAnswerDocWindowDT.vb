@@ -124,7 +124,7 @@ Public Class frmResidentCNADocAnswerDocWindowDT
             frmRunner.SetOnFormDisplay( _
                New FormRunnerEvent(AddressOf OnResidentCNADocAnswerDocWindowDTDisplay))
             'make sure the LastHandler is always set
-            frmRunner.SetLastHandler(FormRunner.LastHandler.Home_Choose_Resident)
+            frmRunner.SetLastHandler(FormRunner.LastHandler.Close)
             frmRunner.DisplayForm()
 
         End Sub

@@ -26,7 +26,7 @@ Public Class frmResidentCNADocAnswerFloat
 
             Dim frmRunner As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentCNADocAnswerFloat))
             frmRunner.SetOnFormDisplay(New FormRunnerEvent(AddressOf OnResidentCNADocAnswerFloatFormDisplay))
-            frmRunner.SetLastHandler(FormRunner.LastHandler.None)
+            frmRunner.SetLastHandler(FormRunner.LastHandler.Close)
             frmRunner.DisplayForm()
         End Sub
 

@@ -27,7 +27,7 @@ Public Class frmResidentCNADocAnswerInteger
             ' what displays the form.
             Dim runner As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentCNADocAnswerInteger))
             runner.SetOnFormDisplay(AddressOf OnResidentCNADocAnswerIntegerFormDisplay)
-            runner.SetLastHandler(FormRunner.LastHandler.Exit)
+            runner.SetLastHandler(FormRunner.LastHandler.Close)
             runner.DisplayForm()
         End Sub
 

@@ -46,7 +46,7 @@ Public Class frmResidentCNADocAnswerMulti
             ' The callback must be registered before DisplayForm, so that CNAData is set before
             ' PreDisplay reads it.
             frmRunner.SetOnFormDisplay(New FormRunnerEvent(AddressOf OnResidentCNADocAnswerMultiFormDisplay))
-            frmRunner.SetLastHandler(FormRunner.LastHandler.Back)
+            frmRunner.SetLastHandler(FormRunner.LastHandler.Close)
             frmRunner.DisplayForm()
         End Sub
 

@@ -26,7 +26,7 @@ Public Class frmResidentCNADocAnswerNotPerform
 
             Dim formRunner As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentCNADocAnswerNotPerform))
             formRunner.SetOnFormDisplay(New FormRunnerEvent(AddressOf OnResidentCNADocAnswerNotPerformFormDisplay))
-            formRunner.SetLastHandler(FormRunner.LastHandler.Standard)
+            formRunner.SetLastHandler(FormRunner.LastHandler.Close)
             formRunner.DisplayForm()
         End Sub
 
@@ -47,7 +47,7 @@ Public Class frmResidentCNADocAnswerNotPerform
 
             Dim formRunner As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentCNADocAnswerNotPerform))
             formRunner.SetOnFormDisplay(New FormRunnerEvent(AddressOf OnResidentCNADocAnswerNotPerformFormDisplay))
-            formRunner.SetLastHandler(FormRunner.LastHandler.Standard)
+            formRunner.SetLastHandler(FormRunner.LastHandler.Close)
             formRunner.DisplayForm()
         End Sub
 
@@ -133,7 +133,7 @@ Public Class frmResidentCNADocAnswerNotPerform
             Call FinishedTrans()
             MainHelper.PermissionDenied(trans.getErrorText)
             Call FormLock()
-            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Standard)
+            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Close)
         Else
             ' Parameter 3 is the reason list. Rows are read as code in column 0 and text in column
             ' 1.

@@ -38,7 +38,7 @@ Public Class frmResidentCNADocAnswerSingle
             displayData = this_cnadata
             Dim fr As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentCNADocAnswerSingle))
             fr.SetOnFormDisplay(AddressOf OnResidentCNADocAnswerSingleFormDisplay)
-            fr.SetLastHandler(FormRunner.LastHandler.None)
+            fr.SetLastHandler(FormRunner.LastHandler.Close)
             fr.DisplayForm()
         End Sub
 

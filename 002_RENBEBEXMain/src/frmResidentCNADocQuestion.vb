@@ -88,7 +88,7 @@ Public Class frmResidentCNADocQuestion
                 clsCNACurrent.ClearSelections(True)
             End If
 
-            frmRunner.SetLastHandler(FormRunner.LastHandler.None)
+            frmRunner.SetLastHandler(FormRunner.LastHandler.Close)
             frmRunner.DisplayForm()
         End Sub
 
@@ -233,7 +233,7 @@ Public Class frmResidentCNADocQuestion
                     FinishedTrans()
                     MainHelper.PermissionDenied(trans.getErrorText)
                     FormLock()
-                    FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.None)
+                    FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Close)
 
                 Case Else       ' No errors
 
@@ -444,7 +444,7 @@ Public Class frmResidentCNADocQuestion
                     FinishedTrans()
                     MainHelper.PermissionDenied(trans.getErrorText)
                     FormLock()
-                    FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.None)
+                    FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Close)
                     FormUnlock()
 
                     Me.GoToCategoryForm(True)

@@ -52,6 +52,15 @@ Public Class frmResidentCNALog
         NumFields
     End Enum
 
+    Private Enum enumResidentAssign
+        Name
+        NumFields
+    End Enum
+
+    Private Enum enumResidentStatus
+        Active = 0
+    End Enum
+
     'Response from the summary transaction is in the following format
     Private Enum ResidentColumns
         Name
@@ -556,7 +565,7 @@ Public Class frmResidentCNALog
             Me.FinishedTrans()
             MainHelper.PermissionDenied(trans.getErrorText)
             FormLock()
-            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.None)
+            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Close)
             Return
         End If
 
@@ -774,7 +783,7 @@ Public Class frmResidentCNALog
             Me.FinishedTrans()
             MainHelper.PermissionDenied(trans.getErrorText)
             FormLock()
-            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.None)
+            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Close)
             Return
         End If
 
@@ -1185,7 +1194,7 @@ Public Class frmResidentCNALog
 
 
         Me.FormLock()
-        FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.None)
+        FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Close)
     End Sub
 
     Private Sub btnNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNext.Click

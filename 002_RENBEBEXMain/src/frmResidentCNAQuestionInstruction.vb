@@ -32,7 +32,7 @@ Public Class frmResidentCNAQuestionInstruction
             Me.QuestionDesc = QuestionDesc
             Dim runner As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentCNAQuestionInstruction))
             runner.SetOnFormDisplay(AddressOf OnResidentCNAQuestionInstructionFormDisplay)
-            runner.SetLastHandler(FormRunner.LastHandler.ResidentSearch)
+            runner.SetLastHandler(FormRunner.LastHandler.HideAndShow)
             runner.DisplayForm()
         End Sub
 

@@ -37,7 +37,7 @@ Public Class frmResidentCNASummary
             Me.InstructionText = InstructionText
             Dim runner As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentCNASummary))
             runner.SetOnFormDisplay(AddressOf OnResidentCNASummaryFormDisplay)
-            runner.SetLastHandler(FormRunner.LastHandler.ResidentSearch)
+            runner.SetLastHandler(FormRunner.LastHandler.HideAndShow)
             runner.DisplayForm()
 
         End Sub

@@ -22,7 +22,7 @@ Public Class frmResidentDetails
             Me.TabDesired = TabDesired
 
             Dim runner As FormRunner = FormRunner.GetFormRunner(GetType(frmResidentDetails))
-            runner.SetLastHandler(RENBEBEX.Classes.FormRunner.LastHandler.doNothing)
+            runner.SetLastHandler(RENBEBEX.Classes.FormRunner.LastHandler.HideAndShow)
             runner.SetOnFormDisplay(New RENBEBEX.Classes.FormRunnerEvent(AddressOf OnInfoFormDisplay))
 
             runner.DisplayForm()

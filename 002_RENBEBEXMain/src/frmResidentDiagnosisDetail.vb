@@ -105,7 +105,7 @@ Public Class frmResidentDiagnosisDetail
 
     End Sub
 
-    Public Function PageValid() As Boolean Implements RENBEBEX.Classes.FormTypes.IFormFullScreenEdit.PageValid
+    Public Function PageValid() As Boolean
         Dim isValid As Boolean = True
         Dim isInactiveValid As Boolean = True
         Dim isIdentifiedValid As Boolean = True
@@ -377,7 +377,7 @@ Public Class frmResidentDiagnosisDetail
 
     Private oldBounds As System.Drawing.Rectangle
 
-    Public Sub SIPEnabledChanged()
+    Public Sub SIPEnabledChanged() Implements RENBEBEX.Classes.FormTypes.IFormFullScreenEdit.SIPEnabledChanged
         ' This runs only while this form is the current one.
         If TypeOf FormRunner.CurrentFormRunner.form Is frmResidentDiagnosisDetail Then
             If inputPanel1.Enabled Then

@@ -230,12 +230,16 @@ Public Class frmResidentOrderHistory
         Inherits ColumnImageRowBased
         Public FormBack As System.Type
         Public frm As frmResidentOrderHistory
+        Public Sub New(ByVal FormBack As System.Type, ByVal frm As frmResidentOrderHistory)
+            Me.FormBack = FormBack
+            Me.frm = frm
+        End Sub
         Public Overrides Function RetrieveExternal(ByVal row As Table.Row) As String
             If IsNothing(row(OrderColumns.DURIcon)) Then Return Nothing
             ' The icon name is built from the alert value; for example, 3 gives "IconDur3.gif".
             Return "IconDur" & row(OrderColumns.DURIcon).ToString & ".gif"
         End Function
-        Private Sub DUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub DUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
 
             Dim row As Table.Row = e.List.Item(e.RowPointer)
 

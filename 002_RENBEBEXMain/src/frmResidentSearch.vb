@@ -120,7 +120,7 @@ Public Class frmResidentSearch
             If blnSwapData Then
                 ' In swap mode the Transfer choice closes this form instead of opening
                 ' frmTransfer.
-                FormRunner.SetLastHandler(Classes.FormRunner.LastHandler.Unload)
+                FormRunner.SetLastHandler(Classes.FormRunner.LastHandler.HideAndShow)
             End If
             FormRunner.DisplayForm()
         End Sub
@@ -665,7 +665,7 @@ Public Class frmResidentSearch
     ''' Each list gets a blank first row, meaning no filter. OnFacilitySelected reads that blank row
     ''' as facility 0.
     ''' </summary>
-    Private Sub PopulateFacilityUnitDropdowns(ByVal UnitShift As Classes.clsUnitShift)
+    Private Sub PopulateFacilityUnitDropdowns(ByVal UnitShift As clsUnitShift)
         Dim item As RENBEBEX.Classes.Table.Row
 
         facilityList = New RENBEBEX.Classes.Table.List(UnitShift.FacilityList.iNumColumns)
@@ -973,7 +973,7 @@ Public Class frmResidentSearch
     End Sub
 
 
-    Private Sub PopulateUnitDropdown(ByVal UnitShift As Classes.clsUnitShift)
+    Private Sub PopulateUnitDropdown(ByVal UnitShift As clsUnitShift)
         Dim item As RENBEBEX.Classes.Table.Row
         unitList = New RENBEBEX.Classes.Table.List(UnitShift.UnitList.iNumColumns)
         item = New RENBEBEX.Classes.Table.Row(UnitShift.UnitList.iNumColumns)

@@ -4,7 +4,7 @@ Option Explicit On
 Imports RENBEBEX.Classes
 
 Partial Public Class frmResidentSummaryContacts
-    Implements Classes.Menu.IMenuStandard, Classes.FormTypes.IFormReusable, Classes.Toolbar.IToolbarHome, Classes.Toolbar.IToolbarChangeResident, Classes.Barcode.IBarcodeFormResident
+    Implements Classes.Menu.IMenuStandard, Classes.FormTypes.IFormReusable, Classes.Toolbar.IToolbarHome, Classes.Toolbar.IToolbarChangeResident, IBarcodeFormResident
 
     Public Sub New()
         MyBase.New()
@@ -45,7 +45,7 @@ Partial Public Class frmResidentSummaryContacts
     ''' This follows the same rule as the demographics menu. Keep both copies in step if the active
     ''' test changes.
     ''' </summary>
-    Public Sub HandleResidentBarcode(ByVal Resident As Classes.clsResident) Implements Classes.Barcode.IBarcodeFormResident.HandleResidentBarcode
+    Public Sub HandleResidentBarcode(ByVal Resident As clsResident) Implements IBarcodeFormResident.HandleResidentBarcode
         ' Status "0" is the only active value. Anything else shows the warning and keeps the
         ' current resident.
         If Resident.Resident_Status <> "0" Then

@@ -4,7 +4,7 @@ Option Explicit On
 Imports RENBEBEX.Classes
 
 Partial Public Class frmResidentSummaryDemographics
-    Implements Classes.Menu.IMenuStandard, Classes.FormTypes.IFormReusable, Classes.Toolbar.IToolbarHome, Classes.Toolbar.IToolbarChangeResident, Classes.Barcode.IBarcodeFormResident
+    Implements Classes.Menu.IMenuStandard, Classes.FormTypes.IFormReusable, Classes.Toolbar.IToolbarHome, Classes.Toolbar.IToolbarChangeResident, IBarcodeFormResident
 
     Public Sub New()
         MyBase.New()
@@ -54,7 +54,7 @@ Partial Public Class frmResidentSummaryDemographics
     ''' Scanning here either warns about an inactive resident or opens the summary for the scanned
     ''' one. The current resident changes only in the active case.
     ''' </summary>
-    Public Sub HandleResidentBarcode(ByVal Resident As Classes.clsResident) Implements Classes.Barcode.IBarcodeFormResident.HandleResidentBarcode
+    Public Sub HandleResidentBarcode(ByVal Resident As clsResident) Implements IBarcodeFormResident.HandleResidentBarcode
         ' Only the status "0" counts as active. Any other value, including an empty one, gets the
         ' warning.
         If Resident.Resident_Status <> "0" Then

@@ -13,7 +13,7 @@ Public Class frmRoomDetail
             FormRunner = RENBEBEX.Classes.FormRunner.GetFormRunner(GetType(frmRoomDetail))
             ' The form instance may be reused, so Room_ID is copied onto it in OnFormDisplay
             ' rather than in the form's constructor.
-            FormRunner.SetLastHandler(RENBEBEX.Classes.FormRunner.LastHandler.Reuse)
+            FormRunner.SetLastHandler(RENBEBEX.Classes.FormRunner.LastHandler.HideAndShow)
             FormRunner.SetOnFormDisplay(AddressOf OnFormDisplay)
             FormRunner.DisplayForm()
         End Sub

@@ -549,7 +549,7 @@ Partial Public Class frmSelectAssignment
         ' Closing is used only when more than one layer is open. With a single layer the home form
         ' is displayed instead.
         If FormRunner.GetNumLayers() = 1 Then
-            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.none)
+            FormRunner.DisplayForm(GetType(frmHome), FormRunner.LastHandler.Close)
         Else
             Me.Close()
         End If
@@ -561,13 +561,13 @@ Partial Public Class frmSelectAssignment
 #Region " Interface Members "
 
     ''' <summary>
-    ''' Unlike DisplayForm, this clears the runner's last handler before showing the form.
+    ''' Unlike DisplayForm, this shows the form over the current one, which comes back when it closes.
     ''' </summary>
     Public Shared Shadows Sub PopupForm()
         Dim myFormRunner As FormRunner
 
         myFormRunner = FormRunner.GetFormRunner(GetType(frmSelectAssignment))
-        myFormRunner.SetLastHandler(FormRunner.LastHandler.clear)
+        myFormRunner.SetLastHandler(FormRunner.LastHandler.HideAndShow)
         myFormRunner.DisplayForm()
 
     End Sub

@@ -113,7 +113,7 @@ Public Class frmTranscribedList
 #End Region
 
 #Region "Form Reusable"
-    Public Sub FormRedisplayed()
+    Public Sub FormRedisplayed() Implements IFormReusable.FormRedisplayed
 
     End Sub
 #End Region

@@ -961,7 +961,7 @@ Public Class frmTransfer
     ''' When the panel closes the bounds are restored, except on Panasonic, where LostFocus restores
     ''' them.
     ''' </summary>
-    Public Sub SIPEnabledChanged()
+    Public Sub SIPEnabledChanged() Implements FormTypes.IFormFullScreenEdit.SIPEnabledChanged
         If TypeOf Classes.FormRunner.CurrentFormRunner.form Is frmTransfer Then
             If inputPanel1.Enabled = True Then
                 'save old bounds of txtReason

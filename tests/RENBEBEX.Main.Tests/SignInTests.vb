@@ -1,0 +1,28 @@
+Imports RENBEBEX.Main
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class SignInTests
+    <Fact>
+    Public Sub WrongPasswordShowsTheServersTextThenTheRightOneOpensHome()
+        Dim login = Program.Start()
+        Assert.Equal("Test Environment", Program.AnswerMessageBox())
+        Program.Type(login, "txtUserName", "nurse")
+        Assert.False(Program.Read(login, Function() Program.Find(login, "btnLogin").Enabled))
+
+        Program.Type(login, "txtPassword", "wrong")
+        Program.Tap(login, "btnLogin")
+        Dim alert = Program.Find(login, "lblAlert")
+        Program.WaitUntil(Function() Program.Read(login, Function() alert.ForeColor = Drawing.Color.Red))
+        Assert.Equal("Invalid user name or password.", Program.Read(login, Function() alert.Text))
+        Assert.True(Program.Read(login, Function() Program.Find(login, "btnLogin").Enabled))
+
+        Program.Type(login, "txtPassword", "nurse1")
+        Program.Tap(login, "btnLogin")
+        Dim home = Program.WaitFor(GetType(frmHome))
+        Dim messages = Program.Find(home, "lblMessagesValue")
+        Program.WaitUntil(Function() Program.Read(home, Function() messages.Text) <> "")
+        Assert.Equal("2", Program.Read(home, Function() messages.Text))
+        Assert.Equal("Nurse, N", RENBEBEX.Classes.Session.Users_LastFirstInitial)
+    End Sub
+End Class
