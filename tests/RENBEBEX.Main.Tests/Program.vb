@@ -9,6 +9,7 @@ Imports RENBEBEX.Main
 ''' </summary>
 Public Class Program
     Public Shared ReadOnly Server As Stubs.Server.StandInServer = StartServer()
+    Private Shared UI As Thread
 
     Private Shared Function StartServer() As Stubs.Server.StandInServer
         Dim s = Stubs.Server.StandInServer.Start(0, IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Program).Assembly.Location), "ServerData.txt"))
@@ -19,43 +20,64 @@ Public Class Program
         Return s
     End Function
 
-    Private Shared Started As Boolean
-
-    ''' <summary>Starts the program once and waits for its first form.</summary>
+    ''' <summary>
+    ''' Starts the program afresh (ending a run still going), answers the test-environment notice
+    ''' and gives the login form.
+    ''' </summary>
     Public Shared Function Start() As Form
-        If Not Started Then
-            Started = True
-            Dim ui As New Thread(AddressOf Startup.Main)
-            ui.SetApartmentState(ApartmentState.STA)
-            ui.IsBackground = True
-            ui.Start()
+        If UI IsNot Nothing AndAlso UI.IsAlive Then
+            Dim current = FormRunner.CurrentFormRunner()
+            If current IsNot Nothing Then OnForm(current.form, Sub() Session.Shutdown())
+            Assert.True(Ended(), "the program did not end")
         End If
-        Return WaitFor(GetType(frmLogin))
+        ' A run ends for good on the device; here the next run starts in the same process.
+        GetType(Session).GetField("m_ShuttingDown", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, False)
+        UI = New Thread(AddressOf Startup.Main)
+        UI.SetApartmentState(ApartmentState.STA)
+        UI.IsBackground = True
+        UI.Start()
+        Dim login = WaitFor(GetType(frmLogin))
+        Assert.Equal("Test Environment", AnswerMessageBox())
+        Return login
     End Function
 
-    ''' <summary>Waits until a form of the type is the current, displayed form.</summary>
+    ''' <summary>Starts the program and signs in; the caller waits for the form that follows.</summary>
+    Public Shared Sub SignIn(user As String, password As String)
+        Dim login = Start()
+        Type(login, "txtUserName", user)
+        Type(login, "txtPassword", password)
+        Tap(login, "btnLogin")
+    End Sub
+
+    ''' <summary>True when the program's thread ends within the time.</summary>
+    Public Shared Function Ended(Optional seconds As Integer = 20) As Boolean
+        Return UI.Join(seconds * 1000)
+    End Function
+
+    ''' <summary>Waits until a form of the type is the current form, displayed and unlocked.</summary>
     Public Shared Function WaitFor(type As Type, Optional seconds As Integer = 20) As Form
         Dim until = DateTime.Now.AddSeconds(seconds)
         Do
             Dim runner = FormRunner.CurrentFormRunner()
             If runner IsNot Nothing AndAlso runner.form IsNot Nothing AndAlso runner.form.GetType() Is type _
-                AndAlso runner.FormState = FormRunner.FormStates.Displayed Then Return runner.form
+                AndAlso runner.FormState = FormRunner.FormStates.Displayed _
+                AndAlso Not Read(runner.form, Function() CType(runner.form, Controls.FormExt).IsLocked) Then Return runner.form
             Assert.True(DateTime.Now < until, "no " & type.Name & " came up")
             Thread.Sleep(50)
         Loop
     End Function
 
-    ''' <summary>Waits for a message box, answers it with its first button and gives its caption.</summary>
+    ''' <summary>Waits for a message box, closes it (its first answer) and gives its caption.</summary>
     Public Shared Function AnswerMessageBox(Optional seconds As Integer = 20) As String
         Dim until = DateTime.Now.AddSeconds(seconds)
         Do
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                 If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                     Dim caption As String = Nothing
-                    CType(f, Control).Invoke(New MethodInvoker(Sub()
-                                                                   caption = f.Text
-                                                                   f.Close()
-                                                               End Sub))
+                    OnForm(f, Sub()
+                                  caption = f.Text
+                                  f.Close()
+                              End Sub)
                     Return caption
                 End If
             Next
@@ -68,12 +90,13 @@ Public Class Program
         Dim until = DateTime.Now.AddSeconds(seconds)
         Do Until condition()
             Assert.True(DateTime.Now < until, "timed out")
-            Threading.Thread.Sleep(50)
+            Thread.Sleep(50)
         Loop
     End Sub
 
+    ''' <summary>A control of the form by its field name.</summary>
     Public Shared Function Find(form As Form, name As String) As Control
-        Return form.Controls.Find(name, True)(0)
+        Return CType(form.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Control)
     End Function
 
     ''' <summary>Runs the action on the form's thread.</summary>

@@ -6,7 +6,6 @@ Public Class SignInTests
     <Fact>
     Public Sub WrongPasswordShowsTheServersTextThenTheRightOneOpensHome()
         Dim login = Program.Start()
-        Assert.Equal("Test Environment", Program.AnswerMessageBox())
         Program.Type(login, "txtUserName", "nurse")
         Assert.False(Program.Read(login, Function() Program.Find(login, "btnLogin").Enabled))
 
@@ -25,4 +24,16 @@ Public Class SignInTests
         Assert.Equal("2", Program.Read(home, Function() messages.Text))
         Assert.Equal("Nurse, N", RENBEBEX.Classes.Session.Users_LastFirstInitial)
     End Sub
+
+    <Fact>
+    Public Sub ExitFromTheMenuLogsOutAndEndsTheProgram()
+        Program.SignIn("nurse", "nurse1")
+        Dim home = Program.WaitFor(GetType(frmHome))
+        Program.OnForm(home, Sub() RENBEBEX.Classes.FormRunner.CurrentFormRunner().menuExit.MenuItems(1).PerformClick())
+        Dim confirm = Program.WaitFor(GetType(frmExitConfirm))
+        Program.Tap(confirm, "btnYes")
+        Assert.True(Program.Ended(), "the program did not end")
+        Assert.Equal("", RENBEBEX.Classes.Session.SessionInfoEncrypted)
+    End Sub
+
 End Class
