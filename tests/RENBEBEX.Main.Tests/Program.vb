@@ -9,6 +9,10 @@ Imports RENBEBEX.Main
 ''' </summary>
 Public Class Program
     Public Shared ReadOnly Server As Stubs.Server.StandInServer = StartServer()
+    ' Mono ends only the first message loop of a thread in a process, so every run of the program
+    ' takes place on one thread of its own, one after the other.
+    Private Shared ReadOnly Runs As New Concurrent.BlockingCollection(Of Boolean)
+    Private Shared ReadOnly RunEnded As New ManualResetEvent(True)
     Private Shared UI As Thread
 
     Private Shared Function StartServer() As Stubs.Server.StandInServer
@@ -25,17 +29,26 @@ Public Class Program
     ''' and gives the login form.
     ''' </summary>
     Public Shared Function Start() As Form
-        If UI IsNot Nothing AndAlso UI.IsAlive Then
+        If Not RunEnded.WaitOne(0) Then
             Dim current = FormRunner.CurrentFormRunner()
             If current IsNot Nothing Then OnForm(current.form, Sub() Session.Shutdown())
             Assert.True(Ended(), "the program did not end")
         End If
         ' A run ends for good on the device; here the next run starts in the same process.
         GetType(Session).GetField("m_ShuttingDown", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, False)
-        UI = New Thread(AddressOf Startup.Main)
-        UI.SetApartmentState(ApartmentState.STA)
-        UI.IsBackground = True
-        UI.Start()
+        If UI Is Nothing Then
+            UI = New Thread(Sub()
+                                For Each run In Runs.GetConsumingEnumerable()
+                                    Startup.Main()
+                                    RunEnded.Set()
+                                Next
+                            End Sub)
+            UI.SetApartmentState(ApartmentState.STA)
+            UI.IsBackground = True
+            UI.Start()
+        End If
+        RunEnded.Reset()
+        Runs.Add(True)
         Dim login = WaitFor(GetType(frmLogin))
         Assert.Equal("Test Environment", AnswerMessageBox())
         Return login
@@ -49,9 +62,9 @@ Public Class Program
         Tap(login, "btnLogin")
     End Sub
 
-    ''' <summary>True when the program's thread ends within the time.</summary>
+    ''' <summary>True when the program's run ends within the time.</summary>
     Public Shared Function Ended(Optional seconds As Integer = 20) As Boolean
-        Return UI.Join(seconds * 1000)
+        Return RunEnded.WaitOne(seconds * 1000)
     End Function
 
     ''' <summary>Waits until a form of the type is the current form, displayed and unlocked.</summary>
