@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Builds the program, starts the server stand-in on a loopback port (PORT, default 8088), writes a
-# settings file pointing at it if there is none, and runs the program on the current display.
+# settings file pointing at it if there is none, packs the update the server serves, and runs the
+# program on the current display.
 set -euo pipefail
 cd "$(dirname "$0")"
 port=${PORT:-8088}
@@ -15,7 +16,17 @@ bin=002_RENBEBEXMain/src/bin/Debug
   <SuppressSecuredTransport>True</SuppressSecuredTransport>
 </ZenleZaSetup>
 XML
-mono stubs/Server/bin/Debug/Server.exe $port &
+# The update the server serves: the program's own files (not the zip library the updater runs on, nor the
+# settings) and the version file named in Session.cs, holding the server's ClientVersion.
+srv=stubs/Server/bin/Debug
+version=$(grep -o '\w*Version\.txt' 001_RENBEBEXClasses/src/Session.cs)
+rm -f $srv/ZenleZaPocketPC.cab
+sed -n 's/^ClientVersion|//p' $srv/ServerData.txt > $srv/$version
+(cd $bin && zip -q -r $OLDPWD/$srv/ZenleZaPocketPC.cab . -x 'ICSharpCode*' 'System.*' '*.pdb' '*.xml' '*.cab' '*Version.txt' '*_Current.exe')
+zip -q -j $srv/ZenleZaPocketPC.cab $srv/$version
+mono $srv/Server.exe $port &
 server=$!
 trap 'kill $server' EXIT
 cd $bin && MONO_IOMAP=all mono RENBEBEXMain.exe
+# Update Now hands over to the updater, which restarts the program from this folder: serve until both end.
+while pgrep -f "$PWD/" >/dev/null; do sleep 1; done

@@ -67,8 +67,9 @@ Public Class frmUpdateNotify
     Private Sub btnUpdateNow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdateNow.Click
         ' The form is locked before the updater starts so the buttons can't be used again. The
         ' updater receives UpdateURL as its argument, and the session is logged out afterwards.
+        ' The full path (separators mended on Mono) makes the updater's folder its own base.
         FormLock()
-        System.Diagnostics.Process.Start(CurrentUpdateExePath, Classes.Setup.UpdateURL)
+        System.Diagnostics.Process.Start(Path.GetFullPath(CurrentUpdateExePath), Classes.Setup.UpdateURL)
         Classes.Session.Logout()
     End Sub
 End Class
