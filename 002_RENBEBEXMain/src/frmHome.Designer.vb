@@ -17,6 +17,7 @@ Partial Class frmHome
     Friend WithEvents pictCensus As RENBEBEX.Classes.Controls.PictureBoxExt
     Friend WithEvents pictMessages As RENBEBEX.Classes.Controls.PictureBoxExt
     Friend WithEvents pictReferences As RENBEBEX.Classes.Controls.PictureBoxExt
+    Friend WithEvents pictAdminRecord As RENBEBEX.Classes.Controls.PictureBoxExt
     Friend WithEvents pictTranscribed As RENBEBEX.Classes.Controls.PictureBoxExt
     Friend WithEvents tabHome As System.Windows.Forms.TabPage
 
@@ -32,6 +33,7 @@ Partial Class frmHome
     Me.tabHome = New System.Windows.Forms.TabPage
     Me.pictTranscribed = New RENBEBEX.Classes.Controls.PictureBoxExt
     Me.pictReferences = New RENBEBEX.Classes.Controls.PictureBoxExt
+    Me.pictAdminRecord = New RENBEBEX.Classes.Controls.PictureBoxExt
     Me.pictMessages = New RENBEBEX.Classes.Controls.PictureBoxExt
     Me.pictCensus = New RENBEBEX.Classes.Controls.PictureBoxExt
     Me.pnlMessages = New RENBEBEX.Classes.Controls.PanelExt
@@ -56,6 +58,7 @@ Partial Class frmHome
     '
     Me.tabHome.Controls.Add(Me.pictTranscribed)
     Me.tabHome.Controls.Add(Me.pictReferences)
+    Me.tabHome.Controls.Add(Me.pictAdminRecord)
     Me.tabHome.Controls.Add(Me.pictMessages)
     Me.tabHome.Controls.Add(Me.pictCensus)
     Me.tabHome.Controls.Add(Me.pnlMessages)
@@ -86,6 +89,16 @@ Partial Class frmHome
     Me.pictReferences.Size = New System.Drawing.Size(66, 60)
     Me.pictReferences.TabIndex = 8
     Me.pictReferences.TagNumber = 0
+    '
+    'pictAdminRecord
+    '
+    Me.pictAdminRecord.BackColorDown = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(189, Byte), Integer), CType(CType(221, Byte), Integer))
+    Me.pictAdminRecord.ImageName = "ButtonAdminRecord.gif"
+    Me.pictAdminRecord.Location = New System.Drawing.Point(84, 179)
+    Me.pictAdminRecord.Name = "pictAdminRecord"
+    Me.pictAdminRecord.Size = New System.Drawing.Size(66, 60)
+    Me.pictAdminRecord.TabIndex = 12
+    Me.pictAdminRecord.TagNumber = 0
     '
     'pictMessages
     '

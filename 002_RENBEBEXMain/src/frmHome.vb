@@ -247,6 +247,15 @@ Public Class frmHome
         End If
     End Sub
 
+    Private Sub pictAdminRecord_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pictAdminRecord.Click
+        If sAdminRecordIconPermission = "" Then
+            FormLock()
+            frmAdminRecordList.DisplayForm()
+        Else
+            MainHelper.PermissionDenied(sAdminRecordIconPermission)
+        End If
+    End Sub
+
     Private Sub pictCNA_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pictCNA.Click
         FormLock()
         frmResidentCNALog.DisplayForm()
