@@ -62,6 +62,14 @@ namespace RENBEBEX.Classes.Controls {
 			base.Dispose(bDisposing);
 		}
 
+		// The list's font setter creates the list's window, so it waits until the form has one;
+		// a window made earlier stays off the form on Mono.
+		protected override void OnHandleCreated(System.EventArgs e) {
+			base.OnHandleCreated(e);
+			ParentListBox();
+			ListDropDown.Font = new Font("Tahoma", 9, FontStyle.Regular);
+		}
+
 		protected override void OnParentChanged(System.EventArgs e) {
 			ParentListBox();
 			base.OnParentChanged(e);
@@ -551,7 +559,6 @@ namespace RENBEBEX.Classes.Controls {
 		private void CreateListBox() {
 			ListDropDown = new ListBoxExt();
 			ListDropDown.Visible = false;
-			ListDropDown.Font = new Font("Tahoma", 9, FontStyle.Regular);
 			ListDropDown.SingleClickActivation = true;
 
 			ListDropDown.ItemActivated += new EventHandler(ListDropDown_ItemActivated);
