@@ -277,8 +277,9 @@ Partial Public Class frmSelectAssignment
         cbxUnit.List = listUnit
         cbxUnit.TextColumnPointer = 1
 
-        ' Need to ensure that this runs in the UI thread
-        cbxUnit.Invoke(mUpdateCbxUnit)
+        ' Need to ensure that this runs in the UI thread; cached data arrives there already, before
+        ' the form has a window to Invoke on.
+        If cbxUnit.InvokeRequired Then cbxUnit.Invoke(mUpdateCbxUnit) Else UpdateCbxUnit(cbxUnit, EventArgs.Empty)
 
     End Sub
 
