@@ -66,6 +66,14 @@ Public Class MenuBuilder
 
         End Sub
 
+        Public Sub SelectPrinter(ByVal sender As Object, ByVal e As EventArgs)
+
+            If Not LockForm() Then Exit Sub
+
+            RENBEBEX.Classes.FormRunner.DisplayForm(GetType(frmPrinterSelect), RENBEBEX.Classes.FormRunner.LastHandler.HideAndShow)
+
+        End Sub
+
     End Class
 
     Public Sub CreateMenu(ByVal FormRunnerCurrent As RENBEBEX.Classes.FormRunner) Implements RENBEBEX.Classes.Menu.IMenuBuilder.CreateMenu
@@ -115,6 +123,13 @@ Public Class MenuBuilder
             menuItemNew.Text = "Exit"
             AddHandler menuItemNew.Click, AddressOf mfh.ExitApp
             FormRunnerCurrent.menuExit.MenuItems.Add(menuItemNew)
+        End If
+
+        If TypeOf FormCurrent Is RENBEBEX.Classes.Menu.IMenuPrinter Then
+            menuItemNew = New MenuItem
+            menuItemNew.Text = "Printer"
+            AddHandler menuItemNew.Click, AddressOf mfh.SelectPrinter
+            FormRunnerCurrent.menuMain.MenuItems.Add(menuItemNew)
         End If
 
         ' The name item is a label only and is added only when a name is present.
