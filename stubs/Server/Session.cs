@@ -40,7 +40,8 @@ namespace Stubs.Server
 			var u = a == null ? null : Store["users"].Where(r => r["Account_Code"] == a["Account_Code"] && string.Equals(r["Users_Login"], q[2], StringComparison.OrdinalIgnoreCase)).FirstOrDefault();
 			if (u == null || Hash(u) != q[3].ToLowerInvariant()) return Fail("Invalid user name or password.");
 			if (!Bool(q[6]) && Num(q[7]) < Num(Store.Setting("ClientVersion", "0"))) return Fail("A new version of the program is required.", "2");
-			var s = new Sess { Token = Guid.NewGuid().ToString("N"), DawToken = Guid.NewGuid().ToString("N"), User = u, Account = a };
+			var d = Store["dawtokens"].Find("Account_Code", a["Account_Code"]);
+			var s = new Sess { Token = Guid.NewGuid().ToString("N"), DawToken = d == null ? "" : d["Token"], User = u, Account = a };
 			Sessions[s.Token] = s;
 			return Ok(s.Token, Next(u), StateInfo(s));
 		}

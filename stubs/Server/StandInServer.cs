@@ -104,6 +104,8 @@ namespace Stubs.Server
 			var q = new Req { P = request.Split('\u0001') };
 			MethodInfo m;
 			if (!Handlers.TryGetValue(q[0], out m)) return Fail("Unknown transaction: " + q[0]).ToString();
+			Rec delay; lock (Store) delay = Store["delays"].Find("Transaction", q[0]);
+			if (delay != null) Thread.Sleep((int)Num(delay["Seconds"]) * 1000);
 			lock (Store)
 			{
 				if (!NoSession.Contains(q[0]))
