@@ -8,6 +8,7 @@ Imports RENBEBEX.Main
 ''' started in this process; the tests act on its forms through the form's thread.
 ''' </summary>
 Public Class Program
+    Private Shared ReadOnly DataFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Program).Assembly.Location), "ServerData.txt")
     Public Shared ReadOnly Server As Stubs.Server.StandInServer = StartServer()
     ' Mono ends only the first message loop of a thread in a process, so every run of the program
     ' takes place on one thread of its own, one after the other.
@@ -16,7 +17,7 @@ Public Class Program
     Private Shared UI As Thread
 
     Private Shared Function StartServer() As Stubs.Server.StandInServer
-        Dim s = Stubs.Server.StandInServer.Start(0, IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Program).Assembly.Location), "ServerData.txt"))
+        Dim s = Stubs.Server.StandInServer.Start(0, DataFile)
         Setup.ServerURL = "127.0.0.1:" & s.Port
         Setup.ServerSharedRoot = "/Login/"
         Setup.SuppressSecuredTransport = True
@@ -35,7 +36,12 @@ Public Class Program
             Assert.True(Ended(), "the program did not end")
         End If
         ' A run ends for good on the device; here the next run starts in the same process.
-        GetType(Session).GetField("m_ShuttingDown", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, False)
+        For Each flag In {"m_ShuttingDown", "bTimeOutHandled"}
+            GetType(Session).GetField(flag, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, False)
+        Next
+        SyncLock Server.Store
+            Server.Sessions.Clear()
+        End SyncLock
         If UI Is Nothing Then
             UI = New Thread(Sub()
                                 For Each run In Runs.GetConsumingEnumerable()
