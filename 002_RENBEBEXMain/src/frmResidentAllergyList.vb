@@ -490,7 +490,7 @@ Public Class frmResidentAllergyList
             Return Nothing
         End Function
 
-        Private Sub SeverityType_ColumnMouseEvent(ByVal sender As Object, ByVal e As ColumnMouseEventArgs)
+        Private Sub SeverityType_ColumnMouseEvent(ByVal sender As Object, ByVal e As ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             e.Cancel = True
             Dim row As Table.Row = e.List(e.RowPointer)
 

@@ -598,7 +598,6 @@ Partial Public Class frmResidentClinicalMonitorList
 		
 		trans.setParameter(2, DetailRow(0))
 		' The response is read only for the NewFormNeeded flag.
-		trans.setParamIn(ToggleResponseParams.NewFormNeeded, New ParamList(1, ToggleResponseParams.NumFields))
 
 		trans.run(Me, AddressOf ResidentClinicalToggleActiveResponse)
 	End Sub

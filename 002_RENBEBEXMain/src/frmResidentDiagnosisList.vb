@@ -406,7 +406,7 @@ Public Class frmResidentDiagnosisList
 			End If
 		End Function
 
-        Private Sub SequenceUp_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub SequenceUp_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             'default action for column is to toggle the sorting
             e.Cancel = True
 
@@ -439,7 +439,7 @@ Public Class frmResidentDiagnosisList
                 Return "IconArrowDown.gif"
             End If
         End Function
-        Private Sub SequenceDown_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub SequenceDown_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             'ActionDownArrow
             'default action for column is to toggle the sorting
             e.Cancel = True

@@ -209,7 +209,7 @@ Public Class frmResidentOrderHistory
             Return Order.GetFormIcon(fStatus, fQuery)
 
         End Function
-        Private Sub Form_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub Form_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
 
             Dim row As Table.Row = e.List.Item(e.RowPointer)
 
@@ -274,7 +274,8 @@ Public Class frmResidentOrderHistory
         GotoDUR(lbxOrders.List.Item(lbxOrders.SelectedRow))
     End Sub
     Private Sub GotoDUR(ByVal sRow As Table.Row)
-
+        FormLock()
+        frmDURAlert.DisplayForm(Convert.ToInt64(sRow(OrderColumns.OrderID)), Me.GetType.Name)
     End Sub
 #End Region
 
@@ -292,6 +293,7 @@ Public Class frmResidentOrderHistory
     End Sub
 
     Private Sub lbxOrders_ItemActivated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lbxOrders.ItemActivated
+        GotoOrderInfo()
     End Sub
 
     Private Sub GotoOrderInfo()
