@@ -193,12 +193,19 @@ Public Class ClinicalTests
     End Sub
 
     <Fact>
-    Public Sub OrderHistoryListsTheCurrentOrdersAndOpensDrugInfo()
+    Public Sub OrderHistoryListsTheCurrentOrdersAndOpensDrugInfoAndDur()
         Dim history = Open("1001", GetType(frmResidentOrderHistory), Sub() FormRunner.DisplayForm(GetType(frmResidentOrderHistory)))
         Program.WaitUntil(Function() Rows(history, "lbxOrders") = 3)
         Assert.True(Program.Read(history, Function() Program.Find(history, "btnDrugInfo").Enabled))
         Program.Tap(history, "btnDrugInfo")
         Program.Tap(Program.WaitFor(GetType(frmDrugInfo)), "btnBack")
+        history = Program.WaitFor(GetType(frmResidentOrderHistory))
+        TapCell(history, "lbxOrders", 0, 0)
+        Dim dur = Program.WaitFor(GetType(frmDURAlert))
+        ' Until the stand-in answers DURAlertsQuery the alert screen reports the failure; it is open either way.
+        Threading.Thread.Sleep(500)
+        If Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm") Then Program.AnswerMessageBox()
+        Program.Tap(dur, "btnBack")
         Program.WaitFor(GetType(frmResidentOrderHistory))
     End Sub
 End Class
