@@ -91,7 +91,7 @@ namespace Stubs.Server
 		// ---- Diagnoses ----
 		IEnumerable<Rec> Diagnoses(string residentId)
 		{
-			return Store["diagnoses"].Where(d => d["Resident_ID"] == residentId).OrderByDescending(d => d["Status"] == "0" && Bool(d["Primary"])).ThenBy(d => Num(d["SequenceNumber"]));
+			return Store["diagnoses"].Where(d => d["Resident_ID"] == residentId).OrderBy(d => Num(d["SequenceNumber"]));
 		}
 
 		// p2 page, p3 resident, p4 1 active only / 0 all.
@@ -126,7 +126,7 @@ namespace Stubs.Server
 			if (d["Resident_ID"] != q[2]) return Fail("The diagnosis belongs to another resident.");
 			d["Physician_ID"] = q[4]; d["ICD9_Code"] = q[5]; d["Comment"] = q[7]; d["DateIdentified"] = q[8]; d["DateInactivated"] = q[9];
 			d["Status"] = q[9] == "" ? "0" : "1"; d["Primary"] = Bool(q[6]) && q[9] == "" ? "1" : "0";
-			if (d["Primary"] == "1") foreach (var o in Diagnoses(q[2]).Where(o => o != d)) o["Primary"] = "0";
+			if (d["Primary"] == "1") { foreach (var o in Diagnoses(q[2]).Where(o => o != d)) o["Primary"] = "0"; d["SequenceNumber"] = (Diagnoses(q[2]).Where(o => o != d).Select(o => Num(o["SequenceNumber"])).DefaultIfEmpty(1).Min() - 1).ToString(); }
 			return Ok(ResidentBarRow(q[2]));
 		}
 
@@ -139,14 +139,14 @@ namespace Stubs.Server
 			return Ok(ResidentBarRow(d["Resident_ID"]));
 		}
 
-		// p2 resident, p3 diagnosis ID, p4 its sequence, p5 0 up / 1 down: swaps places with the active neighbour; the primary stays first.
+		// p2 resident, p3 diagnosis ID, p4 its sequence, p5 0 up / 1 down: swaps places with the active neighbour.
 		Resp ResidentDiagnosisReorder(Req q)
 		{
 			var list = Diagnoses(q[2]).Where(d => d["Status"] == "0").ToList();
 			var i = list.FindIndex(d => d["ResidentDiagnosis_ID"] == q[3]);
 			if (i < 0) return Fail("The diagnosis is not active.");
 			var j = q[5] == "0" ? i - 1 : i + 1;
-			if (j < 0 || j >= list.Count || Bool(list[i]["Primary"]) || Bool(list[j]["Primary"])) return Fail("The diagnosis cannot move that way.");
+			if (j < 0 || j >= list.Count) return Fail("The diagnosis cannot move that way.");
 			var s = list[i]["SequenceNumber"]; list[i]["SequenceNumber"] = list[j]["SequenceNumber"]; list[j]["SequenceNumber"] = s;
 			return Ok();
 		}
