@@ -5,8 +5,8 @@ Imports RENBEBEX.Main
 
 Public Class ClinicalTests
     ''' <summary>
-    ''' From Home (signing in unless a session is open: under Mono only the first two program runs
-    ''' of a process end), opens a screen of the resident summary as the resident search hands one over.
+    ''' From Home (signing in unless a session is open: under Mono a program run after the first
+    ''' does not end), opens a screen of the resident summary as the resident search hands one over.
     ''' </summary>
     Private Shared Function Open(residentId As String, formType As Type, display As Action) As Form
         Dim current = FormRunner.CurrentFormRunner()
