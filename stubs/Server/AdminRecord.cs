@@ -16,7 +16,6 @@ namespace Stubs.Server
 		static string When(DateTime d) { return d.ToString("M/d/yyyy h:mm tt", CultureInfo.InvariantCulture); }
 		DateTime DueOn(Rec a) { return adminBase.AddMinutes(Num(a["DueIn"])); }
 		// Monitor type names by code, as the client's monitor type lists.
-		static readonly string[] MonitorTypes = { "", "Blood Pressure", "Blood Sugar", "Height", "Oxygen Saturation", "Pain", "Pulse", "Respiration", "Temperature", "Weight", "Intake", "Output" };
 		IEnumerable<Rec> Occurrences(Rec o) { return Store["adminschedule"].Where(a => a["ClinicalOrder_ID"] == o["ClinicalOrder_ID"]).OrderBy(DueOn); }
 		IEnumerable<Rec> AdminOrders(string resident, string type)
 		{
