@@ -511,6 +511,9 @@ namespace RENBEBEX.Classes
                             form = null;
                         }
                     }
+                    // The device makes a form's handle as it is built; so here, or a transaction
+                    // answered before Show would run its response off this thread.
+                    IntPtr handle = form.Handle;
                     if (form is FormExt)
                     {
                         ((FormExt)form).frmRunner = this;
