@@ -103,6 +103,7 @@ Partial Class frmResidentDetails
         'tabControl
         '
         Me.tabControl.Controls.Add(Me.tabMain)
+        Me.tabControl.Controls.Add(Me.tabAllergies)
         Me.tabControl.Controls.Add(Me.tabMedicalAlerts)
         Me.tabControl.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold)
         Me.tabControl.Location = New System.Drawing.Point(-4, -4)

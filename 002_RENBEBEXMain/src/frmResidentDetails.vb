@@ -181,7 +181,7 @@ Public Class frmResidentDetails
         ' The alerts tab is shown only when there are alerts to list.
         If listMedicalAlerts.Count = 0 Then
             tabControl.Controls.Remove(Me.tabMedicalAlerts)
-        Else
+        ElseIf Not tabControl.Controls.Contains(Me.tabMedicalAlerts) Then
             tabControl.Controls.Add(Me.tabMedicalAlerts)
         End If
 

@@ -293,9 +293,9 @@ Public Class frmResidentSearch
                     RENBEBEX.Main.frmRequestNew.DisplayForm("Search", 0, Convert.ToInt64(SelectedResident.Resident_ID), 0, 0)
                 End If
             Case "Summary"
-                FormLock()
                 ' Set only from a query response and never reset in this form.
                 If summaryPermGranted Then
+                    FormLock()
                     RENBEBEX.Main.frmResidentSummary.DisplayForm()
                 Else
                     RENBEBEX.Main.MainHelper.PermissionDenied(summaryPermStr)

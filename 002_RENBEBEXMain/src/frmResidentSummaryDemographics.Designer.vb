@@ -12,6 +12,7 @@ Partial Public Class frmResidentSummaryDemographics
     Friend WithEvents pictDiagnosis As Classes.Controls.PictureBoxExt
     Friend WithEvents pictEmployer As Classes.Controls.PictureBoxExt
     Friend WithEvents pictInsurance As Classes.Controls.PictureBoxExt
+    Friend WithEvents pictGuarantor As Classes.Controls.PictureBoxExt
     Friend WithEvents btnBack As Classes.Controls.ButtonExt
 #End Region
 
@@ -26,6 +27,7 @@ Partial Public Class frmResidentSummaryDemographics
         Me.pictDemographics = New Classes.Controls.PictureBoxExt
         Me.pictEmployer = New Classes.Controls.PictureBoxExt
         Me.pictInsurance = New Classes.Controls.PictureBoxExt
+        Me.pictGuarantor = New Classes.Controls.PictureBoxExt
         Me.btnBack = New Classes.Controls.ButtonExt
 
         '
@@ -50,6 +52,13 @@ Partial Public Class frmResidentSummaryDemographics
         Me.pictInsurance.Location = New System.Drawing.Point(164, 39)
         Me.pictInsurance.Size = New System.Drawing.Size(66, 60)
         '
+        'pictGuarantor
+        '
+        Me.pictGuarantor.BackColorDown = System.Drawing.Color.FromArgb(CType(127, Byte), CType(189, Byte), CType(221, Byte))
+        Me.pictGuarantor.ImageName = "ButtonGuarantor.gif"
+        Me.pictGuarantor.Location = New System.Drawing.Point(11, 103)
+        Me.pictGuarantor.Size = New System.Drawing.Size(66, 60)
+        '
         'btnBack
         '
         Me.btnBack.BackColor = System.Drawing.SystemColors.Control
@@ -63,6 +72,7 @@ Partial Public Class frmResidentSummaryDemographics
         Me.ClientSize = New System.Drawing.Size(240, 267)
         Me.Controls.Add(Me.btnBack)
         Me.Controls.Add(Me.pictInsurance)
+        Me.Controls.Add(Me.pictGuarantor)
         Me.Controls.Add(Me.pictEmployer)
         Me.Controls.Add(Me.pictDemographics)
         Me.Controls.Add(Me.ResidentBar)

@@ -48,6 +48,11 @@ Partial Public Class frmResidentSummaryDemographics
         frmInsuranceList.DisplayForm(True)
     End Sub
 
+    Private Sub pictGuarantor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pictGuarantor.Click
+        Me.FormLock()
+        FormRunner.DisplayForm(GetType(frmResidentGuarantor))
+    End Sub
+
 #Region " Barcode processing "
 
     ''' <summary>
