@@ -1,0 +1,197 @@
+Imports System.Reflection
+Imports RENBEBEX.Classes
+Imports RENBEBEX.Main
+
+Public Class ResidentTests
+    Private Shared Function Go(form As Form, control As String, nextForm As Type) As Form
+        Program.Tap(form, control)
+        Return Program.WaitFor(nextForm)
+    End Function
+
+    Private Shared Function Text(form As Form, name As String) As String
+        Return Program.Read(form, Function() Program.Find(form, name).Text)
+    End Function
+
+    ''' <summary>Rows the list shows once it has any (0 while it shows a helper text).</summary>
+    Private Shared Function Rows(form As Form, list As String, Optional count As Integer = -1) As Table.List
+        Dim lbx = CType(Program.Find(form, list), Controls.ListBoxExt)
+        If count >= 0 Then Program.WaitUntil(Function() Program.Read(form, Function() If(lbx.List Is Nothing, 0, lbx.List.Count)) = count)
+        Return Program.Read(form, Function() lbx.List)
+    End Function
+
+    Private Shared Function Search() As Form
+        Program.SignIn("nurse", "nurse1")
+        Return Go(Program.WaitFor(GetType(frmHome)), "pictResidentInfo", GetType(frmResidentSearch))
+    End Function
+
+    ''' <summary>Signs in and scans the resident's wristband on Home.</summary>
+    Private Shared Function Summary(id As String) As Form
+        Program.SignIn("nurse", "nurse1")
+        Program.WaitFor(GetType(frmHome))
+        Barcode.BarcodeReceiver.Scan("11" & id.PadLeft(8, "0"c))
+        Return Program.WaitFor(GetType(frmResidentSummary))
+    End Function
+
+    Private Shared Function Deny(permission As String) As Stubs.Server.Rec
+        Return Program.Server.Store("denials").Add("Users_ID", "1", "Permission", permission, "Text", "Not for you.")
+    End Function
+
+    <Fact>
+    Public Sub SearchFiltersByNamePrefixInTheSessionFacilityAndFetchesTheNextPageOnScroll()
+        Dim form = Search()
+        Program.Type(form, "txtLast", "mar")
+        Program.Tap(form, "btnSearch")
+        ' Martinez is in the other facility.
+        Assert.Equal({"Marshall, Martha", "Martin, Mary"}, Rows(form, "lbxResident", 2).Select(Function(r) r(1)))
+        Program.Type(form, "txtLast", "")
+        Program.Tap(form, "btnSearch")
+        Rows(form, "lbxResident", 51)
+        Dim lbx = CType(Program.Find(form, "lbxResident"), Controls.ListBoxExt)
+        Program.OnForm(form, Sub() lbx.ScrollTo(50))
+        Dim active = Program.Server.Store("residents").Where(Function(r) r("Facility_ID") = "1" AndAlso "01".Contains(r("Status"))).Count()
+        Assert.Equal(active, Rows(form, "lbxResident", active).Count)
+    End Sub
+
+    <Fact>
+    Public Sub AnUnknownNameFindsNoResidents()
+        Dim form = Search()
+        Program.Type(form, "txtLast", "Zzz")
+        Program.Tap(form, "btnSearch")
+        Dim data = GetType(Controls.ListBoxExt).GetField("ListData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Program.Find(form, "lbxResident"))
+        Program.WaitUntil(Function() Program.Read(form, Function() CStr(data.GetType().GetField("HelperText").GetValue(data))) = "No results found.")
+        Assert.False(Program.Read(form, Function() Program.Find(form, "btnNext").Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub WithoutSummaryPermissionNextShowsTheDenialAndLeavesTheSearchUsable()
+        Dim denial = Deny("ResidentSummary")
+        Try
+            Dim form = Search()
+            Program.Type(form, "txtLast", "Adams")
+            Program.Tap(form, "btnSearch")
+            Rows(form, "lbxResident", 1)
+            Program.Tap(form, "btnNext")
+            Assert.Equal("Permission Denied", Program.AnswerMessageBox())
+            Program.WaitFor(GetType(frmResidentSearch))
+        Finally
+            Program.Server.Store("denials").Rows.Remove(denial)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NextOpensTheChosenResidentsSummaryWithTheServersIconPermissions()
+        Dim denial = Deny("DiagnosisIcon")
+        Try
+            Dim form = Search()
+            Program.Type(form, "txtFirst", "Clara")
+            Program.Tap(form, "btnSearch")
+            Rows(form, "lbxResident", 1)
+            Dim summary = Go(form, "btnNext", GetType(frmResidentSummary))
+            Assert.Equal("1003", clsResident.Current.Resident_ID)
+            Program.Tap(summary, "pictDiagnosis")
+            Assert.Equal("Permission Denied", Program.AnswerMessageBox())
+        Finally
+            Program.Server.Store("denials").Rows.Remove(denial)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AWristbandScannedOnHomeOpensThatResidentsSummary()
+        Summary("1005")
+        Assert.Equal("Evans, Edith", clsResident.Current.Resident_Name)
+    End Sub
+
+    <Fact>
+    Public Sub ADischargedUnknownOrForeignCodeIsRefused()
+        Program.SignIn("nurse", "nurse1")
+        Dim codes = {"1100001008", "1100009999", "12345"}, captions = {"Resident Not Active", "Resident Not Found", "Bar Code Not Recognized"}
+        For i = 0 To 2
+            Program.WaitFor(GetType(frmHome))
+            Barcode.BarcodeReceiver.Scan(codes(i))
+            Assert.Equal(captions(i), Program.AnswerMessageBox())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DemographicsShowTheRecordWithPrefixAndSuffixInPlace()
+        Dim hub = Go(Summary("1006"), "pictDemographics", GetType(frmResidentSummaryDemographics))
+        Dim form = Go(hub, "pictDemographics", GetType(frmResidentDemographics))
+        Program.WaitUntil(Function() Text(form, "lblLastValue") = "Foster")
+        Assert.Equal({"Mr.", "Jr.", "88 River Road"}, {Text(form, "lblPrefixValue"), Text(form, "lblSuffixValue"), Text(form, "lblAddressValue")})
+    End Sub
+
+    <Fact>
+    Public Sub TheDemographicsHubOpensTheGuarantor()
+        Dim hub = Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics))
+        Dim form = Go(hub, "pictGuarantor", GetType(frmResidentGuarantor))
+        Assert.Equal({"Daughter", "Adams-Cole"}, {Text(form, "lblRelatnValue"), Text(form, "lblLastValue")})
+    End Sub
+
+    <Fact>
+    Public Sub EmployerListNewestFirstToDetail()
+        Dim list = Go(Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics)), "pictEmployer", GetType(frmEmployerList))
+        Assert.Equal("Springfield Public Schools", Rows(list, "lbxEmployer", 2)(0)(2))
+        Assert.Equal("Teacher", Text(Go(list, "btnNext", GetType(frmEmployerDetail)), "lblTitleValue"))
+    End Sub
+
+    <Fact>
+    Public Sub InsuranceListLeavesOutExpiredPoliciesUntilAllThenShowsTheChosenOne()
+        Dim list = Go(Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics)), "pictInsurance", GetType(frmInsuranceList))
+        Rows(list, "lbxInsurance", 2)
+        Program.OnForm(list, Sub() CType(Program.Find(list, "rdoAll"), RadioButton).Checked = True)
+        Assert.Equal("Illinois Medicaid", Rows(list, "lbxInsurance", 3)(2)(0))
+        Program.OnForm(list, Sub() CType(Program.Find(list, "lbxInsurance"), Controls.ListBoxExt).SelectRow(2))
+        Dim form = Go(list, "btnNext", GetType(frmInsuranceDetail))
+        Assert.Equal({"Illinois Medicaid", "Alice Adams", "Self"}, {Text(form, "lblCarrierValue"), Text(form, "lblNameValue"), Text(form, "lblRelatnValue")})
+    End Sub
+
+    <Fact>
+    Public Sub ContactListOfActiveContactsToDetail()
+        Dim hub = Go(Summary("1001"), "pictContacts", GetType(frmResidentSummaryContacts))
+        Dim list = Go(hub, "pictContacts", GetType(frmResidentContactList))
+        Assert.Equal("Adams, Robert", Rows(list, "lbxResidentContact", 2)(0)(1))
+        Dim form = Go(list, "btnNext", GetType(frmResidentContactDetail))
+        Assert.Equal({"Adams, Robert", "Chicago, IL 60601"}, {Text(form, "lblNameValue"), Text(form, "lblCSZValue")})
+    End Sub
+
+    <Fact>
+    Public Sub PrivatePhysicianListToDetail()
+        Dim hub = Go(Summary("1001"), "pictContacts", GetType(frmResidentSummaryContacts))
+        Dim list = Go(hub, "pictPrivatePhysician", GetType(frmPrivatePhysicianList))
+        Assert.Equal("Morgan, Lee", Rows(list, "lbxPhysician", 2)(0)(0))
+        Assert.Equal("Cardiology", Text(Go(list, "btnNext", GetType(frmPrivatePhysicianDetail)), "lblSpecialityValue"))
+    End Sub
+
+    <Fact>
+    Public Sub ADTHistoryNewestFirstToDetail()
+        Dim list = Go(Summary("1001"), "pictADTInfo", GetType(frmResidentADTList))
+        Assert.Equal("Leave of Absence", Rows(list, "lbxResidentADT", 3)(0)(8))
+        Dim form = Go(list, "btnNext", GetType(frmResidentADTDetail))
+        Assert.Equal({"Reason:", "Home"}, {Text(form, "lblNotes"), Text(form, "lblADTToValue")})
+    End Sub
+
+    <Fact>
+    Public Sub ARefusedRecordQueryShowsTheDenialAndGoesBackToTheHub()
+        Dim denial = Deny("ResidentEmployerQuery")
+        Try
+            Dim hub = Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics))
+            Program.Tap(hub, "pictEmployer")
+            Assert.Equal("Permission Denied", Program.AnswerMessageBox())
+            Program.WaitFor(GetType(frmResidentSummaryDemographics))
+        Finally
+            Program.Server.Store("denials").Rows.Remove(denial)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATapOnTheBarsAlertIconOpensTheDetailsOnTheAlertsTab()
+        Dim hub = Summary("1003")
+        Dim bar = Program.Find(hub, "ResidentBar")
+        Program.OnForm(hub, Sub() GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance) _
+                       .Invoke(bar, New Object() {New MouseEventArgs(MouseButtons.Left, 1, bar.Width - 5, 5, 0)}))
+        Dim form = Program.WaitFor(GetType(frmResidentDetails))
+        Assert.Equal({"East Wing", "Blue River Shield"}, {Text(form, "lblUnitValue"), Text(form, "lblInsuranceValue")})
+        Assert.Same(Program.Find(form, "tabMedicalAlerts"), Program.Read(form, Function() CType(Program.Find(form, "tabControl"), TabControl).SelectedTab))
+        Assert.Equal(2, Rows(form, "lbxAlerts").Count)
+    End Sub
+End Class
