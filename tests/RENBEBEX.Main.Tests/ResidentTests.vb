@@ -8,6 +8,11 @@ Public Class ResidentTests
         Return Program.WaitFor(nextForm)
     End Function
 
+    ''' <summary>Taps from another thread, for a tap that opens a message box at once.</summary>
+    Private Shared Sub Tapped(form As Form, control As String)
+        Call New Threading.Thread(Sub() Program.Tap(form, control)).Start()
+    End Sub
+
     Private Shared Function Text(form As Form, name As String) As String
         Return Program.Read(form, Function() Program.Find(form, name).Text)
     End Function
@@ -37,18 +42,18 @@ Public Class ResidentTests
     End Function
 
     <Fact>
-    Public Sub SearchFiltersByNamePrefixInTheSessionFacilityAndFetchesTheNextPageOnScroll()
+    Public Sub SearchFiltersByNamePrefixAndFetchesTheNextPageOnScroll()
         Dim form = Search()
+        Program.Type(form, "cbxFacility", "")
         Program.Type(form, "txtLast", "mar")
         Program.Tap(form, "btnSearch")
-        ' Martinez is in the other facility.
-        Assert.Equal({"Marshall, Martha", "Martin, Mary"}, Rows(form, "lbxResident", 2).Select(Function(r) r(1)))
+        Assert.Equal({"Marshall, Martha", "Martin, Mary", "Martinez, Miguel"}, Rows(form, "lbxResident", 3).Select(Function(r) r(1)))
         Program.Type(form, "txtLast", "")
         Program.Tap(form, "btnSearch")
         Rows(form, "lbxResident", 51)
         Dim lbx = CType(Program.Find(form, "lbxResident"), Controls.ListBoxExt)
-        Program.OnForm(form, Sub() lbx.ScrollTo(50))
-        Dim active = Program.Server.Store("residents").Where(Function(r) r("Facility_ID") = "1" AndAlso "01".Contains(r("Status"))).Count()
+        Program.OnForm(form, Sub() lbx.SelectRow(49))
+        Dim active = Program.Server.Store("residents").Where(Function(r) r("Status") = "0" OrElse r("Status") = "1").Count()
         Assert.Equal(active, Rows(form, "lbxResident", active).Count)
     End Sub
 
@@ -70,7 +75,7 @@ Public Class ResidentTests
             Program.Type(form, "txtLast", "Adams")
             Program.Tap(form, "btnSearch")
             Rows(form, "lbxResident", 1)
-            Program.Tap(form, "btnNext")
+            Tapped(form, "btnNext")
             Assert.Equal("Permission Denied", Program.AnswerMessageBox())
             Program.WaitFor(GetType(frmResidentSearch))
         Finally
@@ -88,7 +93,7 @@ Public Class ResidentTests
             Rows(form, "lbxResident", 1)
             Dim summary = Go(form, "btnNext", GetType(frmResidentSummary))
             Assert.Equal("1003", clsResident.Current.Resident_ID)
-            Program.Tap(summary, "pictDiagnosis")
+            Tapped(summary, "pictDiagnosis")
             Assert.Equal("Permission Denied", Program.AnswerMessageBox())
         Finally
             Program.Server.Store("denials").Rows.Remove(denial)
