@@ -15,6 +15,7 @@ Public Class Program
     Private Shared ReadOnly Runs As New Concurrent.BlockingCollection(Of Boolean)
     Private Shared ReadOnly RunEnded As New ManualResetEvent(True)
     Private Shared UI As Thread
+    Private Shared Fresh As Dictionary(Of FieldInfo, Object)
 
     Private Shared Function StartServer() As Stubs.Server.StandInServer
         Dim s = Stubs.Server.StandInServer.Start(0, DataFile)
@@ -35,9 +36,12 @@ Public Class Program
             If current IsNot Nothing Then OnForm(current.form, Sub() Session.Shutdown())
             Assert.True(Ended(), "the program did not end")
         End If
-        ' A run ends for good on the device; here the next run starts in the same process.
-        For Each flag In {"m_ShuttingDown", "bTimeOutHandled"}
-            GetType(Session).GetField(flag, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, False)
+        ' A run ends for good on the device; here the next run starts in the same process, with the
+        ' session's state as a new process has it.
+        Dim fields = GetType(Session).GetFields(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static).Where(Function(f) Not f.IsLiteral AndAlso Not f.IsInitOnly)
+        If Fresh Is Nothing Then Fresh = fields.ToDictionary(Function(f) f, Function(f) f.GetValue(Nothing))
+        For Each f In fields
+            f.SetValue(Nothing, Fresh(f))
         Next
         SyncLock Server.Store
             Server.Sessions.Clear()
