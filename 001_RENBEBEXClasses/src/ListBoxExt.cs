@@ -542,9 +542,7 @@ namespace RENBEBEX.Classes
 
 			    private void DisposeDrawObjects()
 			    {
-                    if (this.FontDefault != null) {
-                        this.FontDefault.Dispose(); this.FontDefault = null;
-                    }
+                    this.FontDefault = null;
 			    }
                 #endregion
 
@@ -1087,7 +1085,7 @@ namespace RENBEBEX.Classes
                 public RowHighlighter(ListBoxExt control)
                 {
                     this.control = control;
-                    // The font is shared with the control, and Dispose disposes it.
+                    // The font is the control's (often the shared default font), so it is never disposed here.
                     this.FontDefault = control.Font;
                     this.ListData = control.ListData;
                 }
@@ -1097,7 +1095,7 @@ namespace RENBEBEX.Classes
                 public void Dispose()
                 {
                     this.control = null;
-                    this.FontDefault.Dispose(); this.FontDefault = null;
+                    this.FontDefault = null;
                     this.DisposeBmp();
                     this.Row = null;
                 }
