@@ -981,7 +981,7 @@ Public Class frmResidentCNALog
         Me.cbxUnit.TextColumnPointer = GenericCBXItem.enumColumns.Desc
 
         'set default unit, shift, and assign
-        Me.cbxUnit.Invoke(Me.mUpdateCbxUnit)
+        Me.mUpdateCbxUnit.Invoke(Me.cbxUnit, EventArgs.Empty)
 
     End Sub
 
