@@ -1085,7 +1085,7 @@ namespace RENBEBEX.Classes
                 public RowHighlighter(ListBoxExt control)
                 {
                     this.control = control;
-                    // The font is the control's (often the shared default font), so it is never disposed here.
+                    // The font is shared with the control, which owns it.
                     this.FontDefault = control.Font;
                     this.ListData = control.ListData;
                 }
