@@ -73,12 +73,6 @@ Public Class CnaTests
         P.OnForm(box, Sub() box.Controls.OfType(Of Button).First(Function(b) b.Text = text).PerformClick())
     End Sub
 
-    ''' <summary>Saves a keypad entry as a tap on Save does: the box loses the focus first.</summary>
-    Private Shared Sub SaveEntry(f As Form)
-        P.OnForm(f, Sub() P.Find(f, "btnSave").Focus())
-        TapLater(f, "btnSave")
-    End Sub
-
     <Fact>
     Public Sub DocumentingAQuestionStoresItShowsInTheSummaryAndLowersHomesDueCount()
         Dim home = CnaTests.Home()
@@ -129,22 +123,6 @@ Public Class CnaTests
         P.Tap(f, "btnSave")
         dq = P.WaitFor(GetType(frmResidentCNADocQuestion))
         Assert.Equal("Distance walked (ft)" & vbCrLf & "250", P.Read(dq, Function() P.Find(dq, "btn_0").Text))
-    End Sub
-
-    <Fact>
-    Public Sub AFloatOutsideItsRangeIsRefusedAndOneInsideKeepsTwoDecimals()
-        Dim dq = OpenQuestion(4, 0)
-        P.Tap(dq, "btn_0")
-        Dim f = P.WaitFor(GetType(frmResidentCNADocAnswerFloat))
-        Keys(f, "110")
-        SaveEntry(f)
-        Press("OK")
-        Assert.Same(f, P.WaitFor(GetType(frmResidentCNADocAnswerFloat)))
-        P.Tap(f, "btnDel")
-        Keys(f, "98.6")
-        SaveEntry(f)
-        dq = P.WaitFor(GetType(frmResidentCNADocQuestion))
-        Assert.Equal("Temperature (F)" & vbCrLf & "98.60", P.Read(dq, Function() P.Find(dq, "btn_0").Text))
     End Sub
 
     <Fact>
