@@ -18,6 +18,7 @@ Partial Class frmDrugInfo
         Me.lblAllInfo = New RENBEBEX.Classes.Controls.LabelExt
         Me.lblPrintOptions = New RENBEBEX.Classes.Controls.LabelExt
         Me.btnBack = New RENBEBEX.Classes.Controls.ButtonExt
+        Me.btnPrint = New RENBEBEX.Classes.Controls.ButtonExt
         Me.cboSelectInfo = New RENBEBEX.Classes.Controls.ComboBoxExt
         Me.lblDrug.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblDrug.Desc = "Drug"
@@ -81,6 +82,11 @@ Partial Class frmDrugInfo
         Me.btnBack.Location = New System.Drawing.Point(4, 244)
         Me.btnBack.Size = New System.Drawing.Size(52, 20)
         Me.btnBack.Text = "Back"
+        Me.btnPrint.BackColor = System.Drawing.SystemColors.Control
+        Me.btnPrint.BackColorDisabled = System.Drawing.SystemColors.Control
+        Me.btnPrint.Location = New System.Drawing.Point(184, 244)
+        Me.btnPrint.Size = New System.Drawing.Size(52, 20)
+        Me.btnPrint.Text = "Print"
         Me.cboSelectInfo.ListBoxHeight = 63
         Me.cboSelectInfo.Location = New System.Drawing.Point(4, 44)
         Me.cboSelectInfo.SelectedRow = 1
@@ -91,11 +97,13 @@ Partial Class frmDrugInfo
         Me.Controls.Add(Me.txtInfo)
         Me.Controls.Add(Me.lblDrug)
         Me.Controls.Add(Me.btnBack)
+        Me.Controls.Add(Me.btnPrint)
         Me.Controls.Add(Me.lblSelectInfo)
         Me.Text = "Drug Information"
 
     End Sub
     Friend WithEvents btnBack As RENBEBEX.Classes.Controls.ButtonExt
+    Friend WithEvents btnPrint As RENBEBEX.Classes.Controls.ButtonExt
     Friend WithEvents lblDrug As RENBEBEX.Classes.Controls.LabelExt
     Friend WithEvents lblSelectInfo As RENBEBEX.Classes.Controls.LabelExt
     Friend WithEvents txtInfo As RENBEBEX.Classes.Controls.TextBoxExt

@@ -209,6 +209,10 @@ Public Class frmDrugInfo
         Me.Close()
     End Sub
 
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        pnlPrintOptions.Visible = True
+    End Sub
+
     Private Sub btnPOCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPOCancel.Click
         'Hide Print Options background panel
         pnlPrintOptions.Visible = False

@@ -24,7 +24,7 @@ namespace RENBEBEX.Classes.Controls
         {
             // Not selectable, so a tap moves the focus only when AutoFocus asks for it.
             SetStyle(ControlStyles.Selectable, false);
-            SetStyle(ControlStyles.ResizeRedraw, true);
+            SetStyle(ControlStyles.ResizeRedraw | ControlStyles.SupportsTransparentBackColor, true);
             TabStop = false;
         }
 
