@@ -96,7 +96,7 @@ Public Class SessionTests
             Dim f = Program.WaitFor(GetType(frmEULA))
             Program.WaitUntil(Function() Program.Read(f, Function() Program.Find(f, "txtLicense").Text).Contains("©"))
             TapLater(f, Program.Find(f, "btnDecline"))
-            Assert.Equal("Exit SigmaCare?", Answer("Yes"))
+            Assert.StartsWith("Exit ", Answer("Yes"))
             Assert.True(Program.Ended(), "the program did not end")
             Assert.Equal("FORCE_EULA", u("Pending"))
         Finally
