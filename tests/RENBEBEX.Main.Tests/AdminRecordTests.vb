@@ -15,12 +15,6 @@ Public Class AdminRecordTests
         Program.OnForm(form, Sub() cbx.SelectedRow = Enumerable.Range(0, cbx.List.Count).First(Function(i) cbx.List(i)(0) = text))
     End Sub
 
-    ''' <summary>Taps without waiting, for a tap that opens a message box.</summary>
-    Private Shared Sub TapForMessage(form As Form, name As String)
-        CType(form, Control).BeginInvoke(New MethodInvoker(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-            .Invoke(Program.Find(form, name), New Object() {EventArgs.Empty})))
-    End Sub
-
     ''' <summary>Home, the administration list, the resident's list.</summary>
     Private Shared Function OpenResident(id As String) As Form
         Program.SignIn("nurse", "nurse1")
@@ -97,10 +91,10 @@ Public Class AdminRecordTests
         Program.Tap(res, "btnScheduleNextDoc")
         Dim doc = DocumentTab()
         Choose(doc, "cbxDocument", "Not Administered")
-        TapForMessage(doc, "btnSave")
+        Program.TapLater(doc, "btnSave")
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Choose(doc, "cbxReason", "Other")
-        TapForMessage(doc, "btnSave")
+        Program.TapLater(doc, "btnSave")
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Assert.Equal("2", Occurrence("8015")("Status"))
 

@@ -57,11 +57,6 @@ Public Class ClinicalTests
                              End Sub)
     End Sub
 
-    ''' <summary>A tap whose handler may show a message box: it does not wait for the handler.</summary>
-    Private Shared Sub TapLater(form As Form, name As String)
-        form.BeginInvoke(New MethodInvoker(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Program.Find(form, name), {EventArgs.Empty})))
-    End Sub
-
     Private Shared Function Store(table As String) As Stubs.Server.Table
         Return Program.Server.Store(table)
     End Function
@@ -115,7 +110,7 @@ Public Class ClinicalTests
         Dim list = Open("1005", GetType(frmResidentAllergyList), Sub() frmResidentAllergyList.DisplayForm())
         Program.Tap(list, "btnAdd")
         Dim detail = Program.WaitFor(GetType(frmResidentAllergyDetail))
-        TapLater(detail, "btnSave")
+        Program.TapLater(detail, "btnSave")
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Threading.Thread.Sleep(500)
@@ -168,7 +163,7 @@ Public Class ClinicalTests
         detail.BeginInvoke(New MethodInvoker(Sub() value.strExternal = "1000.5"))
         Assert.Equal("Validation Error", Program.AnswerMessageBox())
         Assert.Null(Program.Read(detail, Function() value.objInternal))
-        TapLater(detail, "btnSave")
+        Program.TapLater(detail, "btnSave")
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Assert.Empty(Store("monitors").Where(Function(m) m("Resident_ID") = "1004"))
 

@@ -58,21 +58,6 @@ Public Class CnaTests
         Next
     End Sub
 
-    ''' <summary>Taps without waiting, for a tap that raises a message box.</summary>
-    Private Shared Sub TapLater(f As Form, name As String)
-        f.BeginInvoke(New MethodInvoker(Sub() P.Tap(f, name)))
-    End Sub
-
-    ''' <summary>Waits for a message box and presses its button of the text given.</summary>
-    Private Shared Sub Press(text As String)
-        Dim box As Form = Nothing
-        P.WaitUntil(Function()
-                        box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
-                        Return box IsNot Nothing
-                    End Function)
-        P.OnForm(box, Sub() box.Controls.OfType(Of Button).First(Function(b) b.Text = text).PerformClick())
-    End Sub
-
     <Fact>
     Public Sub DocumentingAQuestionStoresItShowsInTheSummaryAndLowersHomesDueCount()
         Dim home = CnaTests.Home()
@@ -116,7 +101,7 @@ Public Class CnaTests
         P.Tap(dq, "btn_0")
         Dim f = P.WaitFor(GetType(frmResidentCNADocAnswerInteger))
         Keys(f, "600")
-        TapLater(f, "btnSave")
+        P.TapLater(f, "btnSave")
         Assert.Equal("Validation Error", P.AnswerMessageBox())
         P.Tap(f, "btnDel")
         Keys(f, "250")
@@ -150,8 +135,8 @@ Public Class CnaTests
         Dim lbx = Residents(log)
         P.OnForm(log, Sub() lbx.SelectedRow = 1)
         Assert.True(P.Read(log, Function() P.Find(log, "btnLOA").Enabled))
-        TapLater(log, "btnLOA")
-        Press("OK")
+        P.TapLater(log, "btnLOA")
+        P.Answer("OK")
         P.WaitUntil(Function() Schedule("9")("Status") = "0")
         log = P.WaitFor(GetType(frmResidentCNALog))
         Assert.Equal({"7", "7"}, {Schedule("8")("CNAConfigNotPerformed_Code"), Schedule("9")("CNAConfigNotPerformed_Code")})

@@ -133,11 +133,39 @@ Public Class Program
         Return value
     End Function
 
-    ''' <summary>Taps a control: raises its Click as a tap does.</summary>
-    Public Shared Sub Tap(form As Form, name As String)
-        OnForm(form, Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
-                        .Invoke(Find(form, name), New Object() {EventArgs.Empty}))
+    ''' <summary>Raises a control's Click as a tap does, on the calling thread.</summary>
+    Public Shared Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
+
+    ''' <summary>Taps a control and waits for its handler.</summary>
+    Public Shared Sub Tap(form As Form, name As String)
+        OnForm(form, Sub() Click(Find(form, name)))
+    End Sub
+
+    ''' <summary>Taps without waiting, for a tap that opens a message box.</summary>
+    Public Shared Sub TapLater(form As Form, c As Control)
+        CType(form, Control).BeginInvoke(New MethodInvoker(Sub() Click(c)))
+    End Sub
+
+    Public Shared Sub TapLater(form As Form, name As String)
+        TapLater(form, Find(form, name))
+    End Sub
+
+    ''' <summary>Waits for a message box, presses its button of that text and gives its caption.</summary>
+    Public Shared Function Answer(button As String) As String
+        Dim box As Form = Nothing
+        WaitUntil(Function()
+                      box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                      Return box IsNot Nothing
+                  End Function)
+        Dim caption As String = Nothing
+        OnForm(box, Sub()
+                        caption = box.Text
+                        box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+                    End Sub)
+        Return caption
+    End Function
 
     Public Shared Sub Type(form As Form, name As String, text As String)
         OnForm(form, Sub() Find(form, name).Text = text)

@@ -8,11 +8,6 @@ Public Class ResidentTests
         Return Program.WaitFor(nextForm)
     End Function
 
-    ''' <summary>Taps from another thread, for a tap that opens a message box at once.</summary>
-    Private Shared Sub Tapped(form As Form, control As String)
-        Call New Threading.Thread(Sub() Program.Tap(form, control)).Start()
-    End Sub
-
     Private Shared Function Text(form As Form, name As String) As String
         Return Program.Read(form, Function() Program.Find(form, name).Text)
     End Function
@@ -75,7 +70,7 @@ Public Class ResidentTests
             Program.Type(form, "txtLast", "Adams")
             Program.Tap(form, "btnSearch")
             Rows(form, "lbxResident", 1)
-            Tapped(form, "btnNext")
+            Program.TapLater(form, "btnNext")
             Assert.Equal("Permission Denied", Program.AnswerMessageBox())
             Program.WaitFor(GetType(frmResidentSearch))
         Finally
@@ -93,7 +88,7 @@ Public Class ResidentTests
             Rows(form, "lbxResident", 1)
             Dim summary = Go(form, "btnNext", GetType(frmResidentSummary))
             Assert.Equal("1003", clsResident.Current.Resident_ID)
-            Tapped(summary, "pictDiagnosis")
+            Program.TapLater(summary, "pictDiagnosis")
             Assert.Equal("Permission Denied", Program.AnswerMessageBox())
         Finally
             Program.Server.Store("denials").Rows.Remove(denial)

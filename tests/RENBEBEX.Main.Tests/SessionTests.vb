@@ -14,30 +14,6 @@ Public Class SessionTests
         Return CType(form.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Control)
     End Function
 
-    Private Shared Sub Click(form As Form, c As Control)
-        Program.OnForm(form, Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty}))
-    End Sub
-
-    ' Taps without waiting, for a tap that opens a message box.
-    Private Shared Sub TapLater(form As Form, c As Control)
-        CType(form, Control).BeginInvoke(New MethodInvoker(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})))
-    End Sub
-
-    ' Answers a message box with the named button and gives its caption.
-    Private Shared Function Answer(button As String) As String
-        Dim box As Form = Nothing
-        Program.WaitUntil(Function()
-                              box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
-                              Return box IsNot Nothing
-                          End Function)
-        Dim caption As String = Nothing
-        Program.OnForm(box, Sub()
-                                caption = box.Text
-                                box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
-                            End Sub)
-        Return caption
-    End Function
-
     Private Shared Sub Menu(form As Form, text As String)
         Program.OnForm(form, Sub()
                                  Dim runner = FormRunner.CurrentFormRunner()
@@ -95,8 +71,8 @@ Public Class SessionTests
             Program.SignIn("eula", "eula1")
             Dim f = Program.WaitFor(GetType(frmEULA))
             Program.WaitUntil(Function() Program.Read(f, Function() Program.Find(f, "txtLicense").Text).Contains("©"))
-            TapLater(f, Program.Find(f, "btnDecline"))
-            Assert.StartsWith("Exit ", Answer("Yes"))
+            Program.TapLater(f, Program.Find(f, "btnDecline"))
+            Assert.StartsWith("Exit ", Program.Answer("Yes"))
             Assert.True(Program.Ended(), "the program did not end")
             Assert.Equal("FORCE_EULA", u("Pending"))
         Finally
@@ -173,10 +149,10 @@ Public Class SessionTests
         Dim f = Program.WaitFor(GetType(frmSessionLocked))
         Assert.True(Program.Server.Sessions(RENBEBEX.Classes.Session.SessionInfoEncrypted).Locked)
         Program.OnForm(f, Sub() Field(f, "txtPassword").Text = "wrong")
-        Click(f, Field(f, "btnReLogin"))
+        Program.OnForm(f, Sub() Program.Click(Field(f, "btnReLogin")))
         Program.WaitUntil(Function() Program.Read(f, Function() Field(f, "lblAlert").Text) = "Invalid password.")
         Program.OnForm(f, Sub() Field(f, "txtPassword").Text = "nurse1")
-        Click(f, Field(f, "btnReLogin"))
+        Program.OnForm(f, Sub() Program.Click(Field(f, "btnReLogin")))
         Program.WaitFor(GetType(frmHome))
         Assert.False(Program.Server.Sessions(RENBEBEX.Classes.Session.SessionInfoEncrypted).Locked)
     End Sub
@@ -189,7 +165,7 @@ Public Class SessionTests
         Menu(home, "Printer")
         Dim f = Program.WaitFor(GetType(frmSessionLocked))
         Program.OnForm(f, Sub() Field(f, "txtPassword").Text = "nurse1")
-        Click(f, Field(f, "btnReLogin"))
+        Program.OnForm(f, Sub() Program.Click(Field(f, "btnReLogin")))
         Dim p = Program.WaitFor(GetType(frmPrinterSelect))
         Program.WaitUntil(Function() Program.Read(p, Function() CType(Program.Find(p, "lbxPrinters"), ListBoxExt).List IsNot Nothing))
     End Sub
@@ -203,7 +179,7 @@ Public Class SessionTests
         End SyncLock
         Menu(home, "Printer")
         Dim f = Program.WaitFor(GetType(frmSessionInvalid))
-        Click(f, Field(f, "btnExit"))
+        Program.OnForm(f, Sub() Program.Click(Field(f, "btnExit")))
         Assert.True(Program.Ended(), "the program did not end")
     End Sub
 
@@ -222,7 +198,7 @@ Public Class SessionTests
         Dim f = Program.WaitFor(GetType(frmConnectionError))
         Setup.ServerURL = url
         Setup.CurrentMainURL = "/main/"
-        Click(f, Field(f, "btnRetry"))
+        Program.OnForm(f, Sub() Program.Click(Field(f, "btnRetry")))
         Program.WaitFor(GetType(frmSessionLocked))
     End Sub
 
@@ -237,7 +213,7 @@ Public Class SessionTests
         Try
             Menu(home, "Printer")
             Dim f = Program.WaitFor(GetType(frmConnectionTimeout), 30)
-            TapLater(f, Field(f, "btnCancel"))
+            Program.TapLater(f, Field(f, "btnCancel"))
             Program.AnswerMessageBox()
             Dim p = Program.WaitFor(GetType(frmPrinterSelect))
             Assert.Null(Program.Read(p, Function() CType(Program.Find(p, "lbxPrinters"), ListBoxExt).List))
@@ -258,8 +234,8 @@ Public Class SessionTests
             Program.Tap(f, "btnUpdateAS")
             Program.Tap(Program.WaitFor(GetType(frmUpdateManual)), "btnBack")
             f = Program.WaitFor(GetType(frmUpdateNotify))
-            TapLater(f, Program.Find(f, "btnUpdateLater"))
-            Assert.Equal("Exit Application", Answer("OK"))
+            Program.TapLater(f, Program.Find(f, "btnUpdateLater"))
+            Assert.Equal("Exit Application", Program.Answer("OK"))
             Assert.True(Program.Ended(), "the program did not end")
         Finally
             v("Value") = "0"
