@@ -66,6 +66,11 @@ Public Class MenuBuilder
 
         End Sub
 
+        Public Sub OrderEntry(ByVal sender As Object, ByVal e As EventArgs)
+            If Not LockForm() Then Exit Sub
+            frmResidentSearch.DisplayResidentSearchForm("Next", "Order")
+        End Sub
+
     End Class
 
     Public Sub CreateMenu(ByVal FormRunnerCurrent As RENBEBEX.Classes.FormRunner) Implements RENBEBEX.Classes.Menu.IMenuBuilder.CreateMenu
@@ -115,6 +120,14 @@ Public Class MenuBuilder
             menuItemNew.Text = "Exit"
             AddHandler menuItemNew.Click, AddressOf mfh.ExitApp
             FormRunnerCurrent.menuExit.MenuItems.Add(menuItemNew)
+        End If
+
+        ' A resident screen offers order entry for its resident.
+        If TypeOf FormCurrent Is RENBEBEX.Classes.Menu.IMenuResident Then
+            menuItemNew = New MenuItem
+            menuItemNew.Text = "Order"
+            AddHandler menuItemNew.Click, AddressOf mfh.OrderEntry
+            FormRunnerCurrent.menuMain.MenuItems.Add(menuItemNew)
         End If
 
         ' The name item is a label only and is added only when a name is present.
