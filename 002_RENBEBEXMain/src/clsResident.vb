@@ -117,7 +117,7 @@ Public Class clsResident
     Public Shared Property Current() As clsResident
         Get
             If IsNothing(m_Current) Then
-                Current = New clsResident
+                clsResident.Current = New clsResident
             End If
             Return m_Current
         End Get

@@ -17,6 +17,7 @@ Public Class frmHome
     Implements Classes.FormTypes.IFormAfterDisplay
     Implements Classes.FormTypes.IFormReusable
     Implements IBarcodeFormResident
+    Implements Classes.Menu.IMenuCustom
 
     Public Sub New()
         MyBase.New()
@@ -245,6 +246,12 @@ Public Class frmHome
             clsResident.Current = Resident
             frmResidentSummary.DisplayForm()
         End If
+    End Sub
+
+    ' Order Review and Transmissions return Home and have no other way in.
+    Public Sub CreateMenu(ByVal runner As FormRunner, ByVal menuMain As MainMenu, ByVal menuOptions As MenuItem) Implements Classes.Menu.IMenuCustom.CreateMenu
+        menuMain.MenuItems.Add(New MenuItem("Order Review", Sub() If Not IsLocked Then FormLock() : FormRunner.DisplayForm(GetType(frmRequestList))))
+        menuMain.MenuItems.Add(New MenuItem("Transmissions", Sub() If Not IsLocked Then FormLock() : FormRunner.DisplayForm(GetType(frmTransmissionList))))
     End Sub
 
     Private Sub pictCNA_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pictCNA.Click

@@ -222,7 +222,8 @@ Partial Public Class frmTranscribedDetails
     End Sub
 
     Private Sub btnView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnView.Click
-
+        FormLock()
+        ViewOrder()
     End Sub
 
     Private Sub ViewOrder()

@@ -277,6 +277,7 @@ Partial Public Class frmTransmissionDetails
     End Sub
 
     Private Sub TransmissionResendResponse(ByVal trans As Classes.Comm.Transaction)
+        FinishedTrans()
         If trans.getErrorCode <> "0" Then
             If trans.getErrorText <> "" Then
                 MsgBox("Transmission resend failed - error was: " + trans.getErrorText, MsgBoxStyle.OkOnly)
