@@ -33,6 +33,15 @@ Public Class OrderTests
                              End Sub)
     End Sub
 
+    ''' <summary>Chooses a combo row as a tap on it does.</summary>
+    Private Shared Sub Choose(form As Form, name As String, row As Integer)
+        Program.OnForm(form, Sub()
+                                 Dim cbx = Program.Find(form, name)
+                                 CType(cbx, ComboBoxExt).SelectedRow = row
+                                 GetType(ComboBoxExt).GetMethod("OnItemActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cbx, {New ItemEventArgs(row)})
+                             End Sub)
+    End Sub
+
     ''' <summary>Finds a drug by name, picks it, fills the SIG, a schedule and a diagnosis and queues the order.</summary>
     Private Shared Function StartDrugOrder(text As String, medId As String) As Form
         Dim sel = OpenOrderSelect("1001")
@@ -58,8 +67,66 @@ Public Class OrderTests
         Program.OnForm(conf, Sub() CType(Program.Find(conf, "tabMain"), TabControl).SelectedIndex = 2)
         Assert.Equal("Queue", Program.Read(conf, Function() Program.Find(conf, "btnQueueComplete").Text))
         Program.Tap(conf, "btnQueueComplete")
-        Program.WaitUntil(Function() draft("Status") <> "0")
+        Program.WaitFor(GetType(frmResidentSummary))
         Assert.Equal({"1", "0", "Take 2 tablets by mouth every 6 hours as needed", "Every 1 Day(s) 08:00,14:00,20:00", "401.9,"},
                      {draft("Status"), draft("Transcribed"), draft("SIG"), draft("Schedule_Desc"), draft("DxList")})
+    End Sub
+
+    <Fact>
+    Public Sub ADrugTheResidentIsAllergicToShowsTheDURAlertAndItsAlternatives()
+        Dim sel = OpenOrderSelect("1001")
+        Program.Type(sel, "txtDrugSearch", "amox")
+        Program.Tap(sel, "btnDrugSearch")
+        Pick(sel, "lbxBasicSearch", 6, "3")
+        Assert.Equal("1", Program.Read(sel, Function() CType(Program.Find(sel, "lbxBasicSearch"), ListBoxExt).List(0)(4)))
+        Program.Tap(sel, "btnDUR")
+        Dim dur = Program.WaitFor(GetType(frmDURAlert))
+        Dim alert = List(dur, "lbxDURAlerts")(0)
+        Assert.Equal({"1", "Allergy", "Penicillin"}, {alert(0), alert(1), alert(2)})
+        Program.Tap(dur, "btnAlt")
+        Dim alt = Program.WaitFor(GetType(frmDrugAlt))
+        Program.WaitUntil(Function() List(alt, "lbxAlternatives") IsNot Nothing)
+        Assert.Equal({"103", "102"}, List(alt, "lbxAlternatives").Cast(Of Table.Row).Select(Function(r) r(0)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SchedulesAreSavedToTheDraftAndDeleted()
+        Dim det = StartDrugOrder("acet", "301")
+        Dim id = Program.Server.Store("orders").Rows.Last()("ClinicalOrder_ID")
+        Dim groups = Function() Program.Server.Store("orderschedules").Where(Function(g) g("ClinicalOrder_ID") = id).ToList()
+        Program.OnForm(det, Sub() CType(Program.Find(det, "tabMain"), TabControl).SelectedIndex = 1)
+        Program.Tap(det, "btnSchedLibrarySearch")
+        Pick(det, "lbxSchedLibrary", 1, "Daily at 9 AM")
+        Program.WaitUntil(Function() List(det, "lbxSchedSelect") IsNot Nothing)
+        Program.Tap(det, "rdoBuildSched")
+        Choose(det, "cbxSchedAdd", 2)
+        Choose(det, "cbxSchedType", 3)
+        Program.Tap(det, "btnSchedAdd")
+        Program.WaitUntil(Function() List(det, "lbxSchedSelect").Count = 2)
+        Assert.Equal({"Then", "PRN"}, {groups()(1)("AddType"), groups()(1)("Rotation")})
+        Program.OnForm(det, Sub() GetType(frmOrderDetail).GetMethod("UpdateScheduleListRemoveItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(det, {groups()(1)("Group_ID")}))
+        Program.WaitUntil(Function() List(det, "lbxSchedSelect").Count = 1)
+        Assert.Equal("Every 1 Day(s) 09:00", Program.Server.Store("orders").Find("ClinicalOrder_ID", id)("Schedule_Desc"))
+        Assert.Single(groups())
+    End Sub
+
+    <Fact>
+    Public Sub NextWithoutSIGScheduleOrDiagnosisShowsMissingInformation()
+        Dim det = StartDrugOrder("acet", "301")
+        ' The tap is posted: the message box it opens holds the form's thread until answered.
+        CType(det, Control).BeginInvoke(New MethodInvoker(Sub() Program.Tap(det, "btnNext")))
+        Assert.Equal("Missing Information", Program.AnswerMessageBox())
+        Assert.Same(det, Program.WaitFor(GetType(frmOrderDetail)))
+    End Sub
+
+    <Fact>
+    Public Sub AStandingOrderShowsInHistoryAndOrderInfo()
+        Dim sel = OpenOrderSelect("1001")
+        Program.OnForm(sel, Sub() CType(Program.Find(sel, "tabMain"), TabControl).SelectedIndex = 2)
+        Pick(sel, "lbxHxSearch", 7, "1")
+        Program.Tap(sel, "btnDetails")
+        Dim info = Program.WaitFor(GetType(frmOrderInfo))
+        Assert.Equal({"Lisinopril 10 mg tablet", "Standing", "401.9-Hypertension, unspecified"},
+                     Program.Read(info, Function() {Program.Find(info, "txtOrderValue").Text, Program.Find(info, "lblStatusValue").Text, Program.Find(info, "txtFindingsValue").Text.Trim()}))
     End Sub
 End Class
