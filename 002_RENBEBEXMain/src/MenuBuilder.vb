@@ -74,6 +74,11 @@ Public Class MenuBuilder
 
         End Sub
 
+        Public Sub OrderEntry(ByVal sender As Object, ByVal e As EventArgs)
+            If Not LockForm() Then Exit Sub
+            frmResidentSearch.DisplayResidentSearchForm("Next", "Order")
+        End Sub
+
     End Class
 
     Public Sub CreateMenu(ByVal FormRunnerCurrent As RENBEBEX.Classes.FormRunner) Implements RENBEBEX.Classes.Menu.IMenuBuilder.CreateMenu
@@ -129,6 +134,14 @@ Public Class MenuBuilder
             menuItemNew = New MenuItem
             menuItemNew.Text = "Printer"
             AddHandler menuItemNew.Click, AddressOf mfh.SelectPrinter
+            FormRunnerCurrent.menuMain.MenuItems.Add(menuItemNew)
+        End If
+
+        ' A resident screen offers order entry for its resident.
+        If TypeOf FormCurrent Is RENBEBEX.Classes.Menu.IMenuResident Then
+            menuItemNew = New MenuItem
+            menuItemNew.Text = "Order"
+            AddHandler menuItemNew.Click, AddressOf mfh.OrderEntry
             FormRunnerCurrent.menuMain.MenuItems.Add(menuItemNew)
         End If
 

@@ -2,6 +2,7 @@ Imports RENBEBEX.Classes.Controls
 Imports RENBEBEX.Main
 
 Public Class AdminRecordTests
+    Inherits ProgramTest
     ''' <summary>Selects the row whose first cell is the ID, once the list has it.</summary>
     Private Shared Sub Pick(form As Form, list As String, id As String)
         Dim lbx = CType(Program.Find(form, list), ListBoxExt)

@@ -4,6 +4,7 @@ Imports RENBEBEX.Classes.Controls
 Imports RENBEBEX.Main
 
 Public Class ClinicalTests
+    Inherits ProgramTest
     ''' <summary>
     ''' From Home (signing in unless a session is open: under Mono a program run after the first
     ''' does not end), opens a screen of the resident summary as the resident search hands one over.
@@ -196,11 +197,7 @@ Public Class ClinicalTests
         Program.Tap(Program.WaitFor(GetType(frmDrugInfo)), "btnBack")
         history = Program.WaitFor(GetType(frmResidentOrderHistory))
         TapCell(history, "lbxOrders", 0, 0)
-        Dim dur = Program.WaitFor(GetType(frmDURAlert))
-        ' Until the stand-in answers DURAlertsQuery the alert screen reports the failure; it is open either way.
-        Threading.Thread.Sleep(500)
-        If Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm") Then Program.AnswerMessageBox()
-        Program.Tap(dur, "btnBack")
+        Program.Tap(Program.WaitFor(GetType(frmDURAlert)), "btnBack")
         Program.WaitFor(GetType(frmResidentOrderHistory))
     End Sub
 End Class

@@ -3,6 +3,7 @@ Imports RENBEBEX.Main
 Imports P = RENBEBEX.Main.Tests.Program
 
 Public Class CnaTests
+    Inherits ProgramTest
     ''' <summary>Signs in the aide and takes Maple Grove, East Wing, day shift, assignment A as frmSelectAssignment does.</summary>
     Private Shared Function Home() As Form
         P.SignIn("cna", "cna1")

@@ -8,7 +8,7 @@ Imports RENBEBEX.Main
 ''' started in this process; the tests act on its forms through the form's thread.
 ''' </summary>
 Public Class Program
-    Private Shared ReadOnly DataFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Program).Assembly.Location), "ServerData.txt")
+    Friend Shared ReadOnly DataFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Program).Assembly.Location), "ServerData.txt")
     Public Shared ReadOnly Server As Stubs.Server.StandInServer = StartServer()
     ' Mono ends only the first message loop of a thread in a process, so every run of the program
     ' takes place on one thread of its own, one after the other.
@@ -169,5 +169,16 @@ Public Class Program
 
     Public Shared Sub Type(form As Form, name As String, text As String)
         OnForm(form, Sub() Find(form, name).Text = text)
+    End Sub
+End Class
+
+''' <summary>A test class of the program: each test leaves the stand-in's data as the data file has it.</summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SyncLock Program.Server.Store
+            Program.Server.Store = Stubs.Server.Store.Load(Program.DataFile)
+        End SyncLock
     End Sub
 End Class

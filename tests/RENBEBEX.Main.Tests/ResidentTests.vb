@@ -3,6 +3,7 @@ Imports RENBEBEX.Classes
 Imports RENBEBEX.Main
 
 Public Class ResidentTests
+    Inherits ProgramTest
     Private Shared Function Go(form As Form, control As String, nextForm As Type) As Form
         Program.Tap(form, control)
         Return Program.WaitFor(nextForm)

@@ -5,6 +5,7 @@ Imports RENBEBEX.Classes.Controls
 Imports RENBEBEX.Main
 
 Public Class SessionTests
+    Inherits ProgramTest
     Private Shared Function User(login As String) As Stubs.Server.Rec
         Return Program.Server.Store("users").Find("Users_Login", login)
     End Function

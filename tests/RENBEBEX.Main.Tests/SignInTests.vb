@@ -3,6 +3,7 @@ Imports RENBEBEX.Main
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class SignInTests
+    Inherits ProgramTest
     <Fact>
     Public Sub WrongPasswordShowsTheServersTextThenTheRightOneOpensHome()
         Dim login = Program.Start()

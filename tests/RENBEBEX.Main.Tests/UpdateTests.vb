@@ -4,6 +4,7 @@ Imports ICSharpCode.SharpZipLib.Zip
 Imports RENBEBEX.Main
 
 Public Class UpdateTests
+    Inherits ProgramTest
     ''' <summary>
     ''' Out of date: Update Now hands over to the updater, which installs the server's package (a
     ''' version file) beside the program and restarts it; the next sign-in passes.

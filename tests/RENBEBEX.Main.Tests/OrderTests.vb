@@ -1,0 +1,133 @@
+Imports RENBEBEX.Classes
+Imports RENBEBEX.Classes.Controls
+Imports RENBEBEX.Main
+
+Public Class OrderTests
+    Inherits ProgramTest
+    ''' <summary>Signs in and opens order entry for the resident as frmResidentSearch does after a pick.</summary>
+    Private Shared Function OpenOrderSelect(id As String) As Form
+        Program.SignIn("nurse", "nurse1")
+        Dim home = Program.WaitFor(GetType(frmHome))
+        Dim row = Program.Server.Store("residents").Find("Resident_ID", id)
+        Program.OnForm(home, Sub()
+                                 Dim r As New clsResident With {.Resident_ID = id, .Resident_Name = row("Last_Name"), .Resident_Status = row("Status"),
+                                     .Facility_ID = row("Facility_ID"), .Unit_ID = row("Unit_ID"), .OrderLibrary_ID = "1", .Attending_ID = "5"}
+                                 clsResident.Current = r
+                                 CType(home, FormExt).FormLock()
+                                 frmOrderSelect.DisplayForm()
+                             End Sub)
+        Return Program.WaitFor(GetType(frmOrderSelect))
+    End Function
+
+    Private Shared Function List(form As Form, name As String) As Table.List
+        Return Program.Read(form, Function() CType(Program.Find(form, name), ListBoxExt).List)
+    End Function
+
+    ''' <summary>Waits for the list to fill, then taps the first row whose column holds the value.</summary>
+    Private Shared Sub Pick(form As Form, name As String, Optional col As Integer = 0, Optional value As String = Nothing)
+        Program.WaitUntil(Function() List(form, name) IsNot Nothing)
+        Program.OnForm(form, Sub()
+                                 Dim lbx = CType(Program.Find(form, name), ListBoxExt)
+                                 For i = 0 To lbx.List.Count - 1
+                                     If value Is Nothing OrElse lbx.List(i)(col) = value Then lbx.ClickItem(i) : Exit For
+                                 Next
+                             End Sub)
+    End Sub
+
+    ''' <summary>Chooses a combo row as a tap on it does.</summary>
+    Private Shared Sub Choose(form As Form, name As String, row As Integer)
+        Program.OnForm(form, Sub()
+                                 Dim cbx = Program.Find(form, name)
+                                 CType(cbx, ComboBoxExt).SelectedRow = row
+                                 GetType(ComboBoxExt).GetMethod("OnItemActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cbx, {New ItemEventArgs(row)})
+                             End Sub)
+    End Sub
+
+    ''' <summary>Finds a drug by name, picks it, fills the SIG, a schedule and a diagnosis and queues the order.</summary>
+    Private Shared Function StartDrugOrder(text As String, medId As String) As Form
+        Dim sel = OpenOrderSelect("1001")
+        Program.Type(sel, "txtDrugSearch", text)
+        Program.Tap(sel, "btnDrugSearch")
+        Pick(sel, "lbxBasicSearch", 0, medId)
+        Program.Tap(sel, "btnNext")
+        Return Program.WaitFor(GetType(frmOrderDetail))
+    End Function
+
+    <Fact>
+    Public Sub AnOrderIsSelectedDetailedConfirmedAndSaved()
+        Dim det = StartDrugOrder("acet", "105")
+        Dim draft = Program.Server.Store("orders").Rows.Last()
+        Assert.Equal("0", draft("Status"))
+        Pick(det, "lbxSIGSelect")
+        Program.Tap(det, "btnSchedLibrarySearch")
+        Pick(det, "lbxSchedLibrary", 1, "Three times daily")
+        Program.WaitUntil(Function() List(det, "lbxSchedSelect") IsNot Nothing)
+        Pick(det, "lbxDxHx")
+        Program.Tap(det, "btnNext")
+        Dim conf = Program.WaitFor(GetType(frmOrderConfirm))
+        Program.OnForm(conf, Sub() CType(Program.Find(conf, "tabMain"), TabControl).SelectedIndex = 2)
+        Assert.Equal("Queue", Program.Read(conf, Function() Program.Find(conf, "btnQueueComplete").Text))
+        Program.Tap(conf, "btnQueueComplete")
+        Program.WaitFor(GetType(frmResidentSummary))
+        Assert.Equal({"1", "0", "Take 2 tablets by mouth every 6 hours as needed", "Every 1 Day(s) 08:00,14:00,20:00", "401.9,"},
+                     {draft("Status"), draft("Transcribed"), draft("SIG"), draft("Schedule_Desc"), draft("DxList")})
+    End Sub
+
+    <Fact>
+    Public Sub ADrugTheResidentIsAllergicToShowsTheDURAlertAndItsAlternatives()
+        Dim sel = OpenOrderSelect("1001")
+        Program.Type(sel, "txtDrugSearch", "amox")
+        Program.Tap(sel, "btnDrugSearch")
+        Pick(sel, "lbxBasicSearch", 6, "3")
+        Assert.Equal("1", Program.Read(sel, Function() CType(Program.Find(sel, "lbxBasicSearch"), ListBoxExt).List(0)(4)))
+        Program.Tap(sel, "btnDUR")
+        Dim dur = Program.WaitFor(GetType(frmDURAlert))
+        Dim alert = List(dur, "lbxDURAlerts")(0)
+        Assert.Equal({"1", "Allergy", "Penicillin"}, {alert(0), alert(1), alert(2)})
+        Program.Tap(dur, "btnAlt")
+        Dim alt = Program.WaitFor(GetType(frmDrugAlt))
+        Program.WaitUntil(Function() List(alt, "lbxAlternatives") IsNot Nothing)
+        Assert.Equal({"114", "113"}, List(alt, "lbxAlternatives").Cast(Of Table.Row).Select(Function(r) r(0)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub SchedulesAreSavedToTheDraftAndDeleted()
+        Dim det = StartDrugOrder("acet", "105")
+        Dim id = Program.Server.Store("orders").Rows.Last()("ClinicalOrder_ID")
+        Dim groups = Function() Program.Server.Store("orderschedules").Where(Function(g) g("ClinicalOrder_ID") = id).ToList()
+        Program.OnForm(det, Sub() CType(Program.Find(det, "tabMain"), TabControl).SelectedIndex = 1)
+        Program.Tap(det, "btnSchedLibrarySearch")
+        Pick(det, "lbxSchedLibrary", 1, "Daily at 9 AM")
+        Program.WaitUntil(Function() List(det, "lbxSchedSelect") IsNot Nothing)
+        Program.Tap(det, "rdoBuildSched")
+        Choose(det, "cbxSchedAdd", 2)
+        Choose(det, "cbxSchedType", 3)
+        Program.Tap(det, "btnSchedAdd")
+        Program.WaitUntil(Function() List(det, "lbxSchedSelect").Count = 2)
+        Assert.Equal({"Then", "PRN"}, {groups()(1)("AddType"), groups()(1)("Rotation")})
+        Program.OnForm(det, Sub() GetType(frmOrderDetail).GetMethod("UpdateScheduleListRemoveItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(det, {groups()(1)("Group_ID")}))
+        Program.WaitUntil(Function() List(det, "lbxSchedSelect").Count = 1)
+        Assert.Equal("Every 1 Day(s) 09:00", Program.Server.Store("orders").Find("ClinicalOrder_ID", id)("Schedule_Desc"))
+        Assert.Single(groups())
+    End Sub
+
+    <Fact>
+    Public Sub NextWithoutSIGScheduleOrDiagnosisShowsMissingInformation()
+        Dim det = StartDrugOrder("acet", "105")
+        ' The tap is posted: the message box it opens holds the form's thread until answered.
+        CType(det, Control).BeginInvoke(New MethodInvoker(Sub() Program.Tap(det, "btnNext")))
+        Assert.Equal("Missing Information", Program.AnswerMessageBox())
+        Assert.Same(det, Program.WaitFor(GetType(frmOrderDetail)))
+    End Sub
+
+    <Fact>
+    Public Sub AStandingOrderShowsInHistoryAndOrderInfo()
+        Dim sel = OpenOrderSelect("1001")
+        Program.OnForm(sel, Sub() CType(Program.Find(sel, "tabMain"), TabControl).SelectedIndex = 2)
+        Pick(sel, "lbxHxSearch", 7, "1")
+        Program.Tap(sel, "btnDetails")
+        Dim info = Program.WaitFor(GetType(frmOrderInfo))
+        Assert.Equal({"Lisinopril 10 mg tablet", "Standing", "401.9-Essential hypertension"},
+                     Program.Read(info, Function() {Program.Find(info, "txtOrderValue").Text, Program.Find(info, "lblStatusValue").Text, Program.Find(info, "txtFindingsValue").Text.Trim()}))
+    End Sub
+End Class
