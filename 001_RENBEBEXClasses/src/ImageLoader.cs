@@ -135,7 +135,9 @@ namespace RENBEBEX.Classes
                     }
                 }
                 else
-                    img = new Bitmap(m_AssemblyDLL.GetManifestResourceStream(m_AssemblyDLL.GetName().Name + AssemblyPath + strImageName));
+                    // Copied to 32 bits: Mono's GDI+ skips the colour key on indexed (GIF) images.
+                    using (Bitmap gif = new Bitmap(m_AssemblyDLL.GetManifestResourceStream(m_AssemblyDLL.GetName().Name + AssemblyPath + strImageName)))
+                        img = new Bitmap(gif);
             }
             catch (Exception)
             {

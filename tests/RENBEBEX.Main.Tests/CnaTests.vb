@@ -29,12 +29,16 @@ Public Class CnaTests
         Return lbx
     End Function
 
-    ''' <summary>From the CNA log, opens question slot q of category button c for resident row r.</summary>
-    Private Shared Function Question(log As Form, r As Integer, c As Integer, q As Integer) As Form
+    Private Shared Function Categories(log As Form, r As Integer) As Form
         Dim lbx = Residents(log)
         P.OnForm(log, Sub() lbx.SelectedRow = r)
         P.Tap(log, "btnNext")
-        Dim cat = P.WaitFor(GetType(frmResidentCNACategoryList))
+        Return P.WaitFor(GetType(frmResidentCNACategoryList))
+    End Function
+
+    ''' <summary>From the CNA log, opens question slot q of category button c for resident row r.</summary>
+    Private Shared Function Question(log As Form, r As Integer, c As Integer, q As Integer) As Form
+        Dim cat = Categories(log, r)
         P.Tap(cat, "pict_" & c)
         Dim dc = P.WaitFor(GetType(frmResidentCNADocCategory))
         P.Tap(dc, "pict_" & q)
@@ -93,6 +97,17 @@ Public Class CnaTests
         P.Tap(P.WaitFor(GetType(frmResidentCNADocCategory)), "btnCNALog")
         P.Tap(P.WaitFor(GetType(frmResidentCNALog)), "btnBack")
         Assert.Equal(before - 1, CInt(DueCount(P.WaitFor(GetType(frmHome)))))
+    End Sub
+
+    <Fact>
+    Public Sub ACategoryButtonIsPaintedInTheColourOfItsQuestionsState()
+        Dim h = Home()
+        DueCount(h)
+        P.Tap(h, "pictCNA")
+        Dim cat = Categories(P.WaitFor(GetType(frmResidentCNALog)), 0)
+        Dim pic = P.Find(cat, "pict_1"), bmp As New Drawing.Bitmap(66, 60)
+        P.OnForm(cat, Sub() pic.DrawToBitmap(bmp, pic.ClientRectangle))
+        Assert.Equal(Drawing.Color.FromArgb(255, 255, 0).ToArgb(), bmp.GetPixel(30, 30).ToArgb())
     End Sub
 
     <Fact>
