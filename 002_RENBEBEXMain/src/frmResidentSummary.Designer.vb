@@ -131,7 +131,6 @@ Partial Class frmResidentSummary
         Me.pictAdminRecord.Name = "pictAdminRecord"
         Me.pictAdminRecord.Size = New System.Drawing.Size(66, 58)
         Me.pictAdminRecord.TabIndex = 0
-        Me.pictAdminRecord.Visible = False
         '
         'pictCNA
         '

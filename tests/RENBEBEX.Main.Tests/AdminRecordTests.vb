@@ -63,6 +63,17 @@ Public Class AdminRecordTests
     End Sub
 
     <Fact>
+    Public Sub TheSummarysIconOpensTheResidentsList()
+        Program.SignIn("nurse", "nurse1")
+        Program.WaitFor(GetType(frmHome))
+        RENBEBEX.Classes.Barcode.BarcodeReceiver.Scan("1100001001")
+        Dim sum = Program.WaitFor(GetType(frmResidentSummary))
+        Assert.True(Program.Read(sum, Function() Program.Find(sum, "pictAdminRecord").Visible))
+        Program.Tap(sum, "pictAdminRecord")
+        Listed("lbxSchedule", "7001", 0, "7001")
+    End Sub
+
+    <Fact>
     Public Sub APRNIsDocumentedWithAReasonAndStaysAvailable()
         Dim res = OpenResident("1002")
         Program.OnForm(res, Sub() CType(Program.Find(res, "tabMain"), TabControl).SelectedIndex = 1)
