@@ -126,6 +126,21 @@ Public Class CnaTests
     End Sub
 
     <Fact>
+    Public Sub AFloatOutsideItsRangeIsRefusedAndOneInsideKeepsTwoDecimals()
+        Dim dq = OpenQuestion(4, 0)
+        P.Tap(dq, "btn_0")
+        Dim f = P.WaitFor(GetType(frmResidentCNADocAnswerFloat))
+        Keys(f, "110")
+        P.TapLater(f, "btnSave")
+        Assert.Equal("Validation Error", P.AnswerMessageBox())
+        P.Tap(f, "btnDel")
+        Keys(f, "98.6")
+        P.Tap(f, "btnSave")
+        dq = P.WaitFor(GetType(frmResidentCNADocQuestion))
+        Assert.Equal("Temperature (F)" & vbCrLf & "98.60", P.Read(dq, Function() P.Find(dq, "btn_0").Text))
+    End Sub
+
+    <Fact>
     Public Sub NotPerformedSavesTheReasonWithoutAnswers()
         Dim dq = OpenQuestion(2, 0)
         P.Tap(dq, "btnNotPerformed")
