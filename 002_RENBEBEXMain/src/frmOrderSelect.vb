@@ -7,7 +7,12 @@ Imports RENBEBEX.Classes.Controls
 Imports RENBEBEX.Classes.Toolbar
 
 Partial Public Class frmOrderSelect
-    Implements IMenuStandard, IFormPreDisplay, IToolbarHome, IFormReusable, IToolbarChangeResident
+    Implements IMenuStandard, IFormPreDisplay, IToolbarHome, IFormReusable, IToolbarChangeResident, IMenuCustom
+
+    ' The icon legend explains the DUR and formulary icons of the lists.
+    Public Sub CreateMenu(ByVal runner As FormRunner, ByVal menuMain As MainMenu, ByVal menuOptions As MenuItem) Implements IMenuCustom.CreateMenu
+        menuMain.MenuItems.Add(New MenuItem("Icon Legend", Sub() If Not IsLocked Then FormLock() : FormRunner.DisplayForm(GetType(frmRxIcons), FormRunner.LastHandler.HideAndShow)))
+    End Sub
 
 #Region "FormOpening Methods"
     ''' <summary>
@@ -1541,7 +1546,7 @@ Partial Public Class frmOrderSelect
             Return (Order.GetFormIcon(iEnum, bNonFormulary))
         End Function
 
-        Private Sub Form_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub Form_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim selectedRow As Table.Row = e.List(e.RowPointer)
 
             If Helper.ConvInt(selectedRow.Item(0), 0) = 0 Then

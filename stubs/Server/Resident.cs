@@ -41,7 +41,7 @@ namespace Stubs.Server
 			string initials = doc == null ? "" : string.Concat(doc["Users_Name"].Split(' ').Where(w => w != "").Select(w => w[0]));
 			return new[] { r["Resident_ID"], Name(r), r["Status"], r["Gender"], r["Birth_Date"], r["Facility_ID"], FacDesc(r["Facility_ID"]),
 				r["Unit_ID"], UnitDesc(r["Unit_ID"]), r["Room"], r["Room"], r["Bed"], r["Bed"], r["Attending_ID"], initials,
-				r["Admission_Date"], r["Discharge_Date"], r["OrderLibrary_ID"], (r["Gender"] + " " + Age(r["Birth_Date"])).Trim(),
+				r["Admission_Date"], r["Discharge_Date"], LibraryRoot(r["Resident_ID"])?["OrderLibrary_ID"] ?? "", (r["Gender"] + " " + Age(r["Birth_Date"])).Trim(),
 				r["Room"] + (r["Bed"] == "" ? "" : "-" + r["Bed"]), r["AllergyFlag"] == "" ? "0" : r["AllergyFlag"], r["MedicalAlerts"], r["GoneFlag"] };
 		}
 

@@ -32,13 +32,9 @@ Public Class OrderFollowUpTests
         Return Program.WaitFor(GetType(frmHome))
     End Function
 
-    Private Shared Sub Menu(form As Form, text As String)
-        Program.OnForm(form, Sub() FormRunner.CurrentFormRunner().menuMain.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = text).PerformClick())
-    End Sub
-
     <Fact>
     Public Sub AnOrderRequestIsQueuedAndShownInItsDetails()
-        Menu(Home(), "Order Review")
+        Program.Menu(Home(), "Order Review")
         Dim lst = Program.WaitFor(Friendly("frmRequestList"))
         Pick(lst, "lbxResidents", 4, "1003")
         Program.Tap(lst, "btnNext")

@@ -4,18 +4,19 @@ Imports RENBEBEX.Main
 
 Public Class OrderTests
     Inherits ProgramTest
-    ''' <summary>Signs in and opens order entry for the resident as frmResidentSearch does after a pick.</summary>
+    ''' <summary>Signs in, opens the resident search as a resident screen's Order item does, and picks the resident.</summary>
     Private Shared Function OpenOrderSelect(id As String) As Form
         Program.SignIn("nurse", "nurse1")
         Dim home = Program.WaitFor(GetType(frmHome))
-        Dim row = Program.Server.Store("residents").Find("Resident_ID", id)
         Program.OnForm(home, Sub()
-                                 Dim r As New clsResident With {.Resident_ID = id, .Resident_Name = row("Last_Name"), .Resident_Status = row("Status"),
-                                     .Facility_ID = row("Facility_ID"), .Unit_ID = row("Unit_ID"), .OrderLibrary_ID = "1", .Attending_ID = "5"}
-                                 clsResident.Current = r
                                  CType(home, FormExt).FormLock()
-                                 frmOrderSelect.DisplayForm()
+                                 frmResidentSearch.DisplayResidentSearchForm("Next", "Order")
                              End Sub)
+        Dim search = Program.WaitFor(GetType(frmResidentSearch))
+        Program.Type(search, "txtLast", Program.Server.Store("residents").Find("Resident_ID", id)("Last_Name"))
+        Program.Tap(search, "btnSearch")
+        Pick(search, "lbxResident", 0, id)
+        Program.Tap(search, "btnNext")
         Return Program.WaitFor(GetType(frmOrderSelect))
     End Function
 
@@ -129,5 +130,13 @@ Public Class OrderTests
         Dim info = Program.WaitFor(GetType(frmOrderInfo))
         Assert.Equal({"Lisinopril 10 mg tablet", "Standing", "401.9-Essential hypertension"},
                      Program.Read(info, Function() {Program.Find(info, "txtOrderValue").Text, Program.Find(info, "lblStatusValue").Text, Program.Find(info, "txtFindingsValue").Text.Trim()}))
+    End Sub
+
+    <Fact>
+    Public Sub TheIconLegendOpensFromOrderSelectAndBackReturns()
+        Dim sel = OpenOrderSelect("1001")
+        Program.Menu(sel, "Icon Legend")
+        Program.Tap(Program.WaitFor(GetType(frmRxIcons)), "btnBack")
+        Assert.Same(sel, Program.WaitFor(GetType(frmOrderSelect)))
     End Sub
 End Class

@@ -64,6 +64,17 @@ Public Class Program
         Return login
     End Function
 
+    ''' <summary>Clicks the current form's menu item (main or Exit menu) with the text.</summary>
+    Public Shared Sub Menu(form As Form, text As String)
+        Program.OnForm(form, Sub()
+                                 Dim runner = FormRunner.CurrentFormRunner()
+                                 For Each m As MenuItem In runner.menuMain.MenuItems.Cast(Of MenuItem).Concat(If(runner.menuExit Is Nothing, {}, runner.menuExit.MenuItems.Cast(Of MenuItem)))
+                                     If m.Text = text Then m.PerformClick() : Return
+                                 Next
+                                 Throw New Exception("no menu item " & text)
+                             End Sub)
+    End Sub
+
     ''' <summary>Starts the program and signs in; the caller waits for the form that follows.</summary>
     Public Shared Sub SignIn(user As String, password As String)
         Dim login = Start()

@@ -15,16 +15,6 @@ Public Class SessionTests
         Return CType(form.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Control)
     End Function
 
-    Private Shared Sub Menu(form As Form, text As String)
-        Program.OnForm(form, Sub()
-                                 Dim runner = FormRunner.CurrentFormRunner()
-                                 For Each m As MenuItem In runner.menuMain.MenuItems.Cast(Of MenuItem).Concat(If(runner.menuExit Is Nothing, {}, runner.menuExit.MenuItems.Cast(Of MenuItem)))
-                                     If m.Text = text Then m.PerformClick() : Return
-                                 Next
-                                 Throw New Exception("no menu item " & text)
-                             End Sub)
-    End Sub
-
     ' Picks a row of a combo box as a tap on the drop-down list does.
     Private Shared Sub Pick(form As Form, name As String, row As Integer)
         Program.OnForm(form, Sub()
@@ -122,7 +112,7 @@ Public Class SessionTests
         Assert.Equal("EW/B", Program.Read(home, Function() FormRunner.CurrentFormRunner().menuAssignment.Text))
         Assert.Equal("2", Session.Shift_ID)
 
-        Menu(home, "EW/B")
+        Program.Menu(home, "EW/B")
         f = Program.WaitFor(GetType(frmSelectAssignment))
         Assert.Equal("East Wing|Evening|B", Program.Read(f, Function() String.Join("|", {"cbxUnit", "cbxShift", "cbxAssign"}.Select(Function(n) Program.Find(f, n).Text))))
         Program.Tap(f, "btnBack")
@@ -132,7 +122,7 @@ Public Class SessionTests
     <Fact>
     Public Sub PrinterChosenFromTheMenuBecomesTheSessionPrinter()
         Program.SignIn("nurse", "nurse1")
-        Menu(Program.WaitFor(GetType(frmHome)), "Printer")
+        Program.Menu(Program.WaitFor(GetType(frmHome)), "Printer")
         Dim f = Program.WaitFor(GetType(frmPrinterSelect))
         Dim list = CType(Program.Find(f, "lbxPrinters"), ListBoxExt)
         Program.WaitUntil(Function() Program.Read(f, Function() list.List IsNot Nothing))
@@ -146,7 +136,7 @@ Public Class SessionTests
     <Fact>
     Public Sub LockedSessionOpensOnlyWithTheRightPassword()
         Program.SignIn("nurse", "nurse1")
-        Menu(Program.WaitFor(GetType(frmHome)), "Lock Session")
+        Program.Menu(Program.WaitFor(GetType(frmHome)), "Lock Session")
         Dim f = Program.WaitFor(GetType(frmSessionLocked))
         Assert.True(Program.Server.Sessions(RENBEBEX.Classes.Session.SessionInfoEncrypted).Locked)
         Program.OnForm(f, Sub() Field(f, "txtPassword").Text = "wrong")
@@ -163,7 +153,7 @@ Public Class SessionTests
         Program.SignIn("nurse", "nurse1")
         Dim home = Program.WaitFor(GetType(frmHome))
         Program.Server.Sessions(RENBEBEX.Classes.Session.SessionInfoEncrypted).Locked = True
-        Menu(home, "Printer")
+        Program.Menu(home, "Printer")
         Dim f = Program.WaitFor(GetType(frmSessionLocked))
         Program.OnForm(f, Sub() Field(f, "txtPassword").Text = "nurse1")
         Program.OnForm(f, Sub() Program.Click(Field(f, "btnReLogin")))
@@ -178,7 +168,7 @@ Public Class SessionTests
         SyncLock Program.Server.Store
             Program.Server.Sessions.Clear()
         End SyncLock
-        Menu(home, "Printer")
+        Program.Menu(home, "Printer")
         Dim f = Program.WaitFor(GetType(frmSessionInvalid))
         Program.OnForm(f, Sub() Program.Click(Field(f, "btnExit")))
         Assert.True(Program.Ended(), "the program did not end")
@@ -195,7 +185,7 @@ Public Class SessionTests
         Dim url = Setup.ServerURL
         Setup.ServerURL = "127.0.0.1:" & port
         Setup.CurrentMainURL = "/main/"
-        Menu(home, "Lock Session")
+        Program.Menu(home, "Lock Session")
         Dim f = Program.WaitFor(GetType(frmConnectionError))
         Setup.ServerURL = url
         Setup.CurrentMainURL = "/main/"
@@ -212,7 +202,7 @@ Public Class SessionTests
             delays.Add("Transaction", "PrinterQuery", "Seconds", "15")
         End SyncLock
         Try
-            Menu(home, "Printer")
+            Program.Menu(home, "Printer")
             Dim f = Program.WaitFor(GetType(frmConnectionTimeout), 30)
             Program.TapLater(f, Field(f, "btnCancel"))
             Program.AnswerMessageBox()
