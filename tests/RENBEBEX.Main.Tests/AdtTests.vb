@@ -1,0 +1,157 @@
+Imports System.Reflection
+Imports RENBEBEX.Classes
+Imports RENBEBEX.Classes.Controls
+Imports RENBEBEX.Main
+
+Public Class AdtTests
+    ''' <summary>Picks a row of a combo box as a tap in its list does.</summary>
+    Friend Shared Sub Choose(form As Form, name As String, row As Integer)
+        Dim cbx = CType(Program.Find(form, name), ComboBoxExt)
+        Program.OnForm(form, Sub()
+                                 cbx.SelectedRow = row
+                                 GetType(ComboBoxExt).GetMethod("OnItemActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbx, New Object() {New ItemEventArgs(row)})
+                             End Sub)
+    End Sub
+
+    ''' <summary>Taps without waiting, for a tap that opens a message box at once.</summary>
+    Friend Shared Sub TapLater(form As Form, name As String)
+        form.BeginInvoke(New MethodInvoker(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Program.Find(form, name), New Object() {EventArgs.Empty})))
+    End Sub
+
+    ''' <summary>Closes a message box left open by a screen of another issue.</summary>
+    Private Shared Sub CloseBoxes()
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(b) b.GetType().Name = "MessageBoxForm").ToArray()
+            Program.OnForm(f, Sub() f.Close())
+        Next
+    End Sub
+
+    Friend Shared Function Rows(form As Form, name As String) As Table.List
+        Return Program.Read(form, Function() CType(Program.Find(form, name), Object).List)
+    End Function
+
+    Private Shared Function Resident(id As String) As Stubs.Server.Rec
+        Return Program.Server.Store("residents").Find("Resident_ID", id)
+    End Function
+
+    ''' <summary>Signs in, opens ADT and the screen for the resident as the resident search does after a pick.</summary>
+    Private Shared Function OpenForResident(id As String, screen As Type) As Form
+        Program.SignIn("nurse", "nurse1")
+        Dim home = Program.WaitFor(GetType(frmHome))
+        Program.Tap(home, "pictADT")
+        Dim adt = Program.WaitFor(GetType(frmADT))
+        Dim r = Resident(id)
+        Program.OnForm(adt, Sub()
+                                Dim c As New clsResident
+                                c.SetResidentBarFields(id, r("Last_Name") & ", " & r("First_Name"), r("AllergyFlag"), r("MedicalAlerts"))
+                                c.PopulateOtherFields(r("Gender"), r("Birth_Date"), "", "", r("Room"), r("Bed"), "", r("Admission_Date"), "", r("Attending_ID"),
+                                                      r("Facility_ID"), r("Unit_ID"), r("Room"), r("Room") & r("Bed"), "", r("Status"), "0")
+                                clsResident.Current = c
+                                CType(adt, FormExt).FormLock()
+                                FormRunner.DisplayForm(screen)
+                            End Sub)
+        Return Program.WaitFor(screen)
+    End Function
+
+    Private Shared Sub Restore(r As Stubs.Server.Rec, saved As Stubs.Server.Rec)
+        For Each k In saved.Keys : r(k) = saved(k) : Next
+    End Sub
+
+    Private Shared Function Saved(id As String) As Stubs.Server.Rec
+        Dim s As New Stubs.Server.Rec
+        For Each kv In Resident(id) : s(kv.Key) = kv.Value : Next
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub TodaysAdmissionIsListedAndOpensItsSummary()
+        Dim keep = Saved("1005")
+        Resident("1005")("Admission_Date") = Date.Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
+        Try
+            Program.SignIn("nurse", "nurse1")
+            Program.Tap(Program.WaitFor(GetType(frmHome)), "pictADT")
+            Program.Tap(Program.WaitFor(GetType(frmADT)), "pictAdmissions")
+            Dim adm = Program.WaitFor(GetType(frmAdmissions))
+            Dim list = Rows(adm, "lbxAdmissions")
+            Assert.Equal(1, list.Count)
+            Assert.Equal("1005", list(0)(1))
+            Assert.Equal("202-A", list(0)(3))
+            Program.Tap(adm, "btnNext")
+            Program.WaitFor(GetType(frmResidentSummary))
+            Assert.Equal("1005", clsResident.Current.Resident_ID)
+            CloseBoxes()
+        Finally
+            Restore(Resident("1005"), keep)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BedChangeToAFreeBedMovesTheResident()
+        Dim keep = Saved("1003")
+        Try
+            Dim tr = OpenForResident("1003", GetType(frmTransfer))
+            Choose(tr, "cbxType", 1)
+            Dim rooms = Rows(tr, "cbxRoom")
+            Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "104"))
+            Assert.Equal("104A", Rows(tr, "cbxBed")(0)(1))
+            Choose(tr, "cbxBed", 0)
+            Program.Type(tr, "txtReason", "Closer to the station")
+            Program.Tap(tr, "btnSave")
+            Program.WaitFor(GetType(frmADT))
+            Assert.Equal("104", Resident("1003")("Room"))
+            Assert.Equal("A", Resident("1003")("Bed"))
+        Finally
+            Restore(Resident("1003"), keep)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BedChangeToAnOccupiedBedIsRefused()
+        Dim tr = OpenForResident("1003", GetType(frmTransfer))
+        Choose(tr, "cbxType", 1)
+        Dim rooms = Rows(tr, "cbxRoom")
+        Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "101"))
+        Assert.Equal("A (occupied)", Rows(tr, "cbxBed")(0)(0))
+        Choose(tr, "cbxBed", 0)
+        Program.Type(tr, "txtReason", "Move")
+        Program.Tap(tr, "btnSave")
+        Program.AnswerMessageBox()
+        Assert.Same(tr, Program.WaitFor(GetType(frmTransfer)))
+        Assert.Equal("102", Resident("1003")("Room"))
+    End Sub
+
+    <Fact>
+    Public Sub DischargeSetsTheStatusFreesTheBedAndPrints()
+        Dim keep = Saved("1002")
+        Dim triggers = Program.Server.Triggers
+        Try
+            Dim dc = OpenForResident("1002", GetType(frmDischarge))
+            Choose(dc, "cbxDisp", 0)
+            Choose(dc, "cbxAssess", 1)
+            Program.OnForm(dc, Sub() CType(Program.Find(dc, "chkPrint"), CheckBox).Checked = True)
+            Choose(dc, "cboPrinter", 0)
+            Program.Tap(dc, "btnSave")
+            Program.WaitFor(GetType(frmADT))
+            Assert.Equal("11", Resident("1002")("Status"))
+            Assert.Equal("", Resident("1002")("Bed"))
+            Program.WaitUntil(Function() Program.Server.Triggers > triggers)
+            Assert.Equal("Printed", Program.Server.Store("printjobs").Rows.Last()("Status"))
+        Finally
+            Restore(Resident("1002"), keep)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CensusCountsOccupiedBedsAndOpensTheSearchForAUnit()
+        Program.SignIn("nurse", "nurse1")
+        Program.Tap(Program.WaitFor(GetType(frmHome)), "pictCensus")
+        Dim census = Program.WaitFor(GetType(frmCensusSummary))
+        Assert.Equal("5", Program.Read(census, Function() Program.Find(census, "lblTotalValue").Text))
+        Assert.Equal("41%", Program.Read(census, Function() Program.Find(census, "lblRateValue").Text))
+        Dim units = Rows(census, "lbxUnits")
+        Assert.Equal({"East Wing", "10", "3", "42%", "1"}, Enumerable.Range(0, 5).Select(Function(i) units(0)(i)))
+        Program.Tap(census, "btnNext")
+        Dim search = Program.WaitFor(GetType(frmResidentSearch))
+        Program.WaitUntil(Function() Program.Read(search, Function() Program.Find(search, "cbxFacility").Text) <> "")
+        CloseBoxes()
+    End Sub
+End Class
