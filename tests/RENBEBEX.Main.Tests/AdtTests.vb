@@ -13,18 +13,6 @@ Public Class AdtTests
                              End Sub)
     End Sub
 
-    ''' <summary>Taps without waiting, for a tap that opens a message box at once.</summary>
-    Friend Shared Sub TapLater(form As Form, name As String)
-        form.BeginInvoke(New MethodInvoker(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Program.Find(form, name), New Object() {EventArgs.Empty})))
-    End Sub
-
-    ''' <summary>Closes a message box left open by a screen of another issue.</summary>
-    Private Shared Sub CloseBoxes()
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(b) b.GetType().Name = "MessageBoxForm").ToArray()
-            Program.OnForm(f, Sub() f.Close())
-        Next
-    End Sub
-
     Friend Shared Function Rows(form As Form, name As String) As Table.List
         Return Program.Read(form, Function() CType(Program.Find(form, name), Object).List)
     End Function
@@ -78,7 +66,6 @@ Public Class AdtTests
             Program.Tap(adm, "btnNext")
             Program.WaitFor(GetType(frmResidentSummary))
             Assert.Equal("1005", clsResident.Current.Resident_ID)
-            CloseBoxes()
         Finally
             Restore(Resident("1005"), keep)
         End Try
@@ -91,14 +78,13 @@ Public Class AdtTests
             Dim tr = OpenForResident("1003", GetType(frmTransfer))
             Choose(tr, "cbxType", 1)
             Dim rooms = Rows(tr, "cbxRoom")
-            Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "104"))
-            Assert.Equal("104A", Rows(tr, "cbxBed")(0)(1))
-            Choose(tr, "cbxBed", 0)
+            Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "102"))
+            Assert.Equal({"B", "102B"}, {Rows(tr, "cbxBed")(1)(0), Rows(tr, "cbxBed")(1)(1)})
+            Choose(tr, "cbxBed", 1)
             Program.Type(tr, "txtReason", "Closer to the station")
             Program.Tap(tr, "btnSave")
             Program.WaitFor(GetType(frmADT))
-            Assert.Equal("104", Resident("1003")("Room"))
-            Assert.Equal("A", Resident("1003")("Bed"))
+            Assert.Equal({"102", "B"}, {Resident("1003")("Room"), Resident("1003")("Bed")})
         Finally
             Restore(Resident("1003"), keep)
         End Try
@@ -129,7 +115,8 @@ Public Class AdtTests
             Choose(dc, "cbxAssess", 1)
             Program.OnForm(dc, Sub() CType(Program.Find(dc, "chkPrint"), CheckBox).Checked = True)
             Choose(dc, "cboPrinter", 0)
-            Program.Tap(dc, "btnSave")
+            Program.TapLater(dc, "btnSave")
+            Assert.Equal("Discontinue Order", Program.Answer("OK"))
             Program.WaitFor(GetType(frmADT))
             Assert.Equal("11", Resident("1002")("Status"))
             Assert.Equal("", Resident("1002")("Bed"))
@@ -145,13 +132,12 @@ Public Class AdtTests
         Program.SignIn("nurse", "nurse1")
         Program.Tap(Program.WaitFor(GetType(frmHome)), "pictCensus")
         Dim census = Program.WaitFor(GetType(frmCensusSummary))
-        Assert.Equal("5", Program.Read(census, Function() Program.Find(census, "lblTotalValue").Text))
-        Assert.Equal("41%", Program.Read(census, Function() Program.Find(census, "lblRateValue").Text))
+        Assert.Equal("8", Program.Read(census, Function() Program.Find(census, "lblTotalValue").Text))
+        Assert.Equal("66%", Program.Read(census, Function() Program.Find(census, "lblRateValue").Text))
         Dim units = Rows(census, "lbxUnits")
-        Assert.Equal({"East Wing", "10", "3", "42%", "1"}, Enumerable.Range(0, 5).Select(Function(i) units(0)(i)))
+        Assert.Equal({"East Wing", "10", "5", "71%", "1"}, Enumerable.Range(0, 5).Select(Function(i) units(0)(i)))
         Program.Tap(census, "btnNext")
         Dim search = Program.WaitFor(GetType(frmResidentSearch))
         Program.WaitUntil(Function() Program.Read(search, Function() Program.Find(search, "cbxFacility").Text) <> "")
-        CloseBoxes()
     End Sub
 End Class

@@ -47,10 +47,8 @@ Public Class MessageTests
             Program.WaitUntil(Function() AdtTests.Rows(list, "lbxMessages") IsNot Nothing)
             Program.Tap(Program.WaitFor(GetType(frmMessageList)), "btnView")
             detail = Program.WaitFor(GetType(frmMessageDetailStandard))
-            AdtTests.TapLater(detail, "btnDelete")
-            Program.WaitUntil(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Text = "Confirm Deletion"))
-            Dim box = Application.OpenForms.Cast(Of Form).First(Function(f) f.Text = "Confirm Deletion")
-            Program.OnForm(box, Sub() box.Controls.OfType(Of Button).First(Function(b) b.Text.Contains("Yes")).PerformClick())
+            Program.TapLater(detail, "btnDelete")
+            Assert.Equal("Confirm Deletion", Program.Answer("Yes"))
             Program.WaitFor(GetType(frmMessageList))
             Assert.Equal("4", messages(before)("Status"))
         Finally
@@ -62,7 +60,7 @@ Public Class MessageTests
     Public Sub MessageWithoutAddresseeIsNotSent()
         Dim count = Program.Server.Store("messages").Rows.Count
         Dim add = Compose(OpenMessages("nurse"), "Cart")
-        AdtTests.TapLater(add, "btnSend")
+        Program.TapLater(add, "btnSend")
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Assert.Same(add, Program.WaitFor(GetType(frmMessageAdd)))
         Assert.Equal(count, Program.Server.Store("messages").Rows.Count)
