@@ -4,6 +4,7 @@ Imports RENBEBEX.Classes.Controls
 Imports RENBEBEX.Main
 
 Public Class AdtTests
+    Inherits ProgramTest
     ''' <summary>Picks a row of a combo box as a tap in its list does.</summary>
     Friend Shared Sub Choose(form As Form, name As String, row As Integer)
         Dim cbx = CType(Program.Find(form, name), ComboBoxExt)

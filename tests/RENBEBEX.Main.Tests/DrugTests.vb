@@ -1,6 +1,7 @@
 Imports RENBEBEX.Main
 
 Public Class DrugTests
+    Inherits ProgramTest
     Private Shared Function Search(form As Form, text As String) As RENBEBEX.Classes.Table.List
         Program.Type(form, "txtDrugSearch", text)
         Program.Tap(form, "btnDrugSearchGo")

@@ -1,6 +1,7 @@
 Imports RENBEBEX.Main
 
 Public Class MessageTests
+    Inherits ProgramTest
     Private Shared Function OpenMessages(user As String) As Form
         Program.SignIn(user, user & "1")
         If user = "cna" Then Program.Tap(Program.WaitFor(GetType(frmSelectAssignment)), "btnBack")
