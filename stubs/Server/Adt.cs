@@ -137,6 +137,7 @@ namespace Stubs.Server
 			var t = Transfer(q, res, "Discharge", q[7]);
 			t["Reason"] = q[8]; t["To"] = q[4] + ":" + q[5] + q[6];
 			res["Status"] = "11"; res["Discharge_Date"] = q[7]; res["Room"] = ""; res["Bed"] = "";
+			foreach (var a in Store["adminschedule"].Where(a => a["Resident_ID"] == res["Resident_ID"] && a["Status"] == "2")) a["Status"] = "1"; // outstanding: not documented
 			var trigger = "";
 			var p = Store["printers"].Find("Printer_ID", q[15]);
 			if (Bool(q[14]) && p != null)

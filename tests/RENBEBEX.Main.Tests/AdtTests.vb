@@ -41,54 +41,34 @@ Public Class AdtTests
         Return Program.WaitFor(screen)
     End Function
 
-    Private Shared Sub Restore(r As Stubs.Server.Rec, saved As Stubs.Server.Rec)
-        For Each k In saved.Keys : r(k) = saved(k) : Next
-    End Sub
-
-    Private Shared Function Saved(id As String) As Stubs.Server.Rec
-        Dim s As New Stubs.Server.Rec
-        For Each kv In Resident(id) : s(kv.Key) = kv.Value : Next
-        Return s
-    End Function
-
     <Fact>
     Public Sub TodaysAdmissionIsListedAndOpensItsSummary()
-        Dim keep = Saved("1005")
         Resident("1005")("Admission_Date") = Date.Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
-        Try
-            Program.SignIn("nurse", "nurse1")
-            Program.Tap(Program.WaitFor(GetType(frmHome)), "pictADT")
-            Program.Tap(Program.WaitFor(GetType(frmADT)), "pictAdmissions")
-            Dim adm = Program.WaitFor(GetType(frmAdmissions))
-            Dim list = Rows(adm, "lbxAdmissions")
-            Assert.Equal(1, list.Count)
-            Assert.Equal("1005", list(0)(1))
-            Assert.Equal("202-A", list(0)(3))
-            Program.Tap(adm, "btnNext")
-            Program.WaitFor(GetType(frmResidentSummary))
-            Assert.Equal("1005", clsResident.Current.Resident_ID)
-        Finally
-            Restore(Resident("1005"), keep)
-        End Try
+        Program.SignIn("nurse", "nurse1")
+        Program.Tap(Program.WaitFor(GetType(frmHome)), "pictADT")
+        Program.Tap(Program.WaitFor(GetType(frmADT)), "pictAdmissions")
+        Dim adm = Program.WaitFor(GetType(frmAdmissions))
+        Dim list = Rows(adm, "lbxAdmissions")
+        Assert.Equal(1, list.Count)
+        Assert.Equal("1005", list(0)(1))
+        Assert.Equal("202-A", list(0)(3))
+        Program.Tap(adm, "btnNext")
+        Program.WaitFor(GetType(frmResidentSummary))
+        Assert.Equal("1005", clsResident.Current.Resident_ID)
     End Sub
 
     <Fact>
     Public Sub BedChangeToAFreeBedMovesTheResident()
-        Dim keep = Saved("1003")
-        Try
-            Dim tr = OpenForResident("1003", GetType(frmTransfer))
-            Choose(tr, "cbxType", 1)
-            Dim rooms = Rows(tr, "cbxRoom")
-            Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "102"))
-            Assert.Equal({"B", "102B"}, {Rows(tr, "cbxBed")(1)(0), Rows(tr, "cbxBed")(1)(1)})
-            Choose(tr, "cbxBed", 1)
-            Program.Type(tr, "txtReason", "Closer to the station")
-            Program.Tap(tr, "btnSave")
-            Program.WaitFor(GetType(frmADT))
-            Assert.Equal({"102", "B"}, {Resident("1003")("Room"), Resident("1003")("Bed")})
-        Finally
-            Restore(Resident("1003"), keep)
-        End Try
+        Dim tr = OpenForResident("1003", GetType(frmTransfer))
+        Choose(tr, "cbxType", 1)
+        Dim rooms = Rows(tr, "cbxRoom")
+        Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "102"))
+        Assert.Equal({"B", "102B"}, {Rows(tr, "cbxBed")(1)(0), Rows(tr, "cbxBed")(1)(1)})
+        Choose(tr, "cbxBed", 1)
+        Program.Type(tr, "txtReason", "Closer to the station")
+        Program.Tap(tr, "btnSave")
+        Program.WaitFor(GetType(frmADT))
+        Assert.Equal({"102", "B"}, {Resident("1003")("Room"), Resident("1003")("Bed")})
     End Sub
 
     <Fact>
@@ -108,24 +88,20 @@ Public Class AdtTests
 
     <Fact>
     Public Sub DischargeSetsTheStatusFreesTheBedAndPrints()
-        Dim keep = Saved("1002")
         Dim triggers = Program.Server.Triggers
-        Try
-            Dim dc = OpenForResident("1002", GetType(frmDischarge))
-            Choose(dc, "cbxDisp", 0)
-            Choose(dc, "cbxAssess", 1)
-            Program.OnForm(dc, Sub() CType(Program.Find(dc, "chkPrint"), CheckBox).Checked = True)
-            Choose(dc, "cboPrinter", 0)
-            Program.TapLater(dc, "btnSave")
-            Assert.Equal("Discontinue Order", Program.Answer("OK"))
-            Program.WaitFor(GetType(frmADT))
-            Assert.Equal("11", Resident("1002")("Status"))
-            Assert.Equal("", Resident("1002")("Bed"))
-            Program.WaitUntil(Function() Program.Server.Triggers > triggers)
-            Assert.Equal("Printed", Program.Server.Store("printjobs").Rows.Last()("Status"))
-        Finally
-            Restore(Resident("1002"), keep)
-        End Try
+        Dim dc = OpenForResident("1002", GetType(frmDischarge))
+        Choose(dc, "cbxDisp", 0)
+        Choose(dc, "cbxAssess", 1)
+        Program.OnForm(dc, Sub() CType(Program.Find(dc, "chkPrint"), CheckBox).Checked = True)
+        Choose(dc, "cboPrinter", 0)
+        Program.TapLater(dc, "btnSave")
+        Assert.Equal("Discontinue Order", Program.Answer("OK"))
+        Program.WaitFor(GetType(frmADT))
+        Assert.Equal("11", Resident("1002")("Status"))
+        Assert.Equal("", Resident("1002")("Bed"))
+        Assert.DoesNotContain(Program.Server.Store("adminschedule").Where(Function(a) a("Resident_ID") = "1002"), Function(a) a("Status") = "2")
+        Program.WaitUntil(Function() Program.Server.Triggers > triggers)
+        Assert.Equal("Printed", Program.Server.Store("printjobs").Rows.Last()("Status"))
     End Sub
 
     <Fact>

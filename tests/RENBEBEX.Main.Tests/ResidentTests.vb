@@ -65,35 +65,27 @@ Public Class ResidentTests
 
     <Fact>
     Public Sub WithoutSummaryPermissionNextShowsTheDenialAndLeavesTheSearchUsable()
-        Dim denial = Deny("ResidentSummary")
-        Try
-            Dim form = Search()
-            Program.Type(form, "txtLast", "Adams")
-            Program.Tap(form, "btnSearch")
-            Rows(form, "lbxResident", 1)
-            Program.TapLater(form, "btnNext")
-            Assert.Equal("Permission Denied", Program.AnswerMessageBox())
-            Program.WaitFor(GetType(frmResidentSearch))
-        Finally
-            Program.Server.Store("denials").Rows.Remove(denial)
-        End Try
+        Deny("ResidentSummary")
+        Dim form = Search()
+        Program.Type(form, "txtLast", "Adams")
+        Program.Tap(form, "btnSearch")
+        Rows(form, "lbxResident", 1)
+        Program.TapLater(form, "btnNext")
+        Assert.Equal("Permission Denied", Program.AnswerMessageBox())
+        Program.WaitFor(GetType(frmResidentSearch))
     End Sub
 
     <Fact>
     Public Sub NextOpensTheChosenResidentsSummaryWithTheServersIconPermissions()
-        Dim denial = Deny("DiagnosisIcon")
-        Try
-            Dim form = Search()
-            Program.Type(form, "txtFirst", "Clara")
-            Program.Tap(form, "btnSearch")
-            Rows(form, "lbxResident", 1)
-            Dim summary = Go(form, "btnNext", GetType(frmResidentSummary))
-            Assert.Equal("1003", clsResident.Current.Resident_ID)
-            Program.TapLater(summary, "pictDiagnosis")
-            Assert.Equal("Permission Denied", Program.AnswerMessageBox())
-        Finally
-            Program.Server.Store("denials").Rows.Remove(denial)
-        End Try
+        Deny("DiagnosisIcon")
+        Dim form = Search()
+        Program.Type(form, "txtFirst", "Clara")
+        Program.Tap(form, "btnSearch")
+        Rows(form, "lbxResident", 1)
+        Dim summary = Go(form, "btnNext", GetType(frmResidentSummary))
+        Assert.Equal("1003", clsResident.Current.Resident_ID)
+        Program.TapLater(summary, "pictDiagnosis")
+        Assert.Equal("Permission Denied", Program.AnswerMessageBox())
     End Sub
 
     <Fact>
@@ -173,15 +165,11 @@ Public Class ResidentTests
 
     <Fact>
     Public Sub ARefusedRecordQueryShowsTheDenialAndGoesBackToTheHub()
-        Dim denial = Deny("ResidentEmployerQuery")
-        Try
-            Dim hub = Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics))
-            Program.Tap(hub, "pictEmployer")
-            Assert.Equal("Permission Denied", Program.AnswerMessageBox())
-            Program.WaitFor(GetType(frmResidentSummaryDemographics))
-        Finally
-            Program.Server.Store("denials").Rows.Remove(denial)
-        End Try
+        Deny("ResidentEmployerQuery")
+        Dim hub = Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics))
+        Program.Tap(hub, "pictEmployer")
+        Assert.Equal("Permission Denied", Program.AnswerMessageBox())
+        Program.WaitFor(GetType(frmResidentSummaryDemographics))
     End Sub
 
     <Fact>

@@ -36,65 +36,53 @@ Public Class SessionTests
 
     <Fact>
     Public Sub ForcedPasswordChangeIsCheckedAndStored()
-        Dim u = User("changepw"), pending = u("Pending")
-        Try
-            Program.SignIn("changepw", "changepw1")
-            Dim f = Program.WaitFor(GetType(frmChangePassword))
-            Program.Type(f, "txtNewPassword", "secret2")
-            Program.Type(f, "txtVerifyPassword", "secret3")
-            Program.Tap(f, "btnContinue")
-            Assert.Equal("The passwords you entered do not match.  Please try again.", Program.Read(f, Function() Program.Find(f, "lblAlert").Text))
-            Program.Type(f, "txtNewPassword", "secret2")
-            Program.Type(f, "txtVerifyPassword", "secret2")
-            Program.Tap(f, "btnContinue")
-            Program.WaitFor(GetType(frmHome))
-            Assert.Equal(Stubs.Server.StandInServer.Md5("secret2"), u("Password_MD5"))
-            Assert.Equal("", u("Pending"))
-        Finally
-            u("Password_MD5") = "" : u("Pending") = pending
-        End Try
+        Dim u = User("changepw")
+        Program.SignIn("changepw", "changepw1")
+        Dim f = Program.WaitFor(GetType(frmChangePassword))
+        Program.Type(f, "txtNewPassword", "secret2")
+        Program.Type(f, "txtVerifyPassword", "secret3")
+        Program.Tap(f, "btnContinue")
+        Assert.Equal("The passwords you entered do not match.  Please try again.", Program.Read(f, Function() Program.Find(f, "lblAlert").Text))
+        Program.Type(f, "txtNewPassword", "secret2")
+        Program.Type(f, "txtVerifyPassword", "secret2")
+        Program.Tap(f, "btnContinue")
+        Program.WaitFor(GetType(frmHome))
+        Assert.Equal(Stubs.Server.StandInServer.Md5("secret2"), u("Password_MD5"))
+        Assert.Equal("", u("Pending"))
     End Sub
 
     <Fact>
     Public Sub EulaDeclinedLogsOutAndKeepsTheStep()
-        Dim u = User("eula"), pending = u("Pending")
-        Try
-            Program.SignIn("eula", "eula1")
-            Dim f = Program.WaitFor(GetType(frmEULA))
-            Program.WaitUntil(Function() Program.Read(f, Function() Program.Find(f, "txtLicense").Text).Contains("©"))
-            Program.TapLater(f, Program.Find(f, "btnDecline"))
-            Assert.StartsWith("Exit ", Program.Answer("Yes"))
-            Assert.True(Program.Ended(), "the program did not end")
-            Assert.Equal("FORCE_EULA", u("Pending"))
-        Finally
-            u("Pending") = pending
-        End Try
+        Dim u = User("eula")
+        Program.SignIn("eula", "eula1")
+        Dim f = Program.WaitFor(GetType(frmEULA))
+        Program.WaitUntil(Function() Program.Read(f, Function() Program.Find(f, "txtLicense").Text).Contains("©"))
+        Program.TapLater(f, Program.Find(f, "btnDecline"))
+        Assert.StartsWith("Exit ", Program.Answer("Yes"))
+        Assert.True(Program.Ended(), "the program did not end")
+        Assert.Equal("FORCE_EULA", u("Pending"))
     End Sub
 
     <Fact>
     Public Sub NewHireGoesThroughEveryStepAndTheInkIsStored()
-        Dim u = User("newhire"), pending = u("Pending")
-        Try
-            Program.SignIn("newhire", "newhire1")
-            Dim f = Program.WaitFor(GetType(frmChangePassword))
-            Program.Type(f, "txtNewPassword", "hired")
-            Program.Type(f, "txtVerifyPassword", "hired")
-            Program.Tap(f, "btnContinue")
-            Program.Tap(Program.WaitFor(GetType(frmEULA)), "btnAccept")
-            f = Program.WaitFor(GetType(frmSignature))
-            Sign(f)
-            Program.Tap(f, "btnContinue")
-            f = Program.WaitFor(GetType(frmDAW))
-            Assert.Contains("handwrite ""D.A.W.""", Program.Read(f, Function() Program.Find(f, "lblMessage").Text))
-            Sign(f)
-            Program.Tap(f, "btnContinue")
-            Program.WaitFor(GetType(frmHome))
-            Assert.NotEqual("", u("Signature"))
-            Assert.NotEqual("", u("DAWSignature"))
-            Assert.Equal("", u("Pending"))
-        Finally
-            u("Password_MD5") = "" : u("Pending") = pending
-        End Try
+        Dim u = User("newhire")
+        Program.SignIn("newhire", "newhire1")
+        Dim f = Program.WaitFor(GetType(frmChangePassword))
+        Program.Type(f, "txtNewPassword", "hired")
+        Program.Type(f, "txtVerifyPassword", "hired")
+        Program.Tap(f, "btnContinue")
+        Program.Tap(Program.WaitFor(GetType(frmEULA)), "btnAccept")
+        f = Program.WaitFor(GetType(frmSignature))
+        Sign(f)
+        Program.Tap(f, "btnContinue")
+        f = Program.WaitFor(GetType(frmDAW))
+        Assert.Contains("handwrite ""D.A.W.""", Program.Read(f, Function() Program.Find(f, "lblMessage").Text))
+        Sign(f)
+        Program.Tap(f, "btnContinue")
+        Program.WaitFor(GetType(frmHome))
+        Assert.NotEqual("", u("Signature"))
+        Assert.NotEqual("", u("DAWSignature"))
+        Assert.Equal("", u("Pending"))
     End Sub
 
     <Fact>
@@ -201,35 +189,25 @@ Public Class SessionTests
         SyncLock Program.Server.Store
             delays.Add("Transaction", "PrinterQuery", "Seconds", "15")
         End SyncLock
-        Try
-            Program.Menu(home, "Printer")
-            Dim f = Program.WaitFor(GetType(frmConnectionTimeout), 30)
-            Program.TapLater(f, Field(f, "btnCancel"))
-            Program.AnswerMessageBox()
-            Dim p = Program.WaitFor(GetType(frmPrinterSelect))
-            Assert.Null(Program.Read(p, Function() CType(Program.Find(p, "lbxPrinters"), ListBoxExt).List))
-        Finally
-            SyncLock Program.Server.Store
-                delays.Rows.Clear()
-            End SyncLock
-        End Try
+        Program.Menu(home, "Printer")
+        Dim f = Program.WaitFor(GetType(frmConnectionTimeout), 30)
+        Program.TapLater(f, Field(f, "btnCancel"))
+        Program.AnswerMessageBox()
+        Dim p = Program.WaitFor(GetType(frmPrinterSelect))
+        Assert.Null(Program.Read(p, Function() CType(Program.Find(p, "lbxPrinters"), ListBoxExt).List))
     End Sub
 
     <Fact>
     Public Sub NewerServerVersionOffersTheUpdateAndLaterEndsTheProgram()
         Dim v = Program.Server.Store("settings").Find("Name", "ClientVersion")
         v("Value") = "5"
-        Try
-            Program.SignIn("nurse", "nurse1")
-            Dim f = Program.WaitFor(GetType(frmUpdateNotify))
-            Program.Tap(f, "btnUpdateAS")
-            Program.Tap(Program.WaitFor(GetType(frmUpdateManual)), "btnBack")
-            f = Program.WaitFor(GetType(frmUpdateNotify))
-            Program.TapLater(f, Program.Find(f, "btnUpdateLater"))
-            Assert.Equal("Exit Application", Program.Answer("OK"))
-            Assert.True(Program.Ended(), "the program did not end")
-        Finally
-            v("Value") = "0"
-        End Try
+        Program.SignIn("nurse", "nurse1")
+        Dim f = Program.WaitFor(GetType(frmUpdateNotify))
+        Program.Tap(f, "btnUpdateAS")
+        Program.Tap(Program.WaitFor(GetType(frmUpdateManual)), "btnBack")
+        f = Program.WaitFor(GetType(frmUpdateNotify))
+        Program.TapLater(f, Program.Find(f, "btnUpdateLater"))
+        Assert.Equal("Exit Application", Program.Answer("OK"))
+        Assert.True(Program.Ended(), "the program did not end")
     End Sub
 End Class
