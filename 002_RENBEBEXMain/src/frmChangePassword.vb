@@ -98,7 +98,7 @@ Public Class frmChangePassword
 
     Public Sub AfterDisplay() Implements RENBEBEX.Classes.FormTypes.IFormAfterDisplay.AfterDisplay
         txtNewPassword.Focus()
-        lblUser.Text = Classes.Session.strUserName
+        lblUser.Text = Classes.Session.Users_Name
     End Sub
 
 End Class

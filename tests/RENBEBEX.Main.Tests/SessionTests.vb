@@ -39,6 +39,7 @@ Public Class SessionTests
         Dim u = User("changepw")
         Program.SignIn("changepw", "changepw1")
         Dim f = Program.WaitFor(GetType(frmChangePassword))
+        Assert.Equal(u("Users_Name"), Program.Read(f, Function() Program.Find(f, "lblUser").Text))
         Program.Type(f, "txtNewPassword", "secret2")
         Program.Type(f, "txtVerifyPassword", "secret3")
         Program.Tap(f, "btnContinue")
