@@ -45,14 +45,13 @@ Public Class OrderSharedMembers
 
             'If date is not entered add current date (short date) to value
             If sDateEls.Length < 4 And (sDateTime.EndsWith("AM") Or sDateTime.EndsWith("PM")) Then
-                ' The added parts come from the device's short date and time formats, so this
-                ' parse relies on them splitting into the same month/day/year and h:mm AM/PM
-                ' order.
+                ' The added date comes from the device's short date format, so this parse relies
+                ' on it splitting into month/day/year.
                 sDateTime = DateTime.Today.ToShortDateString & " " & sDateTime
                 sDateEls = sDateTime.Split(sDate)
             ElseIf sDateEls.Length < 4 Then
                 'If time is not entered add today's time value (midnight) to string
-                sDateTime = sDateTime & " " & DateTime.Today.ToShortTimeString
+                sDateTime = sDateTime & " " & DateTime.Today.ToString("h:mm tt")
                 ' Today carries no time of day, so a date-only entry becomes midnight.
                 sDateEls = sDateTime.Split(sDate)
             End If
@@ -82,7 +81,7 @@ Public Class OrderSharedMembers
         'Validates if date/time passed in is in the future.  Returns 
         'true if date/time is in the future and false if it is not.
         'Does not check time for same date, returns false if dates are same.
-        Dim sCurTime As String = Date.Now.ToShortTimeString
+        Dim sCurTime As String = Date.Now.ToString("h:mm tt")
         ' The current time goes in as a time-only string, so it gets today's date and loses
         ' its seconds; an entry within the current minute is therefore not in the future.
         ' Blank or unparsable input gives the default Date and so returns False.

@@ -510,6 +510,7 @@ Public Class frmOrderHold
 
         If myList.Count > 0 Then
             Dim row As Classes.Table.Row = myList(0)
+            myOrder.ClinicalOrderRx_MedID = Classes.Helper.ConvInt(row(DrugBarDataFields.MedID), 0)
             myOrder.DrugDesc = Classes.Helper.ConvString(row(DrugBarDataFields.DrugDesc), "")
             myOrder.DURIcon = Classes.Helper.ConvInt(row(DrugBarDataFields.DURIcon), 9)
             myOrder.FormData = Classes.Helper.ConvString(row(DrugBarDataFields.FormData), "")

@@ -39,7 +39,7 @@ Public Class frmTranscribedList
         'Define List columns
         lbxResidents.Columns = New Table.Columns
         lbxResidents.Columns.Add(New Table.ColumnTextSimple("Name", , 175))
-        lbxResidents.Columns.Add(New Table.ColumnTextSimple("Count", Table.ColumnTextSimple.Align.Right))
+        lbxResidents.Columns.Add(New Table.ColumnTextSimple("Count", ResidentColumns.Count))
         ' For example, 232 - 201 = 31 pixels for the Count column next to the 175-pixel Name
         ' column.
         lbxResidents.Columns(1).ColumnWidth = lbxResidents.Width - 201
