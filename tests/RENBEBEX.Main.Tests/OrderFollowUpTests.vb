@@ -70,4 +70,89 @@ Public Class OrderFollowUpTests
         h = Program.WaitFor(GetType(frmHome))
         Program.WaitUntil(Function() Program.Read(h, Function() Program.Find(h, "lblNotChartedValue").Text) = (count - 1).ToString())
     End Sub
+
+    ''' <summary>Opens order select for resident 1001 on its History tab and picks the order.</summary>
+    Private Shared Function HistoryRow(id As String) As Form
+        Dim sel = OrderTests.OpenOrderSelect("1001")
+        Program.OnForm(sel, Sub() CType(Program.Find(sel, "tabMain"), TabControl).SelectedIndex = 2)
+        Pick(sel, "lbxHxSearch", 7, id)
+        Return sel
+    End Function
+
+    <Fact>
+    Public Sub ADiscontinueNeedingASignatureIsSentAgainOnceSigned()
+        Program.Tap(HistoryRow("4"), "btnDiscontinue")
+        Dim dc = Program.WaitFor(GetType(frmOrderDC))
+        OrderTests.Choose(dc, "cboDCReason", 1)
+        Program.Tap(dc, "chkPhone")
+        Program.Tap(dc, "btnComplete")
+        Assert.Equal("Order Confirmation Warning", Program.AnswerMessageBox())
+        Dim sig = Program.WaitFor(GetType(frmOrderSignature))
+        Program.OnForm(sig, Sub()
+                                For Each s In {"Down 10 40", "Move 40 20", "Move 70 45", "Up 70 45"}
+                                    Dim p = s.Split(" "c)
+                                    GetType(Control).GetMethod("OnMouse" & p(0), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Program.Find(sig, "pnlSign"), {New MouseEventArgs(MouseButtons.Left, 1, CInt(p(1)), CInt(p(2)), 0)})
+                                Next
+                            End Sub)
+        Program.Tap(sig, "btnContinue")
+        Program.WaitFor(GetType(frmOrderSelect))
+        Assert.Equal("4", Store("orders").Find("ClinicalOrder_ID", "4")("Status"))
+        Assert.Equal("D/C Oxycodone 5 mg tablet", Store("orders").Rows.Last()("Detail"))
+    End Sub
+
+    <Fact>
+    Public Sub DiscontinuingWithoutAReasonIsRefused()
+        Program.Tap(HistoryRow("4"), "btnDiscontinue")
+        Dim dc = Program.WaitFor(GetType(frmOrderDC))
+        Program.TapLater(dc, "btnComplete")
+        Assert.Equal("Discontinue Order", Program.AnswerMessageBox())
+        Assert.Same(dc, Program.WaitFor(GetType(frmOrderDC)))
+        Assert.Equal("2", Store("orders").Find("ClinicalOrder_ID", "4")("Status"))
+    End Sub
+
+    <Fact>
+    Public Sub AnOrderIsPutOnHoldAndReleased()
+        Dim sel = HistoryRow("1")
+        Dim old = List(sel, "lbxHxSearch")
+        Program.Tap(sel, "btnHold")
+        Dim hold = Program.WaitFor(GetType(frmOrderHold))
+        Assert.True(Program.Read(hold, Function() Program.Find(hold, "DrugBarCurrent").Visible))
+        OrderTests.Choose(hold, "cbxReason", 3)
+        Dim day = Date.Today.AddDays(1).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
+        For Each f In {"txtStartDate", "txtEndDate"}
+            Program.Type(hold, f, day)
+        Next
+        Program.Type(hold, "txtStartTime", "9:00 AM")
+        Program.Type(hold, "txtEndTime", "5:00 PM")
+        Program.TapLater(hold, "btnQueueComplete")
+        sel = Program.WaitFor(GetType(frmOrderSelect))
+        Program.WaitUntil(Function() List(sel, "lbxHxSearch") IsNot old)
+        Dim o = Store("orders").Find("ClinicalOrder_ID", "1")
+        Assert.Equal(day & " 9:00 AM", o("HoldStart"))
+        Pick(sel, "lbxHxSearch", 7, "1")
+        Program.Tap(sel, "btnHold")
+        hold = Program.WaitFor(GetType(frmOrderHold))
+        OrderTests.Choose(hold, "cbxReason", 3)
+        Program.Tap(hold, "chkCancel")
+        Program.Tap(hold, "btnQueueComplete")
+        Program.WaitFor(GetType(frmOrderSelect))
+        Assert.Equal("", o("HoldStart"))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedTransmissionIsResentAndAnotherCancelled()
+        Program.Menu(Home(), "Transmissions")
+        Dim lst = Program.WaitFor(GetType(frmTransmissionList))
+        Pick(lst, "lbxBatches", 0, "2")
+        Program.Tap(lst, "btnNext")
+        Program.Tap(Program.WaitFor(GetType(frmTransmissionDetails)), "btnResendAll")
+        lst = Program.WaitFor(GetType(frmTransmissionList))
+        Assert.Equal("20", Store("transmissions").Find("Batch_ID", "2")("Status"))
+        Pick(lst, "lbxBatches", 0, "3")
+        Program.Tap(lst, "btnNext")
+        Program.Tap(Program.WaitFor(GetType(frmTransmissionDetails)), "btnCancel")
+        Assert.Equal("Transmission Canceled", Program.AnswerMessageBox())
+        Program.WaitFor(GetType(frmTransmissionList))
+        Assert.Equal("11", Store("transmissions").Find("Batch_ID", "3")("Status"))
+    End Sub
 End Class

@@ -5,7 +5,7 @@ Imports RENBEBEX.Main
 Public Class OrderTests
     Inherits ProgramTest
     ''' <summary>Signs in, opens the resident search as a resident screen's Order item does, and picks the resident.</summary>
-    Private Shared Function OpenOrderSelect(id As String) As Form
+    Friend Shared Function OpenOrderSelect(id As String) As Form
         Program.SignIn("nurse", "nurse1")
         Dim home = Program.WaitFor(GetType(frmHome))
         Program.OnForm(home, Sub()
@@ -24,19 +24,22 @@ Public Class OrderTests
         Return Program.Read(form, Function() CType(Program.Find(form, name), ListBoxExt).List)
     End Function
 
-    ''' <summary>Waits for the list to fill, then taps the first row whose column holds the value.</summary>
+    ''' <summary>Waits for the list to fill, then selects the first row whose column holds the value (a tap on a selected row would open it).</summary>
     Private Shared Sub Pick(form As Form, name As String, Optional col As Integer = 0, Optional value As String = Nothing)
         Program.WaitUntil(Function() List(form, name) IsNot Nothing)
         Program.OnForm(form, Sub()
                                  Dim lbx = CType(Program.Find(form, name), ListBoxExt)
                                  For i = 0 To lbx.List.Count - 1
-                                     If value Is Nothing OrElse lbx.List(i)(col) = value Then lbx.ClickItem(i) : Exit For
+                                     If value Is Nothing OrElse lbx.List(i)(col) = value Then
+                                         If lbx.SelectedRow <> i Then lbx.ClickItem(i)
+                                         Exit For
+                                     End If
                                  Next
                              End Sub)
     End Sub
 
     ''' <summary>Chooses a combo row as a tap on it does.</summary>
-    Private Shared Sub Choose(form As Form, name As String, row As Integer)
+    Friend Shared Sub Choose(form As Form, name As String, row As Integer)
         Program.OnForm(form, Sub()
                                  Dim cbx = Program.Find(form, name)
                                  CType(cbx, ComboBoxExt).SelectedRow = row
