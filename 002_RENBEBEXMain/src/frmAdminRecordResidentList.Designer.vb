@@ -478,7 +478,6 @@ Partial Class frmAdminRecordResidentList
         Me.tabMain.Controls.Add(Me.tabPRN)
         Me.tabMain.Controls.Add(Me.tabMonitor)
         Me.tabMain.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold)
-        Me.tabMain.Alignment = System.Windows.Forms.TabAlignment.Bottom
         Me.tabMain.Location = New System.Drawing.Point(-4, -4)
         Me.tabMain.SelectedIndex = 0
         Me.tabMain.Size = New System.Drawing.Size(248, 236)

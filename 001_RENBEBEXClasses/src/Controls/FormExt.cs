@@ -284,6 +284,13 @@ namespace RENBEBEX.Classes.Controls
         }
         #endregion
 
+        // Tab strips at the bottom, as the device draws them (the desktop puts them at the top, under the resident bar).
+        protected override void OnLoad(EventArgs e)
+        {
+            foreach (Control c in Controls) if (c is TabControl) ((TabControl)c).Alignment = TabAlignment.Bottom;
+            base.OnLoad(e);
+        }
+
         protected override void OnClick(EventArgs e)
         {
             if (AutoFocus)
