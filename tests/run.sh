@@ -10,11 +10,11 @@ status=0
 # A run that ends with no summary (mono aborting in libgdiplus' font clean-up now and then) is run once more.
 for tests in tests/*/bin/Debug/*.Tests.dll; do
   for try in 1 2; do
-    timeout 300 xvfb-run -a env MONO_IOMAP=all mono "$runner" "$tests" -noshadow -noappdomain -parallel none 2>&1 | tee /tmp/renbebex-run.log
+    xvfb-run -a timeout -s KILL 300 env MONO_IOMAP=all mono "$runner" "$tests" -noshadow -noappdomain -parallel none 2>&1 | tee /tmp/renbebex-run.log
     rc=${PIPESTATUS[0]}
+    cat /tmp/renbebex-run.log >> /tmp/renbebex-tests.log
     grep -q 'Total:' /tmp/renbebex-run.log && break
   done
-  cat /tmp/renbebex-run.log >> /tmp/renbebex-tests.log
   [ "$rc" = 0 ] || status=1
 done
 awk -F'[:,]' '/Total:/ { for (i = 1; i < NF; i++) { if ($i ~ /Total/) t += $(i+1); if ($i ~ /Failed/) f += $(i+1); if ($i ~ /Errors/) e += $(i+1) } }
