@@ -703,6 +703,10 @@ namespace RENBEBEX.Classes
             catch (ObjectDisposedException)
             {
             }
+            catch (InvalidOperationException) when (form.IsDisposed || !form.IsHandleCreated)
+            {
+                // Mono's answer for a form whose handle is already gone.
+            }
         }
 
         private void CloseFormInvoker()

@@ -106,14 +106,7 @@ Public Class Program
         Dim until = DateTime.Now.AddSeconds(seconds)
         Do
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                    Dim caption As String = Nothing
-                    OnForm(f, Sub()
-                                  caption = f.Text
-                                  f.Close()
-                              End Sub)
-                    Return caption
-                End If
+                If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then Return Dismiss(f, Sub() f.Close())
             Next
             Assert.True(DateTime.Now < until, "no message box came up")
             Thread.Sleep(50)
@@ -170,11 +163,21 @@ Public Class Program
                       box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
                       Return box IsNot Nothing
                   End Function)
+        Return Dismiss(box, Sub() box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = button).PerformClick())
+    End Function
+
+    ' Mono drops an answer given before the box's modal loop runs, so it is given again until the box is gone.
+    Private Shared Function Dismiss(box As Form, answer As Action) As String
         Dim caption As String = Nothing
-        OnForm(box, Sub()
-                        caption = box.Text
-                        box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
-                    End Sub)
+        OnForm(box, Sub() caption = box.Text)
+        Do
+            Try
+                OnForm(box, Sub() If box.Visible Then answer())
+            Catch When box.IsDisposed
+                Exit Do
+            End Try
+            Thread.Sleep(100)
+        Loop While Not box.IsDisposed AndAlso box.Visible
         Return caption
     End Function
 

@@ -370,8 +370,9 @@ public class Transaction
 		thrdRunner = new Thread(new ThreadStart(PerformInThread));
 		thrdMonitor = new Thread(new ThreadStart(MonitorInThread));
 
-		thrdRunner.Start();
+		// The monitor starts first: a runner that ends at once stops and clears it.
 		thrdMonitor.Start();
+		thrdRunner.Start();
 	}
 
 	/// Kills in-process thread.
