@@ -88,7 +88,12 @@ Public Class AdminRecordTests
         Choose(doc, "cbxReason", "Resident refused")
         Program.Tap(doc, "btnSave")
 
-        Program.WaitUntil(Function() Program.Server.Store("adminschedule").Where(Function(a) a("ClinicalOrder_ID") = "7006" AndAlso a("Status") = "3").Any())
+        ' The server adds the documented copy to the table while it is read here.
+        Program.WaitUntil(Function()
+                              SyncLock Program.Server.Store
+                                  Return Program.Server.Store("adminschedule").Where(Function(a) a("ClinicalOrder_ID") = "7006" AndAlso a("Status") = "3").Any()
+                              End SyncLock
+                          End Function)
         Dim given = Program.Server.Store("adminschedule").Where(Function(a) a("ClinicalOrder_ID") = "7006" AndAlso a("Status") = "3").Single()
         Listed("lbxPRN", "7006", 9, given("DocOn"))
         Assert.Equal({"2", "2"}, {given("Documentation"), given("Reason")})
