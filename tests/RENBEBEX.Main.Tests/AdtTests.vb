@@ -1,23 +1,9 @@
-Imports System.Reflection
 Imports RENBEBEX.Classes
 Imports RENBEBEX.Classes.Controls
 Imports RENBEBEX.Main
 
 Public Class AdtTests
     Inherits ProgramTest
-    ''' <summary>Picks a row of a combo box as a tap in its list does.</summary>
-    Friend Shared Sub Choose(form As Form, name As String, row As Integer)
-        Dim cbx = CType(Program.Find(form, name), ComboBoxExt)
-        Program.OnForm(form, Sub()
-                                 cbx.SelectedRow = row
-                                 GetType(ComboBoxExt).GetMethod("OnItemActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbx, New Object() {New ItemEventArgs(row)})
-                             End Sub)
-    End Sub
-
-    Friend Shared Function Rows(form As Form, name As String) As Table.List
-        Return Program.Read(form, Function() CType(Program.Find(form, name), Object).List)
-    End Function
-
     Private Shared Function Resident(id As String) As Stubs.Server.Rec
         Return Program.Server.Store("residents").Find("Resident_ID", id)
     End Function
@@ -48,7 +34,7 @@ Public Class AdtTests
         Program.Tap(Program.WaitFor(GetType(frmHome)), "pictADT")
         Program.Tap(Program.WaitFor(GetType(frmADT)), "pictAdmissions")
         Dim adm = Program.WaitFor(GetType(frmAdmissions))
-        Dim list = Rows(adm, "lbxAdmissions")
+        Dim list = Program.List(adm, "lbxAdmissions")
         Assert.Equal(1, list.Count)
         Assert.Equal("1005", list(0)(1))
         Assert.Equal("202-A", list(0)(3))
@@ -60,11 +46,11 @@ Public Class AdtTests
     <Fact>
     Public Sub BedChangeToAFreeBedMovesTheResident()
         Dim tr = OpenForResident("1003", GetType(frmTransfer))
-        Choose(tr, "cbxType", 1)
-        Dim rooms = Rows(tr, "cbxRoom")
-        Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "102"))
-        Assert.Equal({"B", "102B"}, {Rows(tr, "cbxBed")(1)(0), Rows(tr, "cbxBed")(1)(1)})
-        Choose(tr, "cbxBed", 1)
+        Program.Choose(tr, "cbxType", 1)
+        Dim rooms = Program.List(tr, "cbxRoom")
+        Program.Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "102"))
+        Assert.Equal({"B", "102B"}, {Program.List(tr, "cbxBed")(1)(0), Program.List(tr, "cbxBed")(1)(1)})
+        Program.Choose(tr, "cbxBed", 1)
         Program.Type(tr, "txtReason", "Closer to the station")
         Program.Tap(tr, "btnSave")
         Program.WaitFor(GetType(frmADT))
@@ -74,11 +60,11 @@ Public Class AdtTests
     <Fact>
     Public Sub BedChangeToAnOccupiedBedIsRefused()
         Dim tr = OpenForResident("1003", GetType(frmTransfer))
-        Choose(tr, "cbxType", 1)
-        Dim rooms = Rows(tr, "cbxRoom")
-        Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "101"))
-        Assert.Equal("A (occupied)", Rows(tr, "cbxBed")(0)(0))
-        Choose(tr, "cbxBed", 0)
+        Program.Choose(tr, "cbxType", 1)
+        Dim rooms = Program.List(tr, "cbxRoom")
+        Program.Choose(tr, "cbxRoom", Enumerable.Range(0, rooms.Count).First(Function(i) rooms(i)(1) = "101"))
+        Assert.Equal("A (occupied)", Program.List(tr, "cbxBed")(0)(0))
+        Program.Choose(tr, "cbxBed", 0)
         Program.Type(tr, "txtReason", "Move")
         Program.Tap(tr, "btnSave")
         Program.AnswerMessageBox()
@@ -90,10 +76,10 @@ Public Class AdtTests
     Public Sub DischargeSetsTheStatusFreesTheBedAndPrints()
         Dim triggers = Program.Server.Triggers
         Dim dc = OpenForResident("1002", GetType(frmDischarge))
-        Choose(dc, "cbxDisp", 0)
-        Choose(dc, "cbxAssess", 1)
+        Program.Choose(dc, "cbxDisp", 0)
+        Program.Choose(dc, "cbxAssess", 1)
         Program.OnForm(dc, Sub() CType(Program.Find(dc, "chkPrint"), CheckBox).Checked = True)
-        Choose(dc, "cboPrinter", 0)
+        Program.Choose(dc, "cboPrinter", 0)
         Program.TapLater(dc, "btnSave")
         Assert.Equal("Discontinue Order", Program.Answer("OK"))
         Program.WaitFor(GetType(frmADT))
@@ -111,7 +97,7 @@ Public Class AdtTests
         Dim census = Program.WaitFor(GetType(frmCensusSummary))
         Assert.Equal("8", Program.Read(census, Function() Program.Find(census, "lblTotalValue").Text))
         Assert.Equal("66%", Program.Read(census, Function() Program.Find(census, "lblRateValue").Text))
-        Dim units = Rows(census, "lbxUnits")
+        Dim units = Program.List(census, "lbxUnits")
         Assert.Equal({"East Wing", "10", "5", "71%", "1"}, Enumerable.Range(0, 5).Select(Function(i) units(0)(i)))
         Program.Tap(census, "btnNext")
         Dim search = Program.WaitFor(GetType(frmResidentSearch))

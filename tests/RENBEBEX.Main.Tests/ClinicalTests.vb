@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports RENBEBEX.Classes
 Imports RENBEBEX.Classes.Controls
 Imports RENBEBEX.Main
@@ -32,15 +31,6 @@ Public Class ClinicalTests
                                   End Function)
     End Function
 
-    ''' <summary>Picks a row of a drop-down list as a tap on it does.</summary>
-    Private Shared Sub Pick(form As Form, name As String, row As Integer)
-        Program.OnForm(form, Sub()
-                                 Dim c = CType(Program.Find(form, name), ComboBoxExt)
-                                 c.SelectedRow = row
-                                 GetType(ComboBoxExt).GetMethod("OnItemActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New ItemEventArgs(row)})
-                             End Sub)
-    End Sub
-
     ''' <summary>Selects a row as a tap on it does.</summary>
     Private Shared Sub SelectRow(form As Form, name As String, row As Integer)
         Program.OnForm(form, Sub()
@@ -69,7 +59,7 @@ Public Class ClinicalTests
         Assert.Equal(0, Rows(list, "lbxAllergy"))
         Program.Tap(list, "btnAdd")
         Dim detail = Program.WaitFor(GetType(frmResidentAllergyDetail))
-        Pick(detail, "cbxType", 1)
+        Program.Choose(detail, "cbxType", 1)
         Program.Tap(detail, "btnSearch")
         Dim search = Program.WaitFor(GetType(frmResidentAllergySearch))
         Program.Type(search, "txtDesc", "lat")
@@ -78,7 +68,7 @@ Public Class ClinicalTests
         Program.Tap(search, "btnSave")
         detail = Program.WaitFor(GetType(frmResidentAllergyDetail))
         Assert.Equal("Latex", Program.Read(detail, Function() Program.Find(detail, "txtAllergicTo").Text))
-        Pick(detail, "cbxSeverity", 2)
+        Program.Choose(detail, "cbxSeverity", 2)
         Program.Type(detail, "txtReaction", "Rash")
         Program.Tap(detail, "btnSave")
         list = Program.WaitFor(GetType(frmResidentAllergyList))
@@ -158,8 +148,8 @@ Public Class ClinicalTests
         Dim list = Open("1004", GetType(frmResidentClinicalMonitorList), Sub() frmResidentClinicalMonitorList.DisplayForm())
         Program.Tap(list, "btnAdd")
         Dim detail = Program.WaitFor(GetType(frmResidentClinicalMonitorDetail))
-        Pick(detail, "cbxType", 9)
-        Pick(detail, "cbxUnit", 1)
+        Program.Choose(detail, "cbxType", 9)
+        Program.Choose(detail, "cbxUnit", 1)
         Dim value = CType(Program.Find(detail, "txtValue1"), TextBoxExt)
         detail.BeginInvoke(New MethodInvoker(Sub() value.strExternal = "1000.5"))
         Assert.Equal("Validation Error", Program.AnswerMessageBox())

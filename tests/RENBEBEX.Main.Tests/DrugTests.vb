@@ -6,7 +6,7 @@ Public Class DrugTests
         Program.Type(form, "txtDrugSearch", text)
         Program.Tap(form, "btnDrugSearchGo")
         Program.WaitFor(form.GetType())
-        Return AdtTests.Rows(form, "lbxDrugSearch")
+        Return Program.List(form, "lbxDrugSearch")
     End Function
 
     Private Shared Function OpenReferences() As Form
@@ -24,7 +24,7 @@ Public Class DrugTests
         Program.Tap(drugs, "btnNext")
         Dim info = Program.WaitFor(GetType(frmDrugInfo))
         Assert.Equal("Prevents and treats blood clots.", Program.Read(info, Function() Program.Find(info, "txtInfo").Text))
-        Assert.Equal(3, AdtTests.Rows(info, "cboSelectInfo").Count)
+        Assert.Equal(3, Program.List(info, "cboSelectInfo").Count)
         Dim triggers = Program.Server.Triggers
         Program.Tap(info, "btnPrint")
         Program.Tap(info, "btnPOPrint")
@@ -44,7 +44,7 @@ Public Class DrugTests
         Program.Tap(screen, "btnAdd")
         Program.Tap(screen, "btnNext")
         Dim result = Program.WaitFor(GetType(frmDrugScreenResult))
-        Dim rows = AdtTests.Rows(result, "lbxResults")
+        Dim rows = Program.List(result, "lbxResults")
         Assert.Equal(1, rows.Count)
         Assert.Equal({"1", "Warfarin 5 mg tablet / Aspirin 81 mg tablet"}, {rows(0)(0), rows(0)(1)})
     End Sub

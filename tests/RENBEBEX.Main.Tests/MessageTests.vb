@@ -22,14 +22,14 @@ Public Class MessageTests
         Dim messages = Program.Server.Store("messages").Rows
         Dim before = messages.Count
         Dim add = Compose(OpenMessages("nurse"), "Cart")
-        Dim users = AdtTests.Rows(add, "cmbTo")
-        AdtTests.Choose(add, "cmbTo", Enumerable.Range(0, users.Count).First(Function(i) users(i)(0) = "6"))
+        Dim users = Program.List(add, "cmbTo")
+        Program.Choose(add, "cmbTo", Enumerable.Range(0, users.Count).First(Function(i) users(i)(0) = "6"))
         Program.Tap(add, "btnSend")
         Program.WaitFor(GetType(frmMessageList))
         Assert.Equal({"1", "6", "Cart", "1"}, {"From_Users_ID", "To_Users_ID", "Subject", "Status"}.Select(Function(c) messages.Last()(c)))
 
         Dim list = OpenMessages("cna")
-        Assert.Equal("Cart", AdtTests.Rows(list, "lbxMessages")(0)(3))
+        Assert.Equal("Cart", Program.List(list, "lbxMessages")(0)(3))
         Program.Tap(list, "btnView")
         Dim detail = Program.WaitFor(GetType(frmMessageDetailStandard))
         Assert.Equal("Please check the cart.", Program.Read(detail, Function() Program.Find(detail, "txtMessage").Text))
@@ -43,8 +43,8 @@ Public Class MessageTests
         Assert.Equal({"6", "1", "Re: Cart"}, {"From_Users_ID", "To_Users_ID", "Subject"}.Select(Function(c) messages.Last()(c)))
 
         list = Program.WaitFor(GetType(frmMessageList))
-        AdtTests.Choose(list, "cmbStatus", 1)
-        Program.WaitUntil(Function() AdtTests.Rows(list, "lbxMessages") IsNot Nothing)
+        Program.Choose(list, "cmbStatus", 1)
+        Program.WaitUntil(Function() Program.List(list, "lbxMessages") IsNot Nothing)
         Program.Tap(Program.WaitFor(GetType(frmMessageList)), "btnView")
         detail = Program.WaitFor(GetType(frmMessageDetailStandard))
         Program.TapLater(detail, "btnDelete")

@@ -8,20 +8,6 @@ Public Class OrderFollowUpTests
         Return Program.Server.Store(name)
     End Function
 
-    Private Shared Function List(form As Form, name As String) As Table.List
-        Return Program.Read(form, Function() CType(Program.Find(form, name), ListBoxExt).List)
-    End Function
-
-    ''' <summary>Waits for the list to hold a row whose column has the value, and selects it.</summary>
-    Private Shared Sub Pick(form As Form, name As String, col As Integer, value As String)
-        Program.WaitUntil(Function() List(form, name) IsNot Nothing AndAlso List(form, name).Cast(Of Table.Row).Any(Function(r) CStr(r(col)) = value))
-        Program.OnForm(form, Sub()
-                                 Dim lbx = CType(Program.Find(form, name), ListBoxExt)
-                                 Dim i = lbx.List.Cast(Of Table.Row).ToList().FindIndex(Function(r) CStr(r(col)) = value)
-                                 If lbx.SelectedRow <> i Then lbx.ClickItem(i)
-                             End Sub)
-    End Sub
-
     ''' <summary>A form type the program keeps to itself.</summary>
     Private Shared Function Friendly(name As String) As Type
         Return GetType(frmHome).Assembly.GetType("RENBEBEX.Main." & name)
@@ -36,18 +22,18 @@ Public Class OrderFollowUpTests
     Public Sub AnOrderRequestIsQueuedAndShownInItsDetails()
         Program.Menu(Home(), "Order Review")
         Dim lst = Program.WaitFor(Friendly("frmRequestList"))
-        Pick(lst, "lbxResidents", 4, "1003")
+        Program.Pick(lst, "lbxResidents", 4, "1003")
         Program.Tap(lst, "btnNext")
         Dim det = Program.WaitFor(Friendly("frmRequestDetails"))
-        Pick(det, "lbxOrders", 0, "6")
+        Program.Pick(det, "lbxOrders", 0, "6")
         Program.Tap(det, "btnNew")
         Dim req = Program.WaitFor(GetType(frmRequestNew))
         Program.Type(req, "txtFindings", "Swallowing is hard")
         Program.Tap(req, "btnQueue")
         det = Program.WaitFor(Friendly("frmRequestDetails"))
         Dim id = Store("orders").Rows.Last()("ClinicalOrder_ID")
-        Pick(det, "lbxOrders", 0, id)
-        Dim rows = List(det, "lbxOrders")
+        Program.Pick(det, "lbxOrders", 0, id)
+        Dim rows = Program.List(det, "lbxOrders")
         Assert.Equal("Medication request: Swallowing is hard", CStr(rows(rows.Count - 1)(2)))
     End Sub
 
@@ -58,10 +44,10 @@ Public Class OrderFollowUpTests
         Dim count = CInt(Program.Read(h, Function() Program.Find(h, "lblNotChartedValue").Text))
         Program.Tap(h, "pictTranscribed")
         Dim lst = Program.WaitFor(GetType(frmTranscribedList))
-        Pick(lst, "lbxResidents", 1, "1002")
+        Program.Pick(lst, "lbxResidents", 1, "1002")
         Program.Tap(lst, "btnNext")
         Dim det = Program.WaitFor(GetType(frmTranscribedDetails))
-        Pick(det, "lbxOrders", 0, "5")
+        Program.Pick(det, "lbxOrders", 0, "5")
         Program.Tap(det, "btnTranscribe")
         Program.WaitUntil(Function() Store("orders").Find("ClinicalOrder_ID", "5")("Transcribed") = "1")
         Program.Tap(det, "btnBack")
@@ -75,7 +61,7 @@ Public Class OrderFollowUpTests
     Private Shared Function HistoryRow(id As String) As Form
         Dim sel = OrderTests.OpenOrderSelect("1001")
         Program.OnForm(sel, Sub() CType(Program.Find(sel, "tabMain"), TabControl).SelectedIndex = 2)
-        Pick(sel, "lbxHxSearch", 7, id)
+        Program.Pick(sel, "lbxHxSearch", 7, id)
         Return sel
     End Function
 
@@ -83,7 +69,7 @@ Public Class OrderFollowUpTests
     Public Sub ADiscontinueNeedingASignatureIsSentAgainOnceSigned()
         Program.Tap(HistoryRow("4"), "btnDiscontinue")
         Dim dc = Program.WaitFor(GetType(frmOrderDC))
-        OrderTests.Choose(dc, "cboDCReason", 1)
+        Program.Choose(dc, "cboDCReason", 1)
         Program.Tap(dc, "chkPhone")
         Program.Tap(dc, "btnComplete")
         Assert.Equal("Order Confirmation Warning", Program.AnswerMessageBox())
@@ -113,11 +99,11 @@ Public Class OrderFollowUpTests
     <Fact>
     Public Sub AnOrderIsPutOnHoldAndReleased()
         Dim sel = HistoryRow("1")
-        Dim old = List(sel, "lbxHxSearch")
+        Dim old = Program.List(sel, "lbxHxSearch")
         Program.Tap(sel, "btnHold")
         Dim hold = Program.WaitFor(GetType(frmOrderHold))
         Assert.True(Program.Read(hold, Function() Program.Find(hold, "DrugBarCurrent").Visible))
-        OrderTests.Choose(hold, "cbxReason", 3)
+        Program.Choose(hold, "cbxReason", 3)
         Dim day = Date.Today.AddDays(1).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
         For Each f In {"txtStartDate", "txtEndDate"}
             Program.Type(hold, f, day)
@@ -126,13 +112,13 @@ Public Class OrderFollowUpTests
         Program.Type(hold, "txtEndTime", "5:00 PM")
         Program.TapLater(hold, "btnQueueComplete")
         sel = Program.WaitFor(GetType(frmOrderSelect))
-        Program.WaitUntil(Function() List(sel, "lbxHxSearch") IsNot old)
+        Program.WaitUntil(Function() Program.List(sel, "lbxHxSearch") IsNot old)
         Dim o = Store("orders").Find("ClinicalOrder_ID", "1")
         Assert.Equal(day & " 9:00 AM", o("HoldStart"))
-        Pick(sel, "lbxHxSearch", 7, "1")
+        Program.Pick(sel, "lbxHxSearch", 7, "1")
         Program.Tap(sel, "btnHold")
         hold = Program.WaitFor(GetType(frmOrderHold))
-        OrderTests.Choose(hold, "cbxReason", 3)
+        Program.Choose(hold, "cbxReason", 3)
         Program.Tap(hold, "chkCancel")
         Program.Tap(hold, "btnQueueComplete")
         Program.WaitFor(GetType(frmOrderSelect))
@@ -143,12 +129,12 @@ Public Class OrderFollowUpTests
     Public Sub AFailedTransmissionIsResentAndAnotherCancelled()
         Program.Menu(Home(), "Transmissions")
         Dim lst = Program.WaitFor(GetType(frmTransmissionList))
-        Pick(lst, "lbxBatches", 0, "2")
+        Program.Pick(lst, "lbxBatches", 0, "2")
         Program.Tap(lst, "btnNext")
         Program.Tap(Program.WaitFor(GetType(frmTransmissionDetails)), "btnResendAll")
         lst = Program.WaitFor(GetType(frmTransmissionList))
         Assert.Equal("20", Store("transmissions").Find("Batch_ID", "2")("Status"))
-        Pick(lst, "lbxBatches", 0, "3")
+        Program.Pick(lst, "lbxBatches", 0, "3")
         Program.Tap(lst, "btnNext")
         Program.Tap(Program.WaitFor(GetType(frmTransmissionDetails)), "btnCancel")
         Assert.Equal("Transmission Canceled", Program.AnswerMessageBox())

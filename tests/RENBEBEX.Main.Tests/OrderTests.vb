@@ -15,44 +15,17 @@ Public Class OrderTests
         Dim search = Program.WaitFor(GetType(frmResidentSearch))
         Program.Type(search, "txtLast", Program.Server.Store("residents").Find("Resident_ID", id)("Last_Name"))
         Program.Tap(search, "btnSearch")
-        Pick(search, "lbxResident", 0, id)
+        Program.Pick(search, "lbxResident", 0, id)
         Program.Tap(search, "btnNext")
         Return Program.WaitFor(GetType(frmOrderSelect))
     End Function
-
-    Private Shared Function List(form As Form, name As String) As Table.List
-        Return Program.Read(form, Function() CType(Program.Find(form, name), ListBoxExt).List)
-    End Function
-
-    ''' <summary>Waits for the list to fill, then selects the first row whose column holds the value (a tap on a selected row would open it).</summary>
-    Private Shared Sub Pick(form As Form, name As String, Optional col As Integer = 0, Optional value As String = Nothing)
-        Program.WaitUntil(Function() List(form, name) IsNot Nothing)
-        Program.OnForm(form, Sub()
-                                 Dim lbx = CType(Program.Find(form, name), ListBoxExt)
-                                 For i = 0 To lbx.List.Count - 1
-                                     If value Is Nothing OrElse lbx.List(i)(col) = value Then
-                                         If lbx.SelectedRow <> i Then lbx.ClickItem(i)
-                                         Exit For
-                                     End If
-                                 Next
-                             End Sub)
-    End Sub
-
-    ''' <summary>Chooses a combo row as a tap on it does.</summary>
-    Friend Shared Sub Choose(form As Form, name As String, row As Integer)
-        Program.OnForm(form, Sub()
-                                 Dim cbx = Program.Find(form, name)
-                                 CType(cbx, ComboBoxExt).SelectedRow = row
-                                 GetType(ComboBoxExt).GetMethod("OnItemActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cbx, {New ItemEventArgs(row)})
-                             End Sub)
-    End Sub
 
     ''' <summary>Finds a drug by name, picks it, fills the SIG, a schedule and a diagnosis and queues the order.</summary>
     Private Shared Function StartDrugOrder(text As String, medId As String) As Form
         Dim sel = OpenOrderSelect("1001")
         Program.Type(sel, "txtDrugSearch", text)
         Program.Tap(sel, "btnDrugSearch")
-        Pick(sel, "lbxBasicSearch", 0, medId)
+        Program.Pick(sel, "lbxBasicSearch", 0, medId)
         Program.Tap(sel, "btnNext")
         Return Program.WaitFor(GetType(frmOrderDetail))
     End Function
@@ -62,11 +35,11 @@ Public Class OrderTests
         Dim det = StartDrugOrder("acet", "105")
         Dim draft = Program.Server.Store("orders").Rows.Last()
         Assert.Equal("0", draft("Status"))
-        Pick(det, "lbxSIGSelect")
+        Program.Pick(det, "lbxSIGSelect")
         Program.Tap(det, "btnSchedLibrarySearch")
-        Pick(det, "lbxSchedLibrary", 1, "Three times daily")
-        Program.WaitUntil(Function() List(det, "lbxSchedSelect") IsNot Nothing)
-        Pick(det, "lbxDxHx")
+        Program.Pick(det, "lbxSchedLibrary", 1, "Three times daily")
+        Program.WaitUntil(Function() Program.List(det, "lbxSchedSelect") IsNot Nothing)
+        Program.Pick(det, "lbxDxHx")
         Program.Tap(det, "btnNext")
         Dim conf = Program.WaitFor(GetType(frmOrderConfirm))
         Program.OnForm(conf, Sub() CType(Program.Find(conf, "tabMain"), TabControl).SelectedIndex = 2)
@@ -82,16 +55,16 @@ Public Class OrderTests
         Dim sel = OpenOrderSelect("1001")
         Program.Type(sel, "txtDrugSearch", "amox")
         Program.Tap(sel, "btnDrugSearch")
-        Pick(sel, "lbxBasicSearch", 6, "3")
+        Program.Pick(sel, "lbxBasicSearch", 6, "3")
         Assert.Equal("1", Program.Read(sel, Function() CType(Program.Find(sel, "lbxBasicSearch"), ListBoxExt).List(0)(4)))
         Program.Tap(sel, "btnDUR")
         Dim dur = Program.WaitFor(GetType(frmDURAlert))
-        Dim alert = List(dur, "lbxDURAlerts")(0)
+        Dim alert = Program.List(dur, "lbxDURAlerts")(0)
         Assert.Equal({"1", "Allergy", "Penicillin"}, {alert(0), alert(1), alert(2)})
         Program.Tap(dur, "btnAlt")
         Dim alt = Program.WaitFor(GetType(frmDrugAlt))
-        Program.WaitUntil(Function() List(alt, "lbxAlternatives") IsNot Nothing)
-        Assert.Equal({"114", "113"}, List(alt, "lbxAlternatives").Cast(Of Table.Row).Select(Function(r) r(0)).ToArray())
+        Program.WaitUntil(Function() Program.List(alt, "lbxAlternatives") IsNot Nothing)
+        Assert.Equal({"114", "113"}, Program.List(alt, "lbxAlternatives").Cast(Of Table.Row).Select(Function(r) r(0)).ToArray())
     End Sub
 
     <Fact>
@@ -101,16 +74,16 @@ Public Class OrderTests
         Dim groups = Function() Program.Server.Store("orderschedules").Where(Function(g) g("ClinicalOrder_ID") = id).ToList()
         Program.OnForm(det, Sub() CType(Program.Find(det, "tabMain"), TabControl).SelectedIndex = 1)
         Program.Tap(det, "btnSchedLibrarySearch")
-        Pick(det, "lbxSchedLibrary", 1, "Daily at 9 AM")
-        Program.WaitUntil(Function() List(det, "lbxSchedSelect") IsNot Nothing)
+        Program.Pick(det, "lbxSchedLibrary", 1, "Daily at 9 AM")
+        Program.WaitUntil(Function() Program.List(det, "lbxSchedSelect") IsNot Nothing)
         Program.Tap(det, "rdoBuildSched")
-        Choose(det, "cbxSchedAdd", 2)
-        Choose(det, "cbxSchedType", 3)
+        Program.Choose(det, "cbxSchedAdd", 2)
+        Program.Choose(det, "cbxSchedType", 3)
         Program.Tap(det, "btnSchedAdd")
-        Program.WaitUntil(Function() List(det, "lbxSchedSelect").Count = 2)
+        Program.WaitUntil(Function() Program.List(det, "lbxSchedSelect").Count = 2)
         Assert.Equal({"Then", "PRN"}, {groups()(1)("AddType"), groups()(1)("Rotation")})
         Program.OnForm(det, Sub() GetType(frmOrderDetail).GetMethod("UpdateScheduleListRemoveItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(det, {groups()(1)("Group_ID")}))
-        Program.WaitUntil(Function() List(det, "lbxSchedSelect").Count = 1)
+        Program.WaitUntil(Function() Program.List(det, "lbxSchedSelect").Count = 1)
         Assert.Equal("Every 1 Day(s) 09:00", Program.Server.Store("orders").Find("ClinicalOrder_ID", id)("Schedule_Desc"))
         Assert.Single(groups())
     End Sub
@@ -128,7 +101,7 @@ Public Class OrderTests
     Public Sub AStandingOrderShowsInHistoryAndOrderInfo()
         Dim sel = OpenOrderSelect("1001")
         Program.OnForm(sel, Sub() CType(Program.Find(sel, "tabMain"), TabControl).SelectedIndex = 2)
-        Pick(sel, "lbxHxSearch", 7, "1")
+        Program.Pick(sel, "lbxHxSearch", 7, "1")
         Program.Tap(sel, "btnDetails")
         Dim info = Program.WaitFor(GetType(frmOrderInfo))
         Assert.Equal({"Lisinopril 10 mg tablet", "Standing", "401.9-Essential hypertension"},

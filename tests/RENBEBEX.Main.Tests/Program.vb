@@ -181,6 +181,31 @@ Public Class Program
         Return caption
     End Function
 
+    ''' <summary>The rows of a list or combo box.</summary>
+    Public Shared Function List(form As Form, name As String) As Table.List
+        Return Read(form, Function() CType(Find(form, name), Object).List)
+    End Function
+
+    ''' <summary>Chooses a combo box row as a tap on its drop-down list does.</summary>
+    Public Shared Sub Choose(form As Form, name As String, row As Integer)
+        OnForm(form, Sub()
+                         Dim cbx = CType(Find(form, name), Controls.ComboBoxExt)
+                         cbx.SelectedRow = row
+                         GetType(Controls.ComboBoxExt).GetMethod("OnItemActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbx, {New Controls.ItemEventArgs(row)})
+                     End Sub)
+    End Sub
+
+    ''' <summary>Waits for the list to hold a row whose column has the value (any row, without a value) and taps the first, unless it is selected already (a tap on a selected row opens it).</summary>
+    Public Shared Sub Pick(form As Form, name As String, Optional col As Integer = 0, Optional value As String = Nothing)
+        Dim match As Func(Of Table.Row, Boolean) = Function(r) value Is Nothing OrElse CStr(r(col)) = value
+        WaitUntil(Function() List(form, name) IsNot Nothing AndAlso List(form, name).Cast(Of Table.Row).Any(match))
+        OnForm(form, Sub()
+                         Dim lbx = CType(Find(form, name), Controls.ListBoxExt)
+                         Dim i = lbx.List.Cast(Of Table.Row).ToList().FindIndex(Function(r) match(r))
+                         If lbx.SelectedRow <> i Then lbx.ClickItem(i)
+                     End Sub)
+    End Sub
+
     Public Shared Sub Type(form As Form, name As String, text As String)
         OnForm(form, Sub() Find(form, name).Text = text)
     End Sub

@@ -15,15 +15,6 @@ Public Class SessionTests
         Return CType(form.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Control)
     End Function
 
-    ' Picks a row of a combo box as a tap on the drop-down list does.
-    Private Shared Sub Pick(form As Form, name As String, row As Integer)
-        Program.OnForm(form, Sub()
-                                 Dim c = CType(Program.Find(form, name), ComboBoxExt)
-                                 c.SelectedRow = row
-                                 GetType(ComboBoxExt).GetMethod("OnItemActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New ItemEventArgs(row)})
-                             End Sub)
-    End Sub
-
     ' Draws one stroke on the form's signature panel.
     Private Shared Sub Sign(form As Form)
         Dim pnl = Program.Find(form, "pnlSign")
@@ -90,12 +81,12 @@ Public Class SessionTests
     Public Sub AssignmentChosenIsKeptAndShownInTheMenu()
         Program.SignIn("cna", "cna1")
         Dim f = Program.WaitFor(GetType(frmSelectAssignment))
-        Pick(f, "cbxFacility", 1)
+        Program.Choose(f, "cbxFacility", 1)
         Program.WaitFor(GetType(frmSelectAssignment))
         Assert.Equal(3, Program.Read(f, Function() CType(Program.Find(f, "cbxUnit"), ComboBoxExt).List.Count))
-        Pick(f, "cbxUnit", 1)
-        Pick(f, "cbxShift", 2)
-        Pick(f, "cbxAssign", 2)
+        Program.Choose(f, "cbxUnit", 1)
+        Program.Choose(f, "cbxShift", 2)
+        Program.Choose(f, "cbxAssign", 2)
         Program.Tap(f, "btnNext")
         Dim home = Program.WaitFor(GetType(frmHome))
         Assert.Equal("EW/B", Program.Read(home, Function() FormRunner.CurrentFormRunner().menuAssignment.Text))
