@@ -245,7 +245,7 @@ namespace Stubs.Server
 		Resp ResidentOrderHistoryQuery(Req q)
 		{
 			string more;
-			var rows = Page(Store["orders"].Where(o => o["Resident_ID"] == q[2] && o["Status"] != "0" && (q[3] != "0" || o["Base"] != "3")).OrderByDescending(o => { DateTime d; DateTime.TryParse(o["PlacedOn"], CultureInfo.InvariantCulture, DateTimeStyles.None, out d); return d; }), q[4], out more);
+			var rows = Page(Store["orders"].Where(o => o["Resident_ID"] == q[2] && o["Status"] != "0" && (q[3] != "0" || o["Base"] != "3")).OrderByDescending(Placed), q[4], out more);
 			return Ok(rows.Count.ToString(), more, Tab(rows.Select(o => { var h = HistoryRow(o); return new[] { h[0], h[1], h[3], h[4], h[7], h[9], h[10], o["PlacedOn"].Split(' ')[0] }; })), "0");
 		}
 	}
