@@ -25,10 +25,8 @@ Public Class ClinicalTests
     End Function
 
     Private Shared Function Rows(form As Form, name As String) As Integer
-        Return Program.Read(form, Function()
-                                      Dim l = CType(Program.Find(form, name), ListBoxExt).List
-                                      Return If(l Is Nothing, 0, l.Count)
-                                  End Function)
+        Dim l = Program.List(form, name)
+        Return If(l Is Nothing, 0, l.Count)
     End Function
 
     ''' <summary>Selects a row as a tap on it does.</summary>
@@ -134,7 +132,7 @@ Public Class ClinicalTests
 
         TapCell(list, "lbxDiagnosis", 1, 3)
         Program.WaitUntil(Function() Val(first("SequenceNumber")) > Val(second("SequenceNumber")))
-        Program.WaitUntil(Function() Program.Read(list, Function() CType(Program.Find(list, "lbxDiagnosis"), ListBoxExt).List(0)(2)) = "250.00")
+        Program.WaitUntil(Function() Program.List(list, "lbxDiagnosis")(0)(2) = "250.00")
 
         Program.WaitFor(GetType(frmResidentDiagnosisList))
         SelectRow(list, "lbxDiagnosis", 0)
@@ -164,7 +162,7 @@ Public Class ClinicalTests
         Program.WaitUntil(Function() Rows(list, "lbxClinical") = 1)
         Dim saved = Store("monitors").Find("Resident_ID", "1004")
         Assert.Equal({"9", "150.50", "kg", "0"}, {saved("Type"), saved("Value1"), saved("Unit"), saved("Status")})
-        Assert.Equal("150.50 kg", Program.Read(list, Function() CType(Program.Find(list, "lbxClinical"), ListBoxExt).List(0)(7)))
+        Assert.Equal("150.50 kg", Program.List(list, "lbxClinical")(0)(7))
     End Sub
 
     <Fact>

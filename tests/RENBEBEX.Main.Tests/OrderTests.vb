@@ -56,7 +56,7 @@ Public Class OrderTests
         Program.Type(sel, "txtDrugSearch", "amox")
         Program.Tap(sel, "btnDrugSearch")
         Program.Pick(sel, "lbxBasicSearch", 6, "3")
-        Assert.Equal("1", Program.Read(sel, Function() CType(Program.Find(sel, "lbxBasicSearch"), ListBoxExt).List(0)(4)))
+        Assert.Equal("1", Program.List(sel, "lbxBasicSearch")(0)(4))
         Program.Tap(sel, "btnDUR")
         Dim dur = Program.WaitFor(GetType(frmDURAlert))
         Dim alert = Program.List(dur, "lbxDURAlerts")(0)

@@ -15,9 +15,8 @@ Public Class ResidentTests
 
     ''' <summary>Rows the list shows once it has any (0 while it shows a helper text).</summary>
     Private Shared Function Rows(form As Form, list As String, Optional count As Integer = -1) As Table.List
-        Dim lbx = CType(Program.Find(form, list), Controls.ListBoxExt)
-        If count >= 0 Then Program.WaitUntil(Function() Program.Read(form, Function() If(lbx.List Is Nothing, 0, lbx.List.Count)) = count)
-        Return Program.Read(form, Function() lbx.List)
+        If count >= 0 Then Program.WaitUntil(Function() If(Program.List(form, list)?.Count, 0) = count)
+        Return Program.List(form, list)
     End Function
 
     Private Shared Function Search() As Form

@@ -138,7 +138,7 @@ Public Class SessionTests
         Program.OnForm(f, Sub() Field(f, "txtPassword").Text = "nurse1")
         Program.OnForm(f, Sub() Program.Click(Field(f, "btnReLogin")))
         Dim p = Program.WaitFor(GetType(frmPrinterSelect))
-        Program.WaitUntil(Function() Program.Read(p, Function() CType(Program.Find(p, "lbxPrinters"), ListBoxExt).List IsNot Nothing))
+        Program.WaitUntil(Function() Program.List(p, "lbxPrinters") IsNot Nothing)
     End Sub
 
     <Fact>
@@ -186,7 +186,7 @@ Public Class SessionTests
         Program.TapLater(f, Field(f, "btnCancel"))
         Program.AnswerMessageBox()
         Dim p = Program.WaitFor(GetType(frmPrinterSelect))
-        Assert.Null(Program.Read(p, Function() CType(Program.Find(p, "lbxPrinters"), ListBoxExt).List))
+        Assert.Null(Program.List(p, "lbxPrinters"))
     End Sub
 
     <Fact>
