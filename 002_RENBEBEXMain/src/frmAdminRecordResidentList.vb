@@ -1054,7 +1054,7 @@ Public Class frmAdminRecordResidentList
             Return strIcon
         End Function
 
-        Private Sub ScheduleDueNotDocColumn_MouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub ScheduleDueNotDocColumn_MouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim blnShown As Boolean
             Dim sRow As RENBEBEX.Classes.Table.Row = e.List.Item(e.RowPointer)
             blnShown = False
@@ -1089,7 +1089,7 @@ Public Class frmAdminRecordResidentList
             End If
         End Function
 
-        Private Sub ScheduleDUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub ScheduleDUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim iDURLevel As Integer
             Dim sRow As RENBEBEX.Classes.Table.Row = e.List.Item(e.RowPointer)
             'only orders with a medication have DUR information
@@ -1126,7 +1126,7 @@ Public Class frmAdminRecordResidentList
             End If
         End Function
 
-        Private Sub PRNDUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub PRNDUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim iDURLevel As Integer
             Dim sRow As RENBEBEX.Classes.Table.Row = e.List.Item(e.RowPointer)
             'only orders with a medication have DUR information
@@ -1165,7 +1165,7 @@ Public Class frmAdminRecordResidentList
             End If
         End Function
 
-        Private Sub ScheduleMonitor_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub ScheduleMonitor_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim sRow As RENBEBEX.Classes.Table.Row = e.List.Item(e.RowPointer)
             Dim strMonitorDesc As String = sRow(ScheduleQueryColumns.Monitor_Desc)
             If strMonitorDesc <> "" Then
@@ -1189,7 +1189,7 @@ Public Class frmAdminRecordResidentList
             End If
         End Function
 
-        Private Sub PRNMonitor_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub PRNMonitor_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim sRow As RENBEBEX.Classes.Table.Row = e.List.Item(e.RowPointer)
             Dim strMonitorDesc As String = sRow(PRNQueryColumns.Monitor_Desc)
             If strMonitorDesc <> "" Then

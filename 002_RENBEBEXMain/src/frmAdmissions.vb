@@ -105,7 +105,7 @@ Partial Public Class frmAdmissions
 
         End Function
 
-        Private Sub CompleteType_ColumnMouseEvent(ByVal sender As Object, ByVal e As ColumnMouseEventArgs)
+        Private Sub CompleteType_ColumnMouseEvent(ByVal sender As Object, ByVal e As ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             e.Cancel = True
             Dim rowt As Table.Row = e.List(e.RowPointer)
             Dim strResult As String = ""

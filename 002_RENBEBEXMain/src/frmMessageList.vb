@@ -90,7 +90,7 @@ Public Class frmMessageList
         End Function
 
         ' Column -- For status
-        Private Sub Status_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub Status_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             ' Don't change the highlight
             e.Cancel = True
 

@@ -831,7 +831,7 @@ Partial Public Class frmOrderDC
             End If
         End Function
 
-        Private Sub Active_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub Active_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim vendorRow As Table.Row = e.List(e.RowPointer)
             If IsNothing(vendorRow) Then Exit Sub
 

@@ -359,7 +359,7 @@ Partial Public Class frmOrderDetail
         ''' pressed (pointer 2), the result is A,C,B. Row 0 is never moved, which matches the
         ''' disabled icon drawn for it.
         ''' </summary>
-        Private Sub SequenceUp_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub SequenceUp_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             ' Get the pressed row's pointer
             Dim iPointer As Integer = e.RowPointer
 
@@ -396,7 +396,7 @@ Partial Public Class frmOrderDetail
         ''' A pressed (pointer 0), removing gives B,C and inserting at 1 gives B,A,C. The bound
         ''' check keeps the last row from being moved past the end.
         ''' </summary>
-        Private Sub SequenceDown_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs)
+        Private Sub SequenceDown_ColumnMouseEvent(ByVal sender As Object, ByVal e As Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             ' Get the pressed row's pointer
             Dim iPointer As Integer = e.RowPointer
 

@@ -384,7 +384,7 @@ Partial Public Class frmTranscribedDetails
             End If
         End Function
 
-        Private Sub Active_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
+        Private Sub Active_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             Dim oRow As Table.Row = e.List(e.RowPointer)
             If IsNothing(oRow) Then Return
 

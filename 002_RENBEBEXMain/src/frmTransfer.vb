@@ -1010,7 +1010,7 @@ Public Class frmTransfer
                 Return ""
             End If
         End Function
-        Private Sub GenderWarning_ColumnMouseEvent(ByVal sender As Object, ByVal e As Classes.Table.ColumnMouseEventArgs)
+        Private Sub GenderWarning_ColumnMouseEvent(ByVal sender As Object, ByVal e As Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
 
             '' this is to simulate the user releasing the mouse button on a grid control
             '' as there is no event associated with the Actual Grid labels themselves
@@ -1046,7 +1046,7 @@ Public Class frmTransfer
         Public Overrides Function RetrieveExternal(ByVal row As Classes.Table.Row) As String
             Return "IconInfo.gif"
         End Function
-        Private Sub RoomDetail_ColumnMouseEvent(ByVal sender As Object, ByVal e As Classes.Table.ColumnMouseEventArgs)
+        Private Sub RoomDetail_ColumnMouseEvent(ByVal sender As Object, ByVal e As Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
 
             '' this is to simulate the user releasing the mouse button on a grid control
             '' as there is no event associated with the Actual Grid labels themselves

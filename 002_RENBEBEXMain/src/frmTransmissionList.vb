@@ -320,7 +320,7 @@ Partial Public Class frmTransmissionList
 
         End Function
 
-        Private Sub CompleteStatus_ColumnMouseEvent(ByVal sender As Object, ByVal e As Classes.Table.ColumnMouseEventArgs)
+        Private Sub CompleteStatus_ColumnMouseEvent(ByVal sender As Object, ByVal e As Classes.Table.ColumnMouseEventArgs) Handles Me.ColumnMouseEvent
             e.Cancel = True
             Dim row As Classes.Table.Row = e.List.Item(e.RowPointer)
             Dim status As Integer = row.Item(1)
