@@ -1853,13 +1853,14 @@ namespace RENBEBEX.Classes
             /// <summary>
             /// Selects the tapped row at once and remembers it, so that the matching mouse up does
             /// not activate a row that was only just selected. Then it passes the tap to the tapped
-            /// column in cell-relative coordinates.
+            /// column in cell-relative coordinates; a column that sets Cancel has handled the tap.
             /// </summary>
             public void PanelData_MouseDown(object sender, MouseEventArgs e)
             {
                 if(e.Button != MouseButtons.Left)
                     return;
                 this.iMarkOnMouseUpRow = -1;
+                this.bColumnHandledTap = false;
 
                 this.PanelData.Focus();
 
@@ -1905,6 +1906,7 @@ namespace RENBEBEX.Classes
                     Column.OnColumnMouseEvent(this, ColumnMouseEventArgs);
                     if(ColumnMouseEventArgs.Cancel)
                     {
+                        this.bColumnHandledTap = true;
                         return;
                     }
                 }
@@ -1942,7 +1944,7 @@ namespace RENBEBEX.Classes
             /// <summary>
             /// A release outside the panel cancels the tap. With SingleClickActivation, any
             /// selectable row activates. Otherwise it activates only if the row was already
-            /// selected when the tap began.
+            /// selected when the tap began. A tap that a column handled activates nothing.
             /// </summary>
             public void PanelData_MouseUp(object sender, MouseEventArgs e)
             {
@@ -1968,7 +1970,7 @@ namespace RENBEBEX.Classes
                 int iRow  = this.ListData.GetRowFromY(iY);
                 RENBEBEX.Classes.Table.Row  Row = this.ListData.List[iRow];
 
-                if (!Row.Selectable)    return;
+                if (!Row.Selectable || this.bColumnHandledTap)    return;
 
                 if (this.ListData.SingleClickActivation)
                 {   //one click is all that's needed
@@ -2036,6 +2038,7 @@ namespace RENBEBEX.Classes
 			private System.Collections.Stack lstUnselected = new System.Collections.Stack();
             ///<SUMMARY>Row selected at MouseDown, which is not activated at MouseUp</SUMMARY>
             int iMarkOnMouseUpRow = -1;
+            bool bColumnHandledTap = false;
 
 			/// <SUMMARY>
 			/// Returns the rowPointer for the selected Row (0 based).
