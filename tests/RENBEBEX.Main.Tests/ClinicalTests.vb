@@ -37,15 +37,6 @@ Public Class ClinicalTests
                              End Sub)
     End Sub
 
-    ''' <summary>A tap on a cell of a column, as the list hands it to the column.</summary>
-    Private Shared Sub TapCell(form As Form, name As String, row As Integer, column As Integer)
-        SelectRow(form, name, row)
-        Program.OnForm(form, Sub()
-                                 Dim l = CType(Program.Find(form, name), ListBoxExt)
-                                 l.Columns(column).OnColumnMouseEvent(l, New Table.ColumnMouseEventArgs(MouseButtons.Left, 1, 1, l.List, row, Nothing, l.Font, l))
-                             End Sub)
-    End Sub
-
     Private Shared Function Store(table As String) As Stubs.Server.Table
         Return Program.Server.Store(table)
     End Function
@@ -130,7 +121,7 @@ Public Class ClinicalTests
         Dim first = added.Single(Function(d) d("ICD9_Code") = "401.9"), second = added.Single(Function(d) d("ICD9_Code") = "250.00")
         Assert.True(Val(first("SequenceNumber")) < Val(second("SequenceNumber")))
 
-        TapCell(list, "lbxDiagnosis", 1, 3)
+        Program.TapCell(list, "lbxDiagnosis", 1, 3)
         Program.WaitUntil(Function() Val(first("SequenceNumber")) > Val(second("SequenceNumber")))
         Program.WaitUntil(Function() Program.List(list, "lbxDiagnosis")(0)(2) = "250.00")
 
@@ -184,7 +175,8 @@ Public Class ClinicalTests
         Program.Tap(history, "btnDrugInfo")
         Program.Tap(Program.WaitFor(GetType(frmDrugInfo)), "btnBack")
         history = Program.WaitFor(GetType(frmResidentOrderHistory))
-        TapCell(history, "lbxOrders", 0, 0)
+        ' The DUR icon of the selected row opens the DUR view alone: the tap does not also open the order.
+        Program.TapCell(history, "lbxOrders", 0, 0)
         Program.Tap(Program.WaitFor(GetType(frmDURAlert)), "btnBack")
         Program.WaitFor(GetType(frmResidentOrderHistory))
     End Sub

@@ -87,6 +87,17 @@ Public Class OrderFollowUpTests
     End Sub
 
     <Fact>
+    Public Sub ADiscontinueGoesToThePharmacyTickedInItsList()
+        Program.Tap(HistoryRow("1"), "btnDiscontinue")
+        Dim dc = Program.WaitFor(GetType(frmOrderDC))
+        Program.Choose(dc, "cboDCReason", 1)
+        Program.TapCell(dc, "lbxVendor", 1, 1)
+        Program.Tap(dc, "btnComplete")
+        Program.WaitFor(GetType(frmOrderSelect))
+        Assert.Equal("1,2", Store("orders").Rows.Last()("Destinations"))
+    End Sub
+
+    <Fact>
     Public Sub DiscontinuingWithoutAReasonIsRefused()
         Program.Tap(HistoryRow("4"), "btnDiscontinue")
         Dim dc = Program.WaitFor(GetType(frmOrderDC))

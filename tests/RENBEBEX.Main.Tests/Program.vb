@@ -206,6 +206,18 @@ Public Class Program
                      End Sub)
     End Sub
 
+    ''' <summary>Taps a list's cell with the pen: mouse down and up on the list's data panel near the cell's top left.</summary>
+    Public Shared Sub TapCell(form As Form, name As String, row As Integer, col As Integer)
+        OnForm(form, Sub()
+                         Dim lbx = Find(form, name)
+                         Dim data As Object = GetType(Controls.ListBoxExt).GetField("ListData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lbx)
+                         Dim x = data.GetXFromColumn(col, Nothing) - data.DataRect.X + 3, y = data.GetYFromRow(row - 1) - data.iStartYActual + 3
+                         For Each m In {"OnMouseDown", "OnMouseUp"}
+                             GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lbx.Controls.OfType(Of Controls.PanelExt).First(), {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                         Next
+                     End Sub)
+    End Sub
+
     Public Shared Sub Type(form As Form, name As String, text As String)
         OnForm(form, Sub() Find(form, name).Text = text)
     End Sub
