@@ -199,6 +199,10 @@ Partial Public Class frmEmployerList
                 Me.btnNext.Enabled = True
             Else
                 Me.lbxEmployer.DisplayHelperText(strNoResultsPt)
+                lblGrayStatusValue.Text = ""
+                lblGrayJobTitleValue.Text = ""
+                lblGrayStartDateValue.Text = ""
+                lblGrayEndDateValue.Text = ""
                 ' DetailRow may be unset or left over from an earlier query, so Next must stay off
                 ' when nothing was found.
                 Me.btnNext.Enabled = False

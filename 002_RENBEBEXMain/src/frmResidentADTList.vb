@@ -158,6 +158,10 @@ Public Class frmResidentADTList : Inherits FormExt : Implements IFormPreDisplay,
             Else
                 ' Next is disabled because no row has been selected to pass on.
                 lbxResidentADT.DisplayHelperText(strNoResultsPt)
+                Me.lblGrayFromValue.Text = ""
+                Me.lblGrayToValue.Text = ""
+                Me.lblGrayEntryByValue.Text = ""
+                Me.lblGrayEntryOnValue.Text = ""
                 Me.btnNext.Enabled = False
             End If
             FinishedTrans()

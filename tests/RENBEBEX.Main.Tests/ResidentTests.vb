@@ -123,7 +123,11 @@ Public Class ResidentTests
     Public Sub EmployerListNewestFirstToDetail()
         Dim list = Go(Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics)), "pictEmployer", GetType(frmEmployerList))
         Assert.Equal("Springfield Public Schools", Rows(list, "lbxEmployer", 2)(0)(2))
-        Assert.Equal("Teacher", Text(Go(list, "btnNext", GetType(frmEmployerDetail)), "lblTitleValue"))
+        Dim form = Go(list, "btnNext", GetType(frmEmployerDetail))
+        Assert.Equal("Teacher", Text(form, "lblTitleValue"))
+        clsResident.SetCurrent("1006")
+        Program.OnForm(form, Sub() frmEmployerList.DisplayForm(True))
+        Program.WaitUntil(Function() Text(list, "lblGrayStatusValue") = "")
     End Sub
 
     <Fact>
@@ -160,6 +164,9 @@ Public Class ResidentTests
         Assert.Equal("Leave of Absence", Rows(list, "lbxResidentADT", 3)(0)(8))
         Dim form = Go(list, "btnNext", GetType(frmResidentADTDetail))
         Assert.Equal({"Reason:", "Home"}, {Text(form, "lblNotes"), Text(form, "lblADTToValue")})
+        clsResident.SetCurrent("1006")
+        Program.OnForm(form, Sub() frmResidentADTList.DisplayForm(True))
+        Program.WaitUntil(Function() Text(list, "lblGrayFromValue") = "")
     End Sub
 
     <Fact>
