@@ -46,10 +46,10 @@ Partial Public Class frmInsuranceList
 
         'Add any initialization after the InitializeComponent() call
         lbxInsurance.Columns = New Classes.Table.Columns
-        lbxInsurance.Columns.Add(New Classes.Table.ColumnTextSimple("Date", Classes.Table.ColumnBase.HorizontalAlignment.LEFT, 150))
+        lbxInsurance.Columns.Add(New Classes.Table.ColumnTextSimple("Date", enumRow.Insurance_Desc, 150))
         ' This column takes the width left after the first column and a margin. For the
         ' designer width of 232, that is 232 - 176 = 56 pixels.
-        lbxInsurance.Columns.Add(New Classes.Table.ColumnTextSimple("Destination", Classes.Table.ColumnBase.HorizontalAlignment.RIGHT, Me.lbxInsurance.Width - 176))
+        lbxInsurance.Columns.Add(New Classes.Table.ColumnTextSimple("Destination", enumRow.ResidentInsurance_SequenceNumber, Me.lbxInsurance.Width - 176))
     End Sub
 
 #End Region

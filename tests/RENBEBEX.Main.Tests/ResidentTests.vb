@@ -132,11 +132,14 @@ Public Class ResidentTests
 
     <Fact>
     Public Sub InsuranceListLeavesOutExpiredPoliciesUntilAllThenShowsTheChosenOne()
+        Program.Server.Store("insurances").Find("ResidentInsurance_ID", "3")("SequenceNumber") = "4"
         Dim list = Go(Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics)), "pictInsurance", GetType(frmInsuranceList))
         Rows(list, "lbxInsurance", 2)
         Program.OnForm(list, Sub() CType(Program.Find(list, "rdoAll"), RadioButton).Checked = True)
         Assert.Equal("Illinois Medicaid", Rows(list, "lbxInsurance", 3)(2)(0))
-        Program.OnForm(list, Sub() CType(Program.Find(list, "lbxInsurance"), Controls.ListBoxExt).SelectRow(2))
+        Dim lbx = CType(Program.Find(list, "lbxInsurance"), Controls.ListBoxExt)
+        Program.OnForm(list, Sub() lbx.SelectRow(2))
+        Assert.Equal("4", Program.Read(list, Function() lbx.Columns(1).RetrieveExternal(lbx.List, 2, lbx.List(2))))
         Dim form = Go(list, "btnNext", GetType(frmInsuranceDetail))
         Assert.Equal({"Illinois Medicaid", "Alice Adams", "Self"}, {Text(form, "lblCarrierValue"), Text(form, "lblNameValue"), Text(form, "lblRelatnValue")})
     End Sub
