@@ -272,6 +272,7 @@ Public Class frmProgressNoteList
             ' selection it receives an empty string.
             ProgNoteCriteria.Add("ResidentProgressNote_Discipline", Helper.ConvString( _
                 disciplineList(Me.cmbDiscipline.SelectedRow)(disciplineEnumRow.DisciplineID), 0))
+            Discipline_ID = CLng(disciplineList(Me.cmbDiscipline.SelectedRow)(disciplineEnumRow.DisciplineID))
         End If
 
         ' No selection is sent as 0, the same as "Today".

@@ -169,11 +169,17 @@ Public Class ClinicalTests
     Public Sub ProgressNoteOfTodayIsRead()
         Dim list = Open("1001", GetType(frmProgressNoteList), Sub() frmProgressNoteList.DisplayForm(True))
         Program.WaitUntil(Function() Rows(list, "lbxProgNotes") = 2)
+        Program.Choose(list, "cmbDiscipline", 1)
+        Program.Tap(list, "btnSearch")
+        Program.WaitUntil(Function() Rows(list, "lbxProgNotes") = 1)
         Program.Tap(list, "btnNext")
         Dim detail = Program.WaitFor(GetType(frmProgressNoteDetail))
         Assert.StartsWith("Walked 30 feet", Program.Read(detail, Function() Program.Find(detail, "txtProgressNote").Text))
         Assert.True(Program.Read(detail, Function() Program.Find(detail, "btnOriginal").Visible))
         Assert.EndsWith("Morgan, L", Program.Read(detail, Function() Program.Find(detail, "lblOriginalValue").Text))
+        Program.Tap(detail, "btnBack")
+        list = Program.WaitFor(GetType(frmProgressNoteList))
+        Assert.Equal("Physical Therapy", Program.Read(list, Function() Program.Find(list, "cmbDiscipline").Text))
     End Sub
 
     <Fact>
