@@ -233,9 +233,9 @@ Partial Public Class frmDischarge
         bValidDate = ValidateDate()
         bValidTime = ValidateTime()
         bValidPhys = ValidatePhysician()
-        ' The facility is required only while its label is visible, matching what
-        ' PerformDischargeSave sends.
-        If lblFacility.Visible Then bValidFacility = ValidateFacility()
+        ' The facility is required whenever the disposition gave the facility combo a list,
+        ' matching what PerformDischargeSave sends.
+        If cbxFacility.List IsNot Nothing Then bValidFacility = ValidateFacility()
         bValidBH = ValidateBedHold()
         bValidDisp = ValidateDisposition()
         bValidAssess = ValidateAssess()
@@ -387,9 +387,9 @@ Partial Public Class frmDischarge
         trans.setParameter(2, clsResident.Current.Resident_ID)
         trans.setParameter(3, cbxPhys.List(cbxPhys.SelectedRow)(DataColumns.ID))
         trans.setParameter(4, cbxDisp.List(cbxDisp.SelectedRow)(DataColumns.ID))   '<disposition>
-        If lblFacility.Visible Then
-            ' The facility is read only while lblFacility is shown, which DispositionActivated
-            ' controls.
+        If cbxFacility.List IsNot Nothing Then
+            ' DispositionActivated gives the facility combo a list only for a disposition that
+            ' shows the facility, whichever tab page is showing now.
             Facility = Convert.ToInt64(cbxFacility.List(cbxFacility.SelectedRow)(DataColumns.ID))
             DispositionID = cbxDisp.List(cbxDisp.SelectedRow)(DataColumns.ID)
             ' These codes must stay in step with the Select in DispositionActivated. Account (100)
