@@ -682,10 +682,10 @@ Public Class Order
 
         'if user wants to see DUR display DUR details with bookmark
         If bDisplayForm Then
-            ' The detail form opens for myOrder and sFormBookmark as passed in, not for this
-            ' instance.
+            ' The detail form shows this instance's alerts, and its Back hands myOrder to
+            ' sFormBookmark.
             myForm.FormLock()
-            Main.frmDURAlert.DisplayForm(myOrder, sFormBookmark)
+            Main.frmDURAlert.DisplayForm(myOrder, sFormBookmark, Me)
         End If
     End Sub
 

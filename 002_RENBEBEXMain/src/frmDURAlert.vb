@@ -59,8 +59,8 @@ Public Class frmDURAlert
 
 #Region "For DURAlert called fresh (not re-displayed)"
 
-    Public Shared Sub DisplayForm(ByVal myOrderOriginal As Order, ByVal sFormBookmark As String)
-        Dim fo As New FormOpener(myOrderOriginal, sFormBookmark, False)
+    Public Shared Sub DisplayForm(ByVal myOrderOriginal As Order, ByVal sFormBookmark As String, Optional ByVal myOrderHeader As Order = Nothing)
+        Dim fo As New FormOpener(myOrderOriginal, sFormBookmark, False, myOrderHeader)
     End Sub
 
     ''' <summary>
@@ -84,8 +84,9 @@ Public Class frmDURAlert
 
         Private bSuppressPageLoad As Boolean
 
-        Public Sub New(ByVal myOrderOriginal As Order, ByVal sFormBookmark As String, ByVal bSuppressPageLoad As Boolean)
+        Public Sub New(ByVal myOrderOriginal As Order, ByVal sFormBookmark As String, ByVal bSuppressPageLoad As Boolean, Optional ByVal myOrderHeader As Order = Nothing)
             Me.myOrderOriginal = myOrderOriginal
+            Me.myOrderHeader = myOrderHeader
             Me.sFormBookmark = sFormBookmark
 
             Me.bSuppressPageLoad = bSuppressPageLoad
@@ -100,10 +101,10 @@ Public Class frmDURAlert
             ' order passed to RedisplayForm is not assigned.
             If Not bSuppressPageLoad Then
                 f.myOrderOriginal = myOrderOriginal
-                ' myOrderHeader is the copy that DURAlertsQueryResponse overwrites.
-                ' myOrderOriginal keeps what the caller passed, and Back hands it to
-                ' frmOrderDetail and frmOrderConfirm.
-                f.myOrderHeader = myOrderOriginal.CreateDeepCopy()
+                ' myOrderHeader is the copy that DURAlertsQueryResponse overwrites, of the order
+                ' whose alerts are shown when one is given apart. myOrderOriginal keeps what the
+                ' caller passed, and Back hands it to frmOrderDetail and frmOrderConfirm.
+                f.myOrderHeader = If(myOrderHeader, myOrderOriginal).CreateDeepCopy()
                 f.sFormBookmark = sFormBookmark
             End If
         End Sub

@@ -411,17 +411,14 @@ Public Class frmDrugAlt
 
     Private Sub btnDUR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDUR.Click
 
-        myOrderSelected.HandleDURClick(1, Me, myOrderSelected, sFormBookmark)
+        myOrderSelected.HandleDURClick(1, Me, myOrderOriginal, sFormBookmark)
 
     End Sub
 #End Region
 
 #Region "Column Mouse Events"
     Private Sub DUR_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)
-        ' Column 0 is the MedID. This overwrites the MedID on myOrderOriginal, which Back passes
-        ' to some calling screens.
-        myOrderOriginal.ClinicalOrderRx_MedID = Helper.ConvInt(lbxAlternatives.List(lbxAlternatives.SelectedRow)(0), 0)
-        myOrderSelected.HandleDURClick(1, Me, myOrderSelected, sFormBookmark)
+        myOrderSelected.HandleDURClick(1, Me, myOrderOriginal, sFormBookmark)
     End Sub
 
     Private Sub Form_ColumnMouseEvent(ByVal sender As Object, ByVal e As RENBEBEX.Classes.Table.ColumnMouseEventArgs)

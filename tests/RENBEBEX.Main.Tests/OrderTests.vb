@@ -69,8 +69,14 @@ Public Class OrderTests
 
     <Fact>
     Public Sub SchedulesAreSavedToTheDraftAndDeleted()
-        Dim det = StartDrugOrder("acet", "105")
+        Dim det = StartDrugOrder("amox", "103")
         Dim id = Program.Server.Store("orders").Rows.Last()("ClinicalOrder_ID")
+        Program.Tap(det, "btnAlt")
+        Dim alt = Program.WaitFor(GetType(frmDrugAlt))
+        Program.Pick(alt, "lbxAlternatives", 0, "114")
+        Program.Tap(alt, "btnDUR")
+        Program.Tap(Program.WaitFor(GetType(frmDURAlert)), "btnBack")
+        Assert.Same(det, Program.WaitFor(GetType(frmOrderDetail)))
         Dim groups = Function() Program.Server.Store("orderschedules").Where(Function(g) g("ClinicalOrder_ID") = id).ToList()
         Program.OnForm(det, Sub() CType(Program.Find(det, "tabMain"), TabControl).SelectedIndex = 1)
         Program.Tap(det, "btnSchedLibrarySearch")
