@@ -207,7 +207,8 @@ Partial Public Class frmTranscribedDetails
     End Sub
 
     Private Sub lbxOrders_ItemActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbxOrders.ItemActivated
-
+        FormLock()
+        ViewOrder()
     End Sub
 
     Private Sub btnBack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBack.Click
