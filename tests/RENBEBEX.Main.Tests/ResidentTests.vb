@@ -123,16 +123,23 @@ Public Class ResidentTests
     Public Sub EmployerListNewestFirstToDetail()
         Dim list = Go(Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics)), "pictEmployer", GetType(frmEmployerList))
         Assert.Equal("Springfield Public Schools", Rows(list, "lbxEmployer", 2)(0)(2))
-        Assert.Equal("Teacher", Text(Go(list, "btnNext", GetType(frmEmployerDetail)), "lblTitleValue"))
+        Dim form = Go(list, "btnNext", GetType(frmEmployerDetail))
+        Assert.Equal("Teacher", Text(form, "lblTitleValue"))
+        clsResident.SetCurrent("1006")
+        Program.OnForm(form, Sub() frmEmployerList.DisplayForm(True))
+        Program.WaitUntil(Function() Text(list, "lblGrayStatusValue") = "")
     End Sub
 
     <Fact>
     Public Sub InsuranceListLeavesOutExpiredPoliciesUntilAllThenShowsTheChosenOne()
+        Program.Server.Store("insurances").Find("ResidentInsurance_ID", "3")("SequenceNumber") = "4"
         Dim list = Go(Go(Summary("1001"), "pictDemographics", GetType(frmResidentSummaryDemographics)), "pictInsurance", GetType(frmInsuranceList))
         Rows(list, "lbxInsurance", 2)
         Program.OnForm(list, Sub() CType(Program.Find(list, "rdoAll"), RadioButton).Checked = True)
         Assert.Equal("Illinois Medicaid", Rows(list, "lbxInsurance", 3)(2)(0))
-        Program.OnForm(list, Sub() CType(Program.Find(list, "lbxInsurance"), Controls.ListBoxExt).SelectRow(2))
+        Dim lbx = CType(Program.Find(list, "lbxInsurance"), Controls.ListBoxExt)
+        Program.OnForm(list, Sub() lbx.SelectRow(2))
+        Assert.Equal("4", Program.Read(list, Function() lbx.Columns(1).RetrieveExternal(lbx.List, 2, lbx.List(2))))
         Dim form = Go(list, "btnNext", GetType(frmInsuranceDetail))
         Assert.Equal({"Illinois Medicaid", "Alice Adams", "Self"}, {Text(form, "lblCarrierValue"), Text(form, "lblNameValue"), Text(form, "lblRelatnValue")})
     End Sub
@@ -160,6 +167,9 @@ Public Class ResidentTests
         Assert.Equal("Leave of Absence", Rows(list, "lbxResidentADT", 3)(0)(8))
         Dim form = Go(list, "btnNext", GetType(frmResidentADTDetail))
         Assert.Equal({"Reason:", "Home"}, {Text(form, "lblNotes"), Text(form, "lblADTToValue")})
+        clsResident.SetCurrent("1006")
+        Program.OnForm(form, Sub() frmResidentADTList.DisplayForm(True))
+        Program.WaitUntil(Function() Text(list, "lblGrayFromValue") = "")
     End Sub
 
     <Fact>
