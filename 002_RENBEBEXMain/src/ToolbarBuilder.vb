@@ -24,7 +24,7 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
         Public Sub New(ByVal FormRunnerCurrent As Classes.FormRunner, ByVal FormCurrent As Form, ByVal tb As ToolBar)
             Me.FormRunnerCurrent = FormRunnerCurrent
             Me.FormCurrent = FormCurrent
-            TB = tb
+            Me.TB = tb
         End Sub
         Public Sub AddCallback(ByVal index As Integer, ByVal d As ButtonCallBack)
             Callbacks(index) = d
@@ -143,6 +143,8 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
         If Not frm.m_tb Is Nothing Then Exit Sub
         'create toolbar
         frm.m_tb = New ToolBar
+        ' At the bottom, as the device draws it (the desktop puts it at the top, under the resident bar).
+        frm.m_tb.Dock = DockStyle.Bottom
         'add toolbar to form
         frm.Controls.Add(frm.m_tb)
 
