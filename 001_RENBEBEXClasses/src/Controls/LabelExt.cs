@@ -117,7 +117,8 @@ namespace RENBEBEX.Classes.Controls
                 format.LineAlignment = (StringAlignment)((int)alignment / 3);
                 if (overflow == TextOverflowStyles.Wrap)
                 {
-                    format.FormatFlags = StringFormatFlags.LineLimit;
+                    // Whole lines only, but the first line, clipped, where the area is lower than one.
+                    if (area.Height >= font.GetHeight(g)) format.FormatFlags = StringFormatFlags.LineLimit;
                 }
                 else
                 {
