@@ -89,8 +89,8 @@ Public Class frmSignature
       bValidLoc = True
     End If
 
-    ' Leaving the panel ends the stroke with a break. Moving back inside starts a new stroke at
-    ' that point.
+    ' Leaving the panel ends the stroke with a break. Moving back inside with the button down starts
+    ' a new stroke at that point; moves without it (a mouse hovering) draw nothing.
     If bCaptureFlag Then
       If bValidLoc Then
         vsSignature.AddPoint(New Point(e.X, e.Y))
@@ -105,7 +105,7 @@ Public Class frmSignature
         vsSignature.AddBreak()
       End If
     Else
-      If bValidLoc Then
+      If bValidLoc AndAlso e.Button <> MouseButtons.None Then
         bCaptureFlag = True
         iOldX = e.X
         iOldY = e.Y
