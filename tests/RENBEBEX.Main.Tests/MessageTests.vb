@@ -54,6 +54,15 @@ Public Class MessageTests
     End Sub
 
     <Fact>
+    Public Sub TheDetailsHeaderLabelsLowerThanALineShowTheirValue()
+        Program.Tap(OpenMessages("nurse"), "btnView")
+        Dim detail = Program.WaitFor(GetType(frmMessageDetailStandard))
+        Dim lbl = Program.Find(detail, "lblMessageFromValue"), bmp As New Drawing.Bitmap(lbl.Width, lbl.Height)
+        Program.OnForm(detail, Sub() lbl.DrawToBitmap(bmp, lbl.ClientRectangle))
+        Assert.Contains(Enumerable.Range(0, bmp.Width * bmp.Height), Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).ToArgb() = Drawing.Color.Black.ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub MessageWithoutAddresseeIsNotSent()
         Dim count = Program.Server.Store("messages").Rows.Count
         Dim add = Compose(OpenMessages("nurse"), "Cart")

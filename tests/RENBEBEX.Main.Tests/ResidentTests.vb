@@ -94,6 +94,18 @@ Public Class ResidentTests
     End Sub
 
     <Fact>
+    Public Sub AClickOnTheHomeButtonOfTheToolbarAtTheSummarysFootGoesHome()
+        Dim form = Summary("1001")
+        Program.OnForm(form, Sub()
+                                 Dim tb = CType(form.GetChildAtPoint(New Drawing.Point(8, form.ClientSize.Height - 8), GetChildAtPointSkip.Invisible), System.Windows.Forms.ToolBar)
+                                 For Each ev In {"OnMouseDown", "OnMouseUp"}
+                                     GetType(Control).GetMethod(ev, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tb, {New MouseEventArgs(MouseButtons.Left, 1, 8, tb.Height - 8, 0)})
+                                 Next
+                             End Sub)
+        Program.WaitFor(GetType(frmHome))
+    End Sub
+
+    <Fact>
     Public Sub ADischargedUnknownOrForeignCodeIsRefused()
         Program.SignIn("nurse", "nurse1")
         Dim codes = {"1100001008", "1100009999", "12345"}, captions = {"Resident Not Active", "Resident Not Found", "Bar Code Not Recognized"}
