@@ -182,6 +182,8 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
             frm.m_tb.Buttons.Add(b)
         End If
 
+        ' The form grows by the toolbar, which lies below the form's own bottom buttons as on the device.
+        frm.ClientSize = New Size(frm.ClientSize.Width, frm.ClientSize.Height + frm.m_tb.Height)
         ' One handler serves every button and dispatches by button position.
         AddHandler frm.m_tb.ButtonClick, AddressOf ToolbarFormHolderCurrent.HandleButtonClick
 
