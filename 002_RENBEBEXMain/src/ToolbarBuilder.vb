@@ -24,7 +24,7 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
         Public Sub New(ByVal FormRunnerCurrent As Classes.FormRunner, ByVal FormCurrent As Form, ByVal tb As ToolBar)
             Me.FormRunnerCurrent = FormRunnerCurrent
             Me.FormCurrent = FormCurrent
-            TB = tb
+            Me.TB = tb
         End Sub
         Public Sub AddCallback(ByVal index As Integer, ByVal d As ButtonCallBack)
             Callbacks(index) = d
@@ -143,6 +143,8 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
         If Not frm.m_tb Is Nothing Then Exit Sub
         'create toolbar
         frm.m_tb = New ToolBar
+        ' At the bottom, as the device draws it (the desktop puts it at the top, under the resident bar).
+        frm.m_tb.Dock = DockStyle.Bottom
         'add toolbar to form
         frm.Controls.Add(frm.m_tb)
 
@@ -180,6 +182,8 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
             frm.m_tb.Buttons.Add(b)
         End If
 
+        ' The form grows by the toolbar, which lies below the form's own bottom buttons as on the device.
+        frm.ClientSize = New Size(frm.ClientSize.Width, frm.ClientSize.Height + frm.m_tb.Height)
         ' One handler serves every button and dispatches by button position.
         AddHandler frm.m_tb.ButtonClick, AddressOf ToolbarFormHolderCurrent.HandleButtonClick
 
