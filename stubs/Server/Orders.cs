@@ -42,10 +42,10 @@ namespace Stubs.Server
 		string DurIcon(string residentId, Rec drug, string orderId = "") { var a = Alerts(residentId, drug, orderId); return a.Count > 0 ? a[0][0] : "9"; }
 
 		// The 7 shared columns of a product row: MedID, desc, generic, FormData, DURIcon, ClassID, OrderSelectType.
-		string[] DrugCols(string residentId, Rec d, string desc, string selectType)
+		string[] DrugCols(string residentId, Rec d, string desc, string selectType, string orderId = "")
 		{
 			if (d == null) return new[] { "0", desc, "", "", "9", "0", selectType };
-			return new[] { d["MedID"], desc == "" ? d["DrugDesc"] : desc, d["GenericName"], d["FormData"], DurIcon(residentId, d), d["ClassID"], selectType };
+			return new[] { d["MedID"], desc == "" ? d["DrugDesc"] : desc, d["GenericName"], d["FormData"], DurIcon(residentId, d, orderId), d["ClassID"], selectType };
 		}
 
 		Rec LibraryRoot(string residentId)
@@ -68,7 +68,7 @@ namespace Stubs.Server
 		{
 			var st = new Dictionary<string, string> { { "1", "Pending" }, { "2", "Standing" }, { "3", "Renewed" }, { "4", "D/C" }, { "5", "Expired" }, { "6", "Denied" } };
 			string text; st.TryGetValue(o["Status"], out text);
-			return DrugCols(o["Resident_ID"], Drug(o["MedID"]), o["Detail"], "2").Concat(new[] { o["ClinicalOrder_ID"], o["SIG"] != "" ? o["SIG"] : o["Detail"],
+			return DrugCols(o["Resident_ID"], Drug(o["MedID"]), o["Detail"], "2", o["ClinicalOrder_ID"]).Concat(new[] { o["ClinicalOrder_ID"], o["SIG"] != "" ? o["SIG"] : o["Detail"],
 				o["Base"], o["Status"], text ?? "", o["PlacedOn"], o["Source"], o["OrderType_ID"], TypeDesc(o["OrderType_ID"]) }).ToArray();
 		}
 

@@ -40,7 +40,7 @@ namespace Stubs.Server
 			var doc = Store["users"].Find("Users_ID", r["Attending_ID"]);
 			string initials = doc == null ? "" : string.Concat(doc["Users_Name"].Split(' ').Where(w => w != "").Select(w => w[0]));
 			return new[] { r["Resident_ID"], Name(r), r["Status"], r["Gender"], r["Birth_Date"], r["Facility_ID"], FacDesc(r["Facility_ID"]),
-				r["Unit_ID"], UnitDesc(r["Unit_ID"]), r["Room"], r["Room"], r["Bed"], r["Bed"], r["Attending_ID"], initials,
+				r["Unit_ID"], UnitDesc(r["Unit_ID"]), r["Room"], r["Room"], r["Room"] + r["Bed"], r["Bed"], r["Attending_ID"], initials,
 				r["Admission_Date"], r["Discharge_Date"], LibraryRoot(r["Resident_ID"])?["OrderLibrary_ID"] ?? "", (r["Gender"] + " " + Age(r["Birth_Date"])).Trim(),
 				r["Room"] + (r["Bed"] == "" ? "" : "-" + r["Bed"]), r["AllergyFlag"] == "" ? "0" : r["AllergyFlag"], r["MedicalAlerts"], r["GoneFlag"] };
 		}
@@ -90,13 +90,16 @@ namespace Stubs.Server
 				Tab(Store["medicalalerts"].Where(a => a["Resident_ID"] == r["Resident_ID"]), "IconName", "Type", "Desc", "CreatedOn"));
 		}
 
+		// Status names as the resident search lists them.
+		static string StatusName(string s) { switch (s) { case "0": return "Admitted"; case "1": return "Bed Assigned"; case "10": return "Incomplete"; case "11": return "Discharged"; default: return s; } }
+
 		// p3 one row of 34 columns from the resident and its demographics row.
 		Resp ResidentDemographicsQuery(Req q)
 		{
 			var r = Resident(q);
 			if (r == null) return Fail(NoResident);
 			var d = Store["demographics"].Find("Resident_ID", r["Resident_ID"]) ?? new Rec();
-			return Refused(q) ?? Ok(Tab(new[] { new[] { r["Resident_ID"], r["System_ID"], r["Status"], r["Last_Name"], r["First_Name"] }
+			return Refused(q) ?? Ok(Tab(new[] { new[] { r["Resident_ID"], r["System_ID"], StatusName(r["Status"]), r["Last_Name"], r["First_Name"] }
 				.Concat(new[] { "Middle_Name", "Prefix", "Suffix", "SSN" }.Select(c => d[c])).Concat(new[] { r["Gender"], r["Birth_Date"], Age(r["Birth_Date"]) })
 				.Concat(new[] { "Religion", "Race", "DOD", "Address", "Address2", "City", "State", "ZipCode", "Country", "Phone", "DNR", "LivingWill",
 					"HealthCareProxy", "Hospice", "Marital", "Employment", "English", "Language", "VendorID", "FacilityEncounter", "SystemEncounter", "NickName" }.Select(c => d[c])) }));

@@ -25,7 +25,7 @@ namespace Stubs.Server
 		{
 			var u = s.User; var p = Store["printers"].Find("Printer_ID", u["Printer_ID"]);
 			return Tab(new[] { new[] { u["Users_ID"], u["Users_Name"], u["Users_Type"], u["Users_LFInitial"], s.DawToken, u["Facility_ID"],
-				u["Printer_ID"] == "" ? "0" : u["Printer_ID"], p == null ? "" : p["Printer_Desc"], u["CNAPreference"], u["CNAInstructionAlert"], s.Account["Account_Type"] } });
+				p == null ? "" : u["Printer_ID"], p == null ? "" : p["Printer_Desc"], u["CNAPreference"], u["CNAInstructionAlert"], s.Account["Account_Type"] } });
 		}
 
 		Resp SessionRetrieveURL(Req q)

@@ -178,6 +178,7 @@ Public Class ClinicalTests
 
     <Fact>
     Public Sub OrderHistoryListsTheCurrentOrdersAndOpensDrugInfoAndDur()
+        Program.Server.Store("allergies").Add("Resident_ID", "1001", "Status", "0", "AllergicTo", "603") ' Codeine: the oxycodone order's DUR alert
         Dim history = Open("1001", GetType(frmResidentOrderHistory), Sub() FormRunner.DisplayForm(GetType(frmResidentOrderHistory)))
         Program.WaitUntil(Function() Rows(history, "lbxOrders") = 3)
         Assert.True(Program.Read(history, Function() Program.Find(history, "btnDrugInfo").Enabled))
