@@ -36,7 +36,7 @@ namespace Stubs.Server
 				Tab(Store["vendors"].Rows.Select(v => new[] { v["Product_ID"], v["Vendor_Desc"], o["Destinations"].Split(',').Contains(v["Product_ID"]) ? "1" : v["Active"], v["OriginalRequired"] })),
 				"", Tab(Physicians(q), "Users_ID", "Users_Name"), Tab(Store["dcreasons"].Rows, "Code", "Reason"),
 				dc == null ? "" : Tab(new[] { new[] { dc["DCReason"], dc["Findings"], dc["Phone"], dc["Transcribed"], dc["Users_Physician"] } }),
-				d == null ? "" : Tab(new[] { DrugCols(o["Resident_ID"], d, "", "2") }));
+				d == null ? "" : Tab(new[] { DrugCols(o["Resident_ID"], d, "", "2", o["ClinicalOrder_ID"]) }));
 		}
 
 		// Takes (and uses up) the user's stored ink of a kind.
@@ -100,7 +100,7 @@ namespace Stubs.Server
 			var hold = o["HoldStart"] == "" ? "" : Tab(new[] { new[] { o["ClinicalOrder_ID"], UserName(o["HoldPhysician"]), reason["Reason"], o["HoldFindings"], s[0], s[1], e[0], e[1] } });
 			return Ok(Tab(new[] { new[] { "0", "" } }.Concat(Physicians(q).Select(u => new[] { u["Users_ID"], u["Users_Name"] }))),
 				Tab(new[] { new[] { "0", "" } }.Concat(reasons)), Tab(new[] { info }), Tab(new[] { order }), hold,
-				d == null ? "" : Tab(new[] { DrugCols(o["Resident_ID"], d, "", "2") }));
+				d == null ? "" : Tab(new[] { DrugCols(o["Resident_ID"], d, "", "2", o["ClinicalOrder_ID"]) }));
 		}
 
 		// p3 order, p4 approve, p6 physician, p7 reason, p8/p9 start/end "date time" (both "" cancel the hold), p10 findings.

@@ -186,7 +186,7 @@ namespace Stubs.Server
 					x["DateIdentified"], x["Physician_ID"], x["ResidentDiagnosis_ID"], "1", x["SequenceNumber"], (x["Primary"] == "1").ToString() })),
 				dxp.F[4],
 				root == null ? "" : Tab(new[] { new[] { root["DiagnosisLibrary_ID"], o["Resident_ID"], ((lib.Count + PageSize - 1) / PageSize).ToString(), dxp.F[3], "0", "False" } }),
-				d == null ? "" : Tab(new[] { DrugCols(o["Resident_ID"], d, "", "3") }),
+				d == null ? "" : Tab(new[] { DrugCols(o["Resident_ID"], d, "", "3", o["ClinicalOrder_ID"]) }),
 				d == null ? "" : Tab(new[] { new[] { d["MedID"], d["Route"], d["DEAClass"] } }),
 				Tab(Store["drugsigs"].Where(s => s["MedID"] == o["MedID"]), "SIG", "QtyPerDose", "DosesPerDay", "NumDays", "CalcType", "QtyType", "SIGMethod", "SIGMeasure", "CalcMeasure"),
 				d == null || d["RxNote"] == "" ? "" : Tab(new[] { new[] { d["RxNote"] } }));
@@ -322,7 +322,7 @@ namespace Stubs.Server
 		{
 			var d = Drug(q[2]) ?? Drug(OrderRec(q[4])?["MedID"]); // an order opened by its id alone sends MedID 0
 			if (d == null) return Fail("The drug could not be found.");
-			return Ok(Tab(new[] { DrugCols(q[3], d, "", "3") }), Tab(Alerts(q[3], d, q[4])));
+			return Ok(Tab(new[] { DrugCols(q[3], d, "", "3", q[4]) }), Tab(Alerts(q[3], d, q[4])));
 		}
 
 		// p2 page, p3 MedID, p4 ClassID, p5 resident, p7 alt type (0 therapy class). 3 = class header, 4 = alternatives, 5 = more.
