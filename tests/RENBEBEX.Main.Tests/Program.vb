@@ -212,10 +212,15 @@ Public Class Program
                          Dim lbx = Find(form, name)
                          Dim data As Object = GetType(Controls.ListBoxExt).GetField("ListData", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lbx)
                          Dim x = data.GetXFromColumn(col, Nothing) - data.DataRect.X + 3, y = data.GetYFromRow(row - 1) - data.iStartYActual + 3
-                         For Each m In {"OnMouseDown", "OnMouseUp"}
-                             GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lbx.Controls.OfType(Of Controls.PanelExt).First(), {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-                         Next
+                         Press(lbx.Controls.OfType(Of Controls.PanelExt).First(), x, y)
                      End Sub)
+    End Sub
+
+    ''' <summary>Presses and releases the left button on the control at the point, as a tap does (on the form's thread).</summary>
+    Public Shared Sub Press(c As Control, x As Integer, y As Integer)
+        For Each m In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Next
     End Sub
 
     Public Shared Sub Type(form As Form, name As String, text As String)

@@ -98,9 +98,7 @@ Public Class ResidentTests
         Dim form = Summary("1001")
         Program.OnForm(form, Sub()
                                  Dim tb = CType(form.GetChildAtPoint(New Drawing.Point(8, form.ClientSize.Height - 8), GetChildAtPointSkip.Invisible), System.Windows.Forms.ToolBar)
-                                 For Each ev In {"OnMouseDown", "OnMouseUp"}
-                                     GetType(Control).GetMethod(ev, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tb, {New MouseEventArgs(MouseButtons.Left, 1, 8, tb.Height - 8, 0)})
-                                 Next
+                                 Program.Press(tb, 8, tb.Height - 8)
                              End Sub)
         Program.WaitFor(GetType(frmHome))
     End Sub
