@@ -4,9 +4,9 @@ using System.Windows.Forms;
 namespace RENBEBEX.Classes.Controls
 {
     /// <summary>
-    /// Clear overlay for a form. While locked it covers the form's whole client area and takes
-    /// the taps meant for the controls below. It paints nothing, so the form stays in view as it
-    /// was last drawn.
+    /// Clear overlay for a form. While locked it fills the form's client area beside its docked
+    /// toolbar and takes the taps meant for the controls below. It paints nothing, so the form
+    /// stays in view as it was last drawn.
     /// </summary>
     public class PanelLocker : Control
     {
@@ -27,10 +27,7 @@ namespace RENBEBEX.Classes.Controls
         public void Lock()
         {
             bLocked = true;
-            if (Parent != null)
-            {
-                Bounds = Parent.ClientRectangle;
-            }
+            Dock = DockStyle.Fill;
             Visible = true;
         }
 
