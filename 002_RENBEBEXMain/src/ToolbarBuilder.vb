@@ -145,6 +145,9 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
         frm.m_tb = New ToolBar
         ' At the bottom, as the device draws it (the desktop puts it at the top, under the resident bar).
         frm.m_tb.Dock = DockStyle.Bottom
+        ' Laid out once the form has grown by it: docked in the form's first height, an AutoScroll
+        ' form would take scrollbars that stay.
+        frm.SuspendLayout()
         'add toolbar to form
         frm.Controls.Add(frm.m_tb)
 
@@ -184,6 +187,7 @@ Public Class ToolbarBuilder : Implements IToolbarBuilder
 
         ' The form grows by the toolbar, which lies below the form's own bottom buttons as on the device.
         frm.ClientSize = New Size(frm.ClientSize.Width, frm.ClientSize.Height + frm.m_tb.Height)
+        frm.ResumeLayout()
         ' One handler serves every button and dispatches by button position.
         AddHandler frm.m_tb.ButtonClick, AddressOf ToolbarFormHolderCurrent.HandleButtonClick
 

@@ -72,6 +72,7 @@ Public Class CnaTests
         Assert.Equal("Adams, Alice", P.Read(log, Function() Residents(log).List(0)(1)))
         Dim dq = Question(log, 0, 1, 0)
         Assert.Equal("Bathing", P.Read(dq, Function() P.Find(dq, "lblQuestionName").Text))
+        Assert.False(P.Read(dq, Function() dq.HorizontalScroll.Visible OrElse dq.VerticalScroll.Visible))
 
         P.Tap(dq, "btn_0")
         Dim one = P.WaitFor(GetType(frmResidentCNADocAnswerSingle))
@@ -85,6 +86,7 @@ Public Class CnaTests
         P.Tap(multi, "btn_1")
         P.Tap(multi, "btnSave")
         dq = P.WaitFor(GetType(frmResidentCNADocQuestion))
+        Assert.False(P.Read(dq, Function() dq.HorizontalScroll.Visible OrElse dq.VerticalScroll.Visible))
         P.Tap(dq, "btnSave")
 
         Dim dc = P.WaitFor(GetType(frmResidentCNADocCategory))
