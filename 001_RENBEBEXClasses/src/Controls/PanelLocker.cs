@@ -16,6 +16,7 @@ namespace RENBEBEX.Classes.Controls
         {
             SetStyle(ControlStyles.Selectable, false);
             TabStop = false;
+            Dock = DockStyle.Fill;
             Visible = false;
         }
 
@@ -27,7 +28,6 @@ namespace RENBEBEX.Classes.Controls
         public void Lock()
         {
             bLocked = true;
-            Dock = DockStyle.Fill;
             Visible = true;
         }
 
