@@ -65,9 +65,12 @@ namespace RENBEBEX.Classes.Controls
 
             if (fNeedsValidation)
             {
-                ((FormExt)TopLevelControl).SuspendValidations();
+                FormExt frm = TopLevelControl as FormExt;
+                if (frm != null)
+                    frm.SuspendValidations();
                 this.strExternal = Text;
-                ((FormExt)TopLevelControl).ResumeValidations();
+                if (frm != null)
+                    frm.ResumeValidations();
                 if (blnValidationError)
                     return true;
             }
