@@ -194,7 +194,7 @@ namespace RENBEBEX.Classes
 						dcCanvas.FillPolygon(FillBrush, points_triangle);
 						dcCanvas.DrawPolygon(LinePen, points_triangle);
 						break;
-					case "|letter":
+					case "letter":
 						//Letter
 
 						//Since it's an object we have to use it, and proceed with an object cleanup after our method is used.
