@@ -81,9 +81,9 @@ namespace RENBEBEX.Classes
             for (int i = layers.Length - 1; i >= 0; i--)
             {
                 runner = (FormRunner)layers[i];
-                // This marks the bottom layer as current while the top layer is reported as not
+                // Only the top layer is marked current; the layers below it are reported as not
                 // current.
-                if (i == layers.Length - 1)
+                if (i == 0)
                 {
                     target(runner, FormWalkerStatuses.Current);
                 }
@@ -497,9 +497,8 @@ namespace RENBEBEX.Classes
                 {
                     ConstructorInfo constructor = typeForm.GetConstructors()[0];
                     form = null;
-                    // Construction is retried until it succeeds, so a constructor that always
-                    // throws keeps this loop running forever. Only the first public constructor is
-                    // used, and it must take no parameters.
+                    // A constructor that throws passes its exception on to the caller. Only the
+                    // first public constructor is used, and it must take no parameters.
                     while (form == null)
                     {
                         try
@@ -509,6 +508,7 @@ namespace RENBEBEX.Classes
                         catch
                         {
                             form = null;
+                            throw;
                         }
                     }
                     // The device makes a form's handle as it is built; so here, or a transaction
