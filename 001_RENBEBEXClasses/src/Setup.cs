@@ -231,7 +231,7 @@ namespace RENBEBEX.Classes
 					m_CurrentMainURL = "";
 				else
 				{
-					if (!m_CurrentMainURL.StartsWith("/"))
+					if (!m_CurrentMainURL.StartsWith("/") && !m_CurrentMainURL.StartsWith("http"))
 						m_CurrentMainURL = "/" + m_CurrentMainURL;
 					if (!m_CurrentMainURL.EndsWith("/"))
 						m_CurrentMainURL += "/";

@@ -40,6 +40,10 @@ namespace RENBEBEX.Classes.Tests
             Setup.CurrentMainURL = "/other/";
             Assert.Equal("https://127.0.0.1:9/other/hh/Listener.aspx", Setup.MainURL);
 
+            Setup.CurrentMainURL = "http://127.0.0.1:9/full";
+            Assert.Equal("http://127.0.0.1:9/full/hh/Listener.aspx", Setup.MainURL);
+            Assert.Equal("http://127.0.0.1:9/full/", Setup.UpdateURL);
+
             Setup.CurrentMainURL = null;
             Assert.Throws<System.ApplicationException>(() => Setup.MainURL);
         }
