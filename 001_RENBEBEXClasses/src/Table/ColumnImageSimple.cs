@@ -25,7 +25,8 @@ namespace RENBEBEX.Classes.Table
 
 		public override string RetrieveExternal(Row row)
 		{
-			return row[iColumnPointer].ToString();
+			object oValue = row[iColumnPointer];
+			return oValue == null ? string.Empty : oValue.ToString();
 		}
 
 	}
