@@ -28,7 +28,7 @@ namespace RENBEBEX.Classes.Table
         
             // Only the exact text "1" in field 8 paints the row blue, and this overrides any
             // column color.
-            if (val.ToString() == "1")
+            if (val != null && val.ToString() == "1")
             { return System.Drawing.Color.Blue; }
                 
 
