@@ -54,12 +54,12 @@ namespace RENBEBEX.Classes.Valid
 
 		public override string OConv(object objInternal)
 		{
-			return StaticOConv(objInternal.ToString());
+			return StaticOConv(objInternal == null ? "" : objInternal.ToString());
 		}
 	
 		public override void OConv(ValidValue val)
 		{
-			val.strExternal = StaticOConv(val.objInternal.ToString());
+			val.strExternal = StaticOConv(val.objInternal == null ? "" : val.objInternal.ToString());
 		}
 	
 		/// <summary>
