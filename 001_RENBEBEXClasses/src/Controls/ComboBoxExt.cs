@@ -389,7 +389,7 @@ namespace RENBEBEX.Classes.Controls {
 			base.OnMouseDown(e);
 
 			if (e.Button != MouseButtons.Left) { return; }
-			if (((FormExt)TopLevelControl).OnLeaveCurrentControl()) { return; }
+			if (TopLevelControl is FormExt && ((FormExt)TopLevelControl).OnLeaveCurrentControl()) { return; }
 			
 			MouseDownX = e.X;
 			// Once the popup is open, a press anywhere on the control closes it, including on the
