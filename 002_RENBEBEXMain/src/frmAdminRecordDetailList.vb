@@ -365,8 +365,6 @@ Partial Public Class frmAdminRecordDetailList
     Public Class DueNotDocColumn
         Inherits Table.ColumnImageRowBased
         Public Overrides Function RetrieveExternal(ByVal row As RENBEBEX.Classes.Table.Row) As String
-            'Bug #409 -- Altered code so that it no longer refers to the query columns by index (for example row.item(0)),
-            'but by the associated enumeration, i.e. row.Item(Me.ARListQueryColumns.AdministrationRecord_ID)) vvv
             If IsNothing(row(ARListQueryColumns.Status)) Then
                 Return Nothing
             Else
@@ -394,16 +392,12 @@ Partial Public Class frmAdminRecordDetailList
             If IsNothing(row(frmAdminRecordDetailList.ARListQueryColumns.STATNow)) Then
             Else
 
-                'Bug #409 -- Altered code so that it no longer refers to the query columns by index (for example rowItem(Me.Output.Status)), 
-                'but by the associated enumeration, i.e. rowItem(frmAdminRecordDetailList.ARListQueryColumns.STATNow) vvv
                 If row(frmAdminRecordDetailList.ARListQueryColumns.AdminTime).ToString <> "PRN" Then
-                    'Bug #409 -- same as above
                     If row.Item(frmAdminRecordDetailList.ARListQueryColumns.Status) = "1" Then
                         'this code should follow the legend on the schedule page
                         MsgBox("Not Documented", MsgBoxStyle.OkOnly, "Schedule Alert")
                         ' Returns focus to the list after the message box closes.
                         e.lbxControl.Focus()
-                        'Bug #409 -- same as above
                     ElseIf row.Item(frmAdminRecordDetailList.ARListQueryColumns.Status) = "2" Then
                         'this code should follow the legend on the schedule page
                         MsgBox("Due", MsgBoxStyle.OkOnly, "Schedule Alert")
@@ -422,11 +416,9 @@ Partial Public Class frmAdminRecordDetailList
                 Return Nothing
             Else
                 Dim strPath As String = ""
-                'Bug #409 -- same as in DueNotDocColumn (above)
                 If row.Item(ARListQueryColumns.STATNow).ToString = "!" Then
                     'this code should follow the legend on the schedule page
                     strPath = "IconAdminRecordDueStat.gif"
-                    'Bug #409 -- same as in DueNotDocColumn (above)
                 ElseIf row.Item(ARListQueryColumns.STATNow).ToString = "N" Then
                     'this code should follow the legend on the schedule page
                     strPath = "IconAdminRecordDueNow.gif"
@@ -439,12 +431,10 @@ Partial Public Class frmAdminRecordDetailList
             Dim row As Table.Row = e.List(e.RowPointer)
             If IsNothing(row(ARListQueryColumns.STATNow)) Then
             Else
-                'Bug #409 -- same as in DueNotDocColumn (above)
                 If row(ARListQueryColumns.STATNow).ToString = "!" Then
                     'this code should follow the legend on the schedule page
                     MsgBox("STAT", MsgBoxStyle.OkOnly, "Schedule Alert")
                     e.lbxControl.Focus()
-                    'Bug #409 -- same as in DueNotDocColumn (above)
                 ElseIf row(ARListQueryColumns.STATNow).ToString = "N" Then
                     'this code should follow the legend on the schedule page
                     MsgBox("Now", MsgBoxStyle.OkOnly, "Schedule Alert")
@@ -474,7 +464,6 @@ Partial Public Class frmAdminRecordDetailList
             Dim row As Table.Row = e.List(e.RowPointer)
             If IsNothing(row(ARListQueryColumns.HoldRange)) Then
             Else
-                'Bug #409 -- same as in DueNotDocColumn (above)
                 If row(ARListQueryColumns.HoldRange).ToString <> "" Then
                     MsgBox(row(ARListQueryColumns.HoldRange).ToString, MsgBoxStyle.OkOnly, "Hold Status")
                     e.lbxControl.Focus()

@@ -48,7 +48,7 @@ Public Class frmResidentCNALog
         SummaryText
         ResidentAllergyFlag
         ResidentMedicalAlerts
-        Resident_GoneFlag 'CRQ46768
+        Resident_GoneFlag
         NumFields
     End Enum
 
@@ -1130,9 +1130,9 @@ Public Class frmResidentCNALog
         Dim residentID As String = CType(row.Item(enumResidentRow.Resident_ID), String)
         Dim Resident_Name As String = CType(row.Item(enumResidentRow.Resident_ID), String)
         Dim RoomBed As String = CType(row.Item(enumResidentRow.Resident_Name), String)
-        Dim MedicalAlerts As String = CType(row.Item(enumResidentRow.ResidentAllergyFlag), String)  'CRQ40869
-        Dim AllergyFlag As String = CType(row.Item(enumResidentRow.ResidentMedicalAlerts), String)  'CRQ40869
-        clsResident.SetCurrent(Resident_Name, RoomBed, MedicalAlerts, AllergyFlag) 'CRQ40869
+        Dim MedicalAlerts As String = CType(row.Item(enumResidentRow.ResidentAllergyFlag), String)
+        Dim AllergyFlag As String = CType(row.Item(enumResidentRow.ResidentMedicalAlerts), String)
+        clsResident.SetCurrent(Resident_Name, RoomBed, MedicalAlerts, AllergyFlag)
 
         frmResidentDetails.DisplayForm(ResidentInfoTabs.MAR)
 
@@ -1213,7 +1213,6 @@ Public Class frmResidentCNALog
             bolAllDaysFlag = True
         End If
 
-        'CRQ46768
         If Me.lbxResident.SelectedRow >= 0 Then
             ' Locked while the category form opens.
             Me.FormLock()
@@ -1278,7 +1277,6 @@ Public Class frmResidentCNALog
             Dim fullDateTime As Date
 
             row = Me.cbxShift.List.Item(Me.cbxShift.SelectedRow)
-            'CRQ48887 changed for the full date and time to be more verbose
             'add CStr to the date time for the classic view of the date time setting
             fullDateTime = CStr(row.Item(3))
             strMessage = "All 'Due and Not Documented' questions since " + fullDateTime.ToString("hh:mm tt")
