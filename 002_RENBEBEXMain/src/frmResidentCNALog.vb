@@ -1127,12 +1127,11 @@ Public Class frmResidentCNALog
 
         row = Me.lbxResident.List(Me.lbxResident.SelectedRow)
 
-        Dim residentID As String = CType(row.Item(enumResidentRow.Resident_ID), String)
-        Dim Resident_Name As String = CType(row.Item(enumResidentRow.Resident_ID), String)
-        Dim RoomBed As String = CType(row.Item(enumResidentRow.Resident_Name), String)
-        Dim MedicalAlerts As String = CType(row.Item(enumResidentRow.ResidentAllergyFlag), String)
-        Dim AllergyFlag As String = CType(row.Item(enumResidentRow.ResidentMedicalAlerts), String)
-        clsResident.SetCurrent(Resident_Name, RoomBed, MedicalAlerts, AllergyFlag)
+        Dim residentID As String = row.Item(enumResidentRow.Resident_ID)
+        Dim Resident_Name As String = row.Item(enumResidentRow.Resident_Name)
+        Dim AllergyFlag As String = row.Item(enumResidentRow.ResidentAllergyFlag)
+        Dim MedicalAlerts As String = row.Item(enumResidentRow.ResidentMedicalAlerts)
+        clsResident.SetCurrent(residentID, Resident_Name, AllergyFlag, MedicalAlerts)
 
         frmResidentDetails.DisplayForm(ResidentInfoTabs.MAR)
 
@@ -1154,11 +1153,10 @@ Public Class frmResidentCNALog
             Me.btnLOA.Enabled = False
         Else
             row = Me.lbxResident.List(Me.lbxResident.SelectedRow)
-            Dim residentID As String = CType(row.Item(enumResidentRow.Resident_ID), String)
+            Dim residentID As String = row.Item(enumResidentRow.Resident_ID)
 
             'Build residentID from Resident Object
             Dim Current_Goneflag As String = ""
-            ' got rid of Real flag as per BRQ45552
             'set Current resident object
             clsResident.SetCurrent(residentID)
 
@@ -1170,7 +1168,7 @@ Public Class frmResidentCNALog
 
             ' Old code was opening resident details with out going throuh the validate resident gone tran. 
             'Removed the code to open resident details.
-            Current_Goneflag = CType(row.Item(enumResidentRow.Resident_GoneFlag), String)
+            Current_Goneflag = row.Item(enumResidentRow.Resident_GoneFlag)
             ' The LOA/Hosp button is enabled only for residents flagged gone ("1"). Its visibility
             ' follows the user's permission below.
             If Current_Goneflag = "1" Then
