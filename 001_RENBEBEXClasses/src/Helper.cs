@@ -126,18 +126,18 @@ namespace RENBEBEX.Classes
 			{
 				if (strTrigger == "") return;
 
-				string strPort;
+				string strHost;
 				string[] items;
 				int port;
 				char[] spearator = {':'};
 
 				items = strTrigger.Split(spearator);
-				strPort = items[0];
+				strHost = items[0];
 				port = int.Parse(items[1]);
 				
 					
 				// Send request now, starting with primary
-				SendTrigger(strPort, port, "");
+				SendTrigger(strHost, port, "");
 			}
 
 			// Static Version, send trigger
@@ -302,19 +302,19 @@ namespace RENBEBEX.Classes
 
 		public static bool IsPanasonic()
 		{
-			return GetDeviceType(panasonicStr);
+			return OemInfoStartsWith(panasonicStr);
 		}
 
 		public static bool IsSymbol()
 		{
-			return GetDeviceType(symbolStr);
+			return OemInfoStartsWith(symbolStr);
 		}
 
 		/// <summary>
 		/// Compares the start of the OEM info string, case-sensitive, to the manufacturer name.
 		/// Example: "SYMBOL MC3000" matches symbolStr.
 		/// </summary>
-		private static bool GetDeviceType(string match)
+		private static bool OemInfoStartsWith(string match)
 		{
 			System.Text.StringBuilder strb = new System.Text.StringBuilder(500);
 			SystemParametersInfo(SPI_GETOEMINFO, 500, strb,0); 

@@ -804,7 +804,7 @@ namespace RENBEBEX.Classes
 						int maxdepth = 10;
 						int cx = iconRectangle.Width / 2;
 						int cy = iconRectangle.Height;
-						List<Point> xsbSL = new List<Point>(maxdepth);
+						List<Point> curvePoints = new List<Point>(maxdepth);
 
 						// The loop takes 11 samples (z = 0..10) with t running from 0 to 60 in
 						// steps of 6, used as degrees in Sin and Cos.
@@ -825,16 +825,16 @@ namespace RENBEBEX.Classes
 							{
 								k = (float)(cy / fy);
 							}
-							xsbSL.Add(new Point((int)(fx), (int)(fy)));
+							curvePoints.Add(new Point((int)(fx), (int)(fy)));
 						}
-						List<Point> xlL = new List<Point>(xsbSL.Count);
-						List<Point> xrL = new List<Point>(xsbSL.Count);
+						List<Point> leftPoints = new List<Point>(curvePoints.Count);
+						List<Point> rightPoints = new List<Point>(curvePoints.Count);
 
 						float flPenWidth = m_DrawAttributes.PenWidth;
 
-						for (int z = 0; z < xsbSL.Count; z++)
+						for (int z = 0; z < curvePoints.Count; z++)
 						{
-							Point point = xsbSL[z];
+							Point point = curvePoints[z];
 							// The left and right halves mirror about the icon's centre line. The
 							// third of a pen width pulls each half inward so that the borders
 							// overlap at the middle.
@@ -842,21 +842,21 @@ namespace RENBEBEX.Classes
 								(int)(iconRectangle.X + (iconRectangle.Width / 2) - ((point.X) * k) + flPenWidth / 3),
 								(int)(iconRectangle.Y + iconRectangle.Height - ((point.Y) * k)));
 
-							xlL.Add(pointAdd);
+							leftPoints.Add(pointAdd);
 							pointAdd = new Point(
 								(int)(iconRectangle.X + (iconRectangle.Width / 2) + ((point.X) * k) - flPenWidth / 3),
 								(int)(iconRectangle.Y + iconRectangle.Height - ((point.Y) * k)));
-							xrL.Add(pointAdd);
+							rightPoints.Add(pointAdd);
 						}
 
-						Point[] xlva = xlL.ToArray();
-						Point[] xrva = xrL.ToArray();
+						Point[] leftPolygon = leftPoints.ToArray();
+						Point[] rightPolygon = rightPoints.ToArray();
 
-						output.DrawPolygon(BorderPen, xlva);
-						output.FillPolygon(PrimaryBrush, xlva);
+						output.DrawPolygon(BorderPen, leftPolygon);
+						output.FillPolygon(PrimaryBrush, leftPolygon);
 
-						output.DrawPolygon(BorderPen, xrva);
-						output.FillPolygon(PrimaryBrush, xrva);
+						output.DrawPolygon(BorderPen, rightPolygon);
+						output.FillPolygon(PrimaryBrush, rightPolygon);
 					}
 				}
 				#endregion

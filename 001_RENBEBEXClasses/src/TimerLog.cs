@@ -57,7 +57,7 @@ namespace RENBEBEX.Classes
 			TimerEvent teCur, teNext;
 			// Requires at least one event before this call only for meaningful output; the added
 			// "End" keeps index 0 valid.
-			int ch = ((TimerEvent)this.lstEvents[0]).tick;
+			int iFirstTick = ((TimerEvent)this.lstEvents[0]).tick;
 			
 			StringBuilder sb = new StringBuilder();
 			
@@ -74,7 +74,7 @@ namespace RENBEBEX.Classes
 				// 30" and "1: B 50 80".
 				sb.Append(i.ToString() + ": " + teCur.strEvent + "\t" 
 					+ (teNext.tick - teCur.tick) + "\t" 
-					+ (teNext.tick - ch));
+					+ (teNext.tick - iFirstTick));
 			}
 			
 			MessageBox.Show(sb.ToString(), "Timer Report");
@@ -94,7 +94,7 @@ namespace RENBEBEX.Classes
 			NextEvent("End");
 
 			TimerEvent teCur, teNext;
-			int ch = ((TimerEvent)this.lstEvents[0]).tick;
+			int iFirstTick = ((TimerEvent)this.lstEvents[0]).tick;
 			
 			StringBuilder sb = new StringBuilder();
 			
@@ -108,7 +108,7 @@ namespace RENBEBEX.Classes
 				
 				sb.Append(i.ToString() + ": " + teCur.strEvent + "\t" 
 					+ (teNext.tick - teCur.tick) + "\t" 
-					+ (teNext.tick - ch));
+					+ (teNext.tick - iFirstTick));
 			}
 
 			// Open the File and dump the results

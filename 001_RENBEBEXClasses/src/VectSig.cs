@@ -62,9 +62,9 @@ namespace RENBEBEX.Classes
 		public int GetTopOffset()
 		{
 			// Starts three pixels above the highest point, never below zero.
-			int i_twoup = minY - 3;
+			int iTop = minY - 3;
 
-			return (i_twoup >= 0) ? i_twoup : 0;
+			return (iTop >= 0) ? iTop : 0;
 		}
 
 
@@ -84,9 +84,9 @@ namespace RENBEBEX.Classes
 
 			// Adds three pixels of margin above and below; minY 20 and maxY 60 give 46, and
 			// anything under 40 returns 40.
-			int i_twoup = maxY - minY + 6;
+			int iHeight = maxY - minY + 6;
 
-			return (i_twoup >= MIN_HEIGHT) ? i_twoup : MIN_HEIGHT;
+			return (iHeight >= MIN_HEIGHT) ? iHeight : MIN_HEIGHT;
 		}
 
 		public byte[] Bytes
