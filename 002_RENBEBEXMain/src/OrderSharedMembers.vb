@@ -16,7 +16,7 @@ Public Class OrderSharedMembers
     ''' </summary>
     Public Shared Function ConvertStringToDateTime(ByVal sDateTime As String) As Date
         Dim dtmSelected As Date
-        Dim sDate() As Char
+        Dim cSeparators() As Char
         Dim iDateBound As Integer
 
         Try
@@ -31,29 +31,29 @@ Public Class OrderSharedMembers
                 ConvertStringToDateTime = Nothing
                 Exit Function
             Else
-                sDate = New Char(3) {}
+                cSeparators = New Char(3) {}
                 iDateBound = 5
             End If
 
-            sDate(0) = CChar("/")
-            sDate(1) = CChar(":")
-            sDate(2) = CChar(" ")
+            cSeparators(0) = CChar("/")
+            cSeparators(1) = CChar(":")
+            cSeparators(2) = CChar(" ")
             sDateTime = sDateTime.Trim.ToUpper
             ' A full entry splits into month, day, year, hour, minute, then AM/PM at index 5
             ' (iDateBound).
-            Dim sDateEls As String() = sDateTime.Split(sDate)
+            Dim sDateEls As String() = sDateTime.Split(cSeparators)
 
             'If date is not entered add current date (short date) to value
             If sDateEls.Length < 4 And (sDateTime.EndsWith("AM") Or sDateTime.EndsWith("PM")) Then
                 ' The added date comes from the device's short date format, so this parse relies
                 ' on it splitting into month/day/year.
                 sDateTime = DateTime.Today.ToShortDateString & " " & sDateTime
-                sDateEls = sDateTime.Split(sDate)
+                sDateEls = sDateTime.Split(cSeparators)
             ElseIf sDateEls.Length < 4 Then
                 'If time is not entered add today's time value (midnight) to string
                 sDateTime = sDateTime & " " & DateTime.Today.ToString("h:mm tt")
                 ' Today carries no time of day, so a date-only entry becomes midnight.
-                sDateEls = sDateTime.Split(sDate)
+                sDateEls = sDateTime.Split(cSeparators)
             End If
 
             'Check for 12s in hour and correct it

@@ -499,18 +499,18 @@ Public Class frmDiagnosis
             End If
 
         Else
-            Dim Row As List = trans.getParameter(SearchResponseParams.Data)
+            Dim resultList As List = trans.getParameter(SearchResponseParams.Data)
 
-            If Row.Count > 0 Then
+            If resultList.Count > 0 Then
                 If trans.getBoolParameter(SearchResponseParams.MoreFlag, False) Then
                     Dim iRowsLeft As Integer
                     ' Estimates how many rows remain when the server says more exist. 60 returned
                     ' rows give 60 - 25 = 35. 30 rows give 5, which is under 25, so half is used
                     ' instead: 15. The / operator yields a Double, so 25 rows give 12.5, which is
                     ' stored as 12.
-                    iRowsLeft = Row.Count - 25
+                    iRowsLeft = resultList.Count - 25
                     If iRowsLeft < 25 Then
-                        iRowsLeft = Row.Count / 2
+                        iRowsLeft = resultList.Count / 2
                     End If
                     If Not IsNothing(lbxSearch.List) Then
                         ' The estimate includes rows already shown, because pages after the first
@@ -520,12 +520,12 @@ Public Class frmDiagnosis
                     lbxSearch.SetAdditionalRowsAvailable(iRowsLeft, AddressOf DxSearchQueryRequestNewPage)
                     ' This placeholder must stay the last row, because the next page's response
                     ' removes the final row before appending its own.
-                    Row.Add(New RowMessage("Searching Message", lbxSearch.Width - 20, strSearching))
+                    resultList.Add(New RowMessage("Searching Message", lbxSearch.Width - 20, strSearching))
                 End If
 
                 If PageNumber = 0 Then
                     ' Display the data
-                    lbxSearch.List = Row
+                    lbxSearch.List = resultList
                     ' Select the first item
                     lbxSearch.ClickItem(0)
                     lbxSearch.Focus()
@@ -534,7 +534,7 @@ Public Class frmDiagnosis
                     ' Remove the search Searching message
                     lbxSearch.List.RemoveAt(lbxSearch.List.Count - 1)
                     ' Add the additional rows to the reference list
-                    lbxSearch.AddList(Row)
+                    lbxSearch.AddList(resultList)
 
                 End If
 
@@ -918,28 +918,28 @@ Public Class frmDiagnosis
 
         Else
             ' Success! Get the parameters
-            Dim Row As List = trans.getParameter(5)
+            Dim resultList As List = trans.getParameter(5)
 
-            If Row.Count > 0 Then
+            If resultList.Count > 0 Then
 
                 If trans.getBoolParameter(4, False) Then
                     Dim iRowsLeft As Integer
                     ' Same remaining-row estimate as in DxSearchQueryResponse, applied to the
                     ' library list.
-                    iRowsLeft = Row.Count - 25
+                    iRowsLeft = resultList.Count - 25
                     If iRowsLeft < 25 Then
-                        iRowsLeft = Row.Count / 2
+                        iRowsLeft = resultList.Count / 2
                     End If
                     If Not IsNothing(lbxLibrary.List) Then
                         iRowsLeft += lbxLibrary.List.Count
                     End If
                     lbxLibrary.SetAdditionalRowsAvailable(iRowsLeft, AddressOf DiagnosisLibraryQueryRequestNewPage)
-                    Row.Add(New RowMessage("Searching Message", lbxLibrary.Width - 20, strSearching))
+                    resultList.Add(New RowMessage("Searching Message", lbxLibrary.Width - 20, strSearching))
                 End If
 
                 If LibraryPageNumber = 0 Then
                     ' Display the data
-                    lbxLibrary.List = Row
+                    lbxLibrary.List = resultList
                     ' Select the first item
                     lbxLibrary.ClickItem(0)
                     lbxLibrary.Focus()
@@ -947,7 +947,7 @@ Public Class frmDiagnosis
                     ' Remove the search Searching message
                     lbxLibrary.List.RemoveAt(lbxLibrary.List.Count - 1)
                     ' Add the additional rows to the reference list
-                    lbxLibrary.AddList(Row)
+                    lbxLibrary.AddList(resultList)
 
                 End If
 

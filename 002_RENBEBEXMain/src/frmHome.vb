@@ -98,9 +98,9 @@ Public Class frmHome
         Dim shiftID As String
         Dim cnaGroupCode As String
         Dim cnaAllFl As String
-        Dim queryID As Integer = 6
+        Dim iNumParams As Integer = 6
 
-        Dim query As New Transaction("HomeRetrieveStats", queryID, StatQueryResponseParams.NumFields)
+        Dim query As New Transaction("HomeRetrieveStats", iNumParams, StatQueryResponseParams.NumFields)
         facilityID = ""
         unitID = ""
         cnaGroupCode = ""

@@ -391,20 +391,20 @@ Partial Public Class frmOrderDC
 
 
             If (oOrder.Count = 1) Then
-                Dim drufDCRow As Table.Row = oOrder(0)
-                myOrder.DCReason = Helper.ConvInt(drufDCRow(DCOrderList.DCReason), 0)
-                myOrder.ClinicalOrder_ClinicalFindings = Helper.ConvString(drufDCRow(DCOrderList.ClinicalOrder_ClinicalFindings), Nothing)
-                myOrder.ClinicalOrder_Phone = Helper.ConvBool(drufDCRow(DCOrderList.Phone), False)
+                Dim dcOrderRow As Table.Row = oOrder(0)
+                myOrder.DCReason = Helper.ConvInt(dcOrderRow(DCOrderList.DCReason), 0)
+                myOrder.ClinicalOrder_ClinicalFindings = Helper.ConvString(dcOrderRow(DCOrderList.ClinicalOrder_ClinicalFindings), Nothing)
+                myOrder.ClinicalOrder_Phone = Helper.ConvBool(dcOrderRow(DCOrderList.Phone), False)
 
                 If myOrder.DCReason > 0 Then
                     Dim i As Integer = 0
-                    Dim drufDCRow2 As Table.Row
+                    Dim dcReasonRow As Table.Row
 
                     Do While i < DCReasonList.Count
-                        drufDCRow2 = DirectCast(DCReasonList(i), Table.Row)
-                        If CInt(drufDCRow2(0)) = myOrder.DCReason Then
+                        dcReasonRow = DirectCast(DCReasonList(i), Table.Row)
+                        If CInt(dcReasonRow(0)) = myOrder.DCReason Then
                             cboDCReason.SelectedRow = i
-                            cboDCReason.Text = drufDCRow2(1)
+                            cboDCReason.Text = dcReasonRow(1)
                             Exit Do
                         End If
 
@@ -413,7 +413,7 @@ Partial Public Class frmOrderDC
                 End If
 
                 If myOrder.Users_Physician = 0 Then
-                    myOrder.Users_Physician = Helper.ConvLong(drufDCRow(DCOrderList.Physician_ID), 0)
+                    myOrder.Users_Physician = Helper.ConvLong(dcOrderRow(DCOrderList.Physician_ID), 0)
                 End If
             End If
 
@@ -496,11 +496,11 @@ Partial Public Class frmOrderDC
         Dim currentIndex As Integer = cboPhysician.SelectedRow
 
         If currentIndex >= 0 Then
-            Dim passwdDx As Table.Row = PhysicianList(currentIndex)
+            Dim physicianRow As Table.Row = PhysicianList(currentIndex)
             ' Column 0 is the ID and column 1 the display name. A negative index leaves the
             ' previous physician in place.
-            myOrder.Users_Physician = Convert.ToInt64(passwdDx(0))
-            myOrder.PhysicianName = passwdDx(1)
+            myOrder.Users_Physician = Convert.ToInt64(physicianRow(0))
+            myOrder.PhysicianName = physicianRow(1)
 
         End If
     End Sub
@@ -510,8 +510,8 @@ Partial Public Class frmOrderDC
 
         Dim currentIndex As Integer = cboDCReason.SelectedRow
         If currentIndex >= 0 Then
-            Dim passwdDx As Table.Row = DCReasonList(currentIndex)
-            myOrder.DCReason = CInt(passwdDx(0))
+            Dim dcReasonRow As Table.Row = DCReasonList(currentIndex)
+            myOrder.DCReason = CInt(dcReasonRow(0))
 
             ' Red marks Findings as required, matching the Other rule in ValidateForm.
             If myOrder.DCReason = enumDCReasonCodes.Other Then

@@ -463,14 +463,14 @@ Partial Public Class frmOrderDetail
             NewDxLibraryListQuery(sDxSupergroupID)
         Else
             ' Add this Dx to the selection list
-            Dim sNumericValue As String = row.Item(DxLibraryFilterFields.ICD9_Code)
-            Dim sNumericValueDesc As String = row.Item(DxLibraryFilterFields.ICD9_Desc)
+            Dim sICD9_Code As String = row.Item(DxLibraryFilterFields.ICD9_Code)
+            Dim sICD9_Desc As String = row.Item(DxLibraryFilterFields.ICD9_Desc)
 
             'strip surrounding spaces
-            sNumericValue = sNumericValue.Trim
+            sICD9_Code = sICD9_Code.Trim
 
-            If ItemExistsInSelectList(lbxDxSelect.List, sNumericValue, 0, "diagnosis") Then
-                AddNewDxToList(sNumericValue, sNumericValueDesc, True)
+            If ItemExistsInSelectList(lbxDxSelect.List, sICD9_Code, 0, "diagnosis") Then
+                AddNewDxToList(sICD9_Code, sICD9_Desc, True)
             End If
         End If
         ' The selection is cleared after each tap so that tapping the same row again raises the
@@ -482,12 +482,12 @@ Partial Public Class frmOrderDetail
 #Region "DxSearch List Control"
     Private Sub lbxDxSearch_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbxDxSearch.SelectedIndexChanged
         Dim row As Row = lbxDxSearch.List.Item(lbxDxSearch.SelectedRow)
-        Dim sNumericValue As String = row.Item(0)
-        Dim sNumericValueDesc As String = row.Item(1)
+        Dim sICD9_Code As String = row.Item(0)
+        Dim sICD9_Desc As String = row.Item(1)
         'strip surrounding spaces
-        sNumericValue = sNumericValue.Trim
+        sICD9_Code = sICD9_Code.Trim
 
-        If ItemExistsInSelectList(lbxDxSelect.List, sNumericValue, 0, "diagnosis") Then AddNewDxToList(sNumericValue, sNumericValueDesc, True)
+        If ItemExistsInSelectList(lbxDxSelect.List, sICD9_Code, 0, "diagnosis") Then AddNewDxToList(sICD9_Code, sICD9_Desc, True)
         lbxDxSearch.UnselectAll()
     End Sub
 #End Region

@@ -28,7 +28,7 @@ Partial Public Class frmOrderDetail
         ' The response is handled in InitializePageControlsResponse().
 
         ' Create transaction
-        Dim inscribeTransaction As New Transaction("OrderDetailRetrieve", 1, 15)
+        Dim retrieveTransaction As New Transaction("OrderDetailRetrieve", 1, 15)
         PrepareForTrans()
 
         ' Clear current page status field
@@ -41,29 +41,29 @@ Partial Public Class frmOrderDetail
             MsgBox("Order no longer exists or has not been selected.", MsgBoxStyle.Critical, "Error")
         Else
             ' Add parameters
-            inscribeTransaction.setParameter(2, lClinicalOrder_ID)
+            retrieveTransaction.setParameter(2, lClinicalOrder_ID)
 
             ' Request expected output
-            inscribeTransaction.setParamIn(3, New ParamList(50, 59))       ' Order data
+            retrieveTransaction.setParamIn(3, New ParamList(50, 59))       ' Order data
 
             ' The second ParamList argument lines up with the columns the response handler reads
             ' back: schedule rows use columns 0–6 against 7, monitors 0–3 against 4, diagnoses 0–1
             ' against 2, and order data reaches column 57 against 59.
             Dim pl As New ParamList(50, 7)
-            inscribeTransaction.setParamIn(4, pl)                               ' Order vendor data
-            inscribeTransaction.setParamIn(5, New ParamList(50, 7))         ' Schedule data
-            inscribeTransaction.setParamIn(6, New ParamList(50, 4))         ' Protocol monitor data
-            inscribeTransaction.setParamIn(7, New ParamList(50, 2))         ' Diagnosis data
-            inscribeTransaction.setParamIn(8, New ParamList(50, 8))         ' Diagnosis history data
-            inscribeTransaction.setParamIn(9, New ParamList(50, 6))         ' Diagnosis library data
-            inscribeTransaction.setParamIn(10, New ParamList(50, 6))    ' Diagnosis Library flag data
-            inscribeTransaction.setParamIn(11, New ParamList(50, 7))    ' Drug data
-            inscribeTransaction.setParamIn(12, New ParamList(50, 3))    ' Rx route data
-            inscribeTransaction.setParamIn(13, New ParamList(50, 9))    ' SIG data
-            inscribeTransaction.setParamIn(14, New ParamList(50, 1))    ' Rx note data
+            retrieveTransaction.setParamIn(4, pl)                               ' Order vendor data
+            retrieveTransaction.setParamIn(5, New ParamList(50, 7))         ' Schedule data
+            retrieveTransaction.setParamIn(6, New ParamList(50, 4))         ' Protocol monitor data
+            retrieveTransaction.setParamIn(7, New ParamList(50, 2))         ' Diagnosis data
+            retrieveTransaction.setParamIn(8, New ParamList(50, 8))         ' Diagnosis history data
+            retrieveTransaction.setParamIn(9, New ParamList(50, 6))         ' Diagnosis library data
+            retrieveTransaction.setParamIn(10, New ParamList(50, 6))    ' Diagnosis Library flag data
+            retrieveTransaction.setParamIn(11, New ParamList(50, 7))    ' Drug data
+            retrieveTransaction.setParamIn(12, New ParamList(50, 3))    ' Rx route data
+            retrieveTransaction.setParamIn(13, New ParamList(50, 9))    ' SIG data
+            retrieveTransaction.setParamIn(14, New ParamList(50, 1))    ' Rx note data
 
             ' Run transaction for processing
-            inscribeTransaction.run(Me, AddressOf InitializePageControlsResponse)
+            retrieveTransaction.run(Me, AddressOf InitializePageControlsResponse)
         End If
     End Sub
 

@@ -412,15 +412,15 @@ Public Class frmOrderHold
         End If
 
         Dim row As Classes.Table.Row = listOrderData(0)
-        Dim orderType As String = row(OrderDataResponseFields.PermissionLevel)
+        Dim permissionLevel As String = row(OrderDataResponseFields.PermissionLevel)
         Dim orderPhone As Boolean = Classes.Helper.ConvBool(row(OrderDataResponseFields.ClinicalOrder_Phone), False)
-        Dim chartCopy As String = row(OrderDataResponseFields.ClinicalOrder_HoldReason)
+        Dim holdReason As String = row(OrderDataResponseFields.ClinicalOrder_HoldReason)
 
         Dim bIsBackOrderList As Boolean = False
 
         ' Permission level "3" is always completable, and level "2" is completable only for a
         ' phone order. Example: level "2" with the phone flag false gives "Queue".
-        Dim bCompletable As Boolean = ((orderType = "3") Or ((orderType = "2") And (orderPhone)) Or ((chartCopy = "20") And (bIsBackOrderList)))
+        Dim bCompletable As Boolean = ((permissionLevel = "3") Or ((permissionLevel = "2") And (orderPhone)) Or ((holdReason = "20") And (bIsBackOrderList)))
 
         chkCancel.Checked = False
         ' Cancelling is offered only when page data returned an existing hold.
@@ -465,8 +465,8 @@ Public Class frmOrderHold
 
         ' The phone box appears only at permission level "2". Ticking it there switches
         ' between Complete and Queue.
-        chkPhone.Checked = (orderPhone) And (orderType = "2")
-        chkPhone.Visible = (orderType = "2")
+        chkPhone.Checked = (orderPhone) And (permissionLevel = "2")
+        chkPhone.Visible = (permissionLevel = "2")
 
         SetCompletableMode(bCompletable)
 

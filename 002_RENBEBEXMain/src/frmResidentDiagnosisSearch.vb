@@ -225,16 +225,16 @@ Public Class frmResidentDiagnosisSearch
             'If there is a more flag
             If trans.getBoolParameter(4, False) Then
                 'Add the "More..." to the end of the list
-                Dim rRow As Integer = theResidentList.Count - 25
-                If rRow < 25 Then
-                    rRow = CType(theResidentList.Count / 2, Integer)
+                Dim iRowsLeft As Integer = theResidentList.Count - 25
+                If iRowsLeft < 25 Then
+                    iRowsLeft = CType(theResidentList.Count / 2, Integer)
                 End If
                 If IsNothing(lbxDiagnosis.List) = False Then
                     ' On later pages the threshold is offset by the rows already shown, which
                     ' at this point still include the previous "Searching" row.
-                    rRow = rRow + lbxDiagnosis.List.Count
+                    iRowsLeft = iRowsLeft + lbxDiagnosis.List.Count
                 End If
-                lbxDiagnosis.SetAdditionalRowsAvailable(rRow, AddressOf DiagnosisSearchQueryRequestNewPage)
+                lbxDiagnosis.SetAdditionalRowsAvailable(iRowsLeft, AddressOf DiagnosisSearchQueryRequestNewPage)
                 'Create a Search continue ROW and add to the List
                 theResidentList.Add(New RowMessage("Searching Message", lbxDiagnosis.Width - CInt(20), strSearching))
             End If
