@@ -206,21 +206,21 @@ public class Session
 		}
 
 		private void SessionRetrieveURLHandler(Transaction trans)
-		{	string strAdminReturned = trans.getErrorText();
+		{	string strErrorText = trans.getErrorText();
 			string strURLReturned =
 				trans.getStringParameter(3);
 
 			if(trans.getErrorCode()!="0")
-			{	if(strAdminReturned=="")
-				{	strAdminReturned = "Error not specified.";
+			{	if(strErrorText=="")
+				{	strErrorText = "Error not specified.";
 				}
 			}
-			else if(strURLReturned=="" && strAdminReturned=="")
-			{	strAdminReturned = "Main URL could not be determined.";
+			else if(strURLReturned=="" && strErrorText=="")
+			{	strErrorText = "Main URL could not be determined.";
 			}
 
-			if(strAdminReturned!="")
-			{	OnLoginFailure.Invoke(strAdminReturned);
+			if(strErrorText!="")
+			{	OnLoginFailure.Invoke(strErrorText);
 			}
 			else
 			{	Setup.CurrentMainURL = strURLReturned;

@@ -139,12 +139,12 @@ namespace RENBEBEX.Classes.Table
 		///</summary>
 		public void PopulateListView(List list, ListView listView)
 		{
-			ListView.ListViewItemCollection mineMined = listView.Items;
+			ListView.ListViewItemCollection lvItems = listView.Items;
 
 			// Updating between BeginUpdate and EndUpdate keeps the list from redrawing as each row
 			// is added.
 			listView.BeginUpdate();
-			mineMined.Clear();
+			lvItems.Clear();
 
 			for (int i_row = 0; i_row < list.Count; i_row++)
 			{
@@ -162,7 +162,7 @@ namespace RENBEBEX.Classes.Table
 					subItems.Add((((ColumnBase)lstColumns[iColumnPointer]).RetrieveExternal(list, i_row, rowCurrent)));
 				}
 
-				mineMined.Add(lvItem);
+				lvItems.Add(lvItem);
 			}
 
 			listView.EndUpdate();
