@@ -81,10 +81,10 @@ Public Class frmDiagnosisDetails
   End Class
 
   Public Shared Sub DisplayForm(ByVal row As RENBEBEX.Classes.Table.Row)
-    Dim ffu As New FormOpener(row)
+    Dim opener As New FormOpener(row)
   End Sub
   Public Shared Sub DisplayForm()
-    Dim ffu As New FormOpener()
+    Dim opener As New FormOpener()
   End Sub
 
   ''' <summary>

@@ -258,8 +258,8 @@ Partial Public Class frmDischarge
             Dim DateParam As Date
             Dim DateNow As Date
 
-            Dim Tch As New Valid.ValidDate
-            DateParam = Tch.IConv(txtDateValue.Text)
+            Dim dateValidator As New Valid.ValidDate
+            DateParam = dateValidator.IConv(txtDateValue.Text)
 
             DateNow = Date.Now
 

@@ -56,7 +56,7 @@ Public Class frmInsuranceDetail : Inherits FormExt : Implements _
     End Class
 
 #Region " Legacy Code "
-    Function SetInsuranceTypeList(ByVal idx As String) As String
+    Function GetInsuranceTypeDesc(ByVal idx As String) As String
 
         Dim insTypeArray(18) As String
         Dim strReturnValue As String
@@ -88,7 +88,7 @@ Public Class frmInsuranceDetail : Inherits FormExt : Implements _
         ' "18" returns Nothing and anything above 18 throws.
         strReturnValue = insTypeArray(idx)
 
-        SetInsuranceTypeList = strReturnValue
+        GetInsuranceTypeDesc = strReturnValue
     End Function
 #End Region
 

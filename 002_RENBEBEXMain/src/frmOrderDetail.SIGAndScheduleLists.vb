@@ -448,10 +448,10 @@ Partial Public Class frmOrderDetail
         ' Column 0 of the schedule type row. A value of 0 is an add, where rotation is required,
         ' while other types may leave it blank.
         Dim intSchedType As Integer = CInt(cbxSchedType.List(cbxSchedType.SelectedRow)(0))
-        Dim lb As String
+        Dim sEnteredDate As String
         ' Column 1 of the rotation row is compared with the enum member names, e.g. "Week" or
         ' "Month", to decide how entered dates are read.
-        Dim lbLast As String = cbxRotation.List(cbxRotation.SelectedRow)(1)
+        Dim sRotationUnit As String = cbxRotation.List(cbxRotation.SelectedRow)(1)
 
         'Variables to build multiple values into a string.
         Dim sMultipleDates As New Text.StringBuilder
@@ -479,22 +479,22 @@ Partial Public Class frmOrderDetail
         If Not lbxEnterDate.List Is Nothing Then
             Dim iLbIndex As Integer
             For iLbIndex = 0 To lbxEnterDate.List.Count - 1
-                lb = lbxEnterDate.List(iLbIndex)(0)
+                sEnteredDate = lbxEnterDate.List(iLbIndex)(0)
                 'A blank row in the list box would look the same as a row with a day ordinal entered.
-                If lbLast = BuildSchedRotationValues.Week.ToString Then
+                If sRotationUnit = BuildSchedRotationValues.Week.ToString Then
                     Dim cbIndex As Integer
                     For cbIndex = 0 To cbxWeekDayOfWeek.List.Count - 1
                         Dim cb As String = cbxWeekDayOfWeek.List(cbIndex)(0)
                         Dim cbDesc As String = cbxWeekDayOfWeek.List(cbIndex)(1)
                         'Add the day of week number to a string if the number and the entered text match.
-                        If cbDesc = lb Then
+                        If cbDesc = sEnteredDate Then
                             sMultipleDates.Append(cb & ",")
                             Exit For
                         End If
                     Next
-                ElseIf lbLast = BuildSchedRotationValues.Month.ToString Then
+                ElseIf sRotationUnit = BuildSchedRotationValues.Month.ToString Then
                     ' For a monthly rotation, entered values are sent as typed.
-                    sMultipleDates.Append(lb & ",")
+                    sMultipleDates.Append(sEnteredDate & ",")
                 Else 'Shouldn't ever happen, but it happens a lot to me. Take it easy on your poor user though.
                     ' Any other rotation stops before the transaction runs. FinishedTrans pairs
                     ' with the PrepareForTrans above, since no response will follow.
@@ -506,9 +506,9 @@ Partial Public Class frmOrderDetail
             ' Values are joined with a trailing comma, e.g. codes a and b give "a,b,". Weekly
             ' values go to parameter 9 and all others to 10. An empty list still sends an empty
             ' string.
-            If lbLast = BuildSchedRotationValues.Week.ToString Then
+            If sRotationUnit = BuildSchedRotationValues.Week.ToString Then
                 trans.setParameter(9, sMultipleDates.ToString)
-            Else 'lbLast = BuildSchedRotationValues.Month.ToString but will not be set if it is anything else.
+            Else 'sRotationUnit = BuildSchedRotationValues.Month.ToString but will not be set if it is anything else.
                 trans.setParameter(10, sMultipleDates.ToString)
             End If
         ElseIf cbxMonthDayOfWeek.SelectedRow > 0 Then

@@ -229,7 +229,7 @@ Public Class frmOrderHold
 
     Public Shared Sub DisplayForm(ByVal myOrder As Order, ByVal sFormBookmark As String)
 
-        Dim mine As New FormOpener(myOrder, sFormBookmark)
+        Dim opener As New FormOpener(myOrder, sFormBookmark)
 
     End Sub
 
@@ -239,7 +239,7 @@ Public Class frmOrderHold
     ''' </summary>
     Public Shared Sub RedisplayForm()
 
-        Dim mine As New FormOpener(Nothing, Nothing, True)
+        Dim opener As New FormOpener(Nothing, Nothing, True)
 
     End Sub
 
@@ -322,7 +322,7 @@ Public Class frmOrderHold
 
             Dim myPhysicians As Classes.Table.List = trans.getParameter(LoadPageQueryResponseParams.PhysicianData)
             Dim myReasons As Classes.Table.List = trans.getParameter(LoadPageQueryResponseParams.HoldReasonData)
-            Dim myOrderInfo As Classes.Table.List = trans.getParameter(LoadPageQueryResponseParams.OriginalHoldData)
+            Dim myOriginalHoldData As Classes.Table.List = trans.getParameter(LoadPageQueryResponseParams.OriginalHoldData)
             Dim myOrderData As Classes.Table.List = trans.getParameter(LoadPageQueryResponseParams.OrderData)
             Dim myPageData As Classes.Table.List = trans.getParameter(LoadPageQueryResponseParams.PageData)
             Dim myDrugBarData As Classes.Table.List = trans.getParameter(LoadPageQueryResponseParams.DrugBarData)
@@ -331,7 +331,7 @@ Public Class frmOrderHold
 
             LoadReasonData(myReasons)
 
-            LoadBasicPageData(myOrderInfo, myOrderData, myPageData)
+            LoadBasicPageData(myOriginalHoldData, myOrderData, myPageData)
 
             LoadDrugBarData(myDrugBarData)
 

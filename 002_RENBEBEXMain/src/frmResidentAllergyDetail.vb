@@ -273,8 +273,8 @@ Partial Public Class frmResidentAllergyDetail
 
     Private Sub cbxType_ItemActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxType.ItemActivated
         ' Column 1 holds the type code, and it differs from the row index: row 4 is NKA, code 9.
-        Dim int As Integer = CType(cbxType.List.Item(cbxType.SelectedRow)(1), Integer)
-        AllergyTypeSelection(int)
+        Dim iAllergyType As Integer = CType(cbxType.List.Item(cbxType.SelectedRow)(1), Integer)
+        AllergyTypeSelection(iAllergyType)
     End Sub
 
     Public Sub AllergyTypeSelection(ByVal idx As Integer)

@@ -179,11 +179,11 @@ Partial Public Class frmResidentClinicalMonitorList
 	End Class
 
 	Public Shared Sub DisplayForm(ByVal frmCallingForm As FormExt)
-		Dim xyz As New FormOpener(frmCallingForm)
+		Dim opener As New FormOpener(frmCallingForm)
 	End Sub
 	
 	Public Shared Sub DisplayForm()
-		Dim xyz As New FormOpener(Nothing)
+		Dim opener As New FormOpener(Nothing)
 	End Sub
 	
 #End Region

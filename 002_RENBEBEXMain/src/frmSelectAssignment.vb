@@ -285,11 +285,11 @@ Partial Public Class frmSelectAssignment
 
     Private Sub UpdateCbxUnit(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' StrItem starts at 0, so with no saved unit ID the blank unit row is selected.
-        Dim StrItem As Integer
+        ' iRowIndex starts at 0, so with no saved unit ID the blank unit row is selected.
+        Dim iRowIndex As Integer
 
         If IsNothing(Session.Unit_ID) = False And Session.Unit_ID <> "" Then
-            StrItem = clsCNAHelper.SearchList(cbxUnit.List, Session.Unit_ID, 0) ' need to search for index!
+            iRowIndex = clsCNAHelper.SearchList(cbxUnit.List, Session.Unit_ID, 0) ' need to search for index!
         End If
 
         cbxUnit.Enabled = True
@@ -299,18 +299,18 @@ Partial Public Class frmSelectAssignment
         chkAllDays.CheckState = CheckState.Unchecked
         chkAllDays.Enabled = False
 
-        If StrItem < 0 Then
+        If iRowIndex < 0 Then
             cbxUnit.SelectedRow = 0
         Else
-            cbxUnit.SelectedRow = StrItem
+            cbxUnit.SelectedRow = iRowIndex
 
             If IsNothing(Session.Shift_ID) = False And Session.Shift_ID <> "" Then
-                StrItem = clsCNAHelper.SearchList(cbxShift.List, Session.Shift_ID, 0) ' need to search for index!
+                iRowIndex = clsCNAHelper.SearchList(cbxShift.List, Session.Shift_ID, 0) ' need to search for index!
 
                 ' A match on the blank head row (index 0) counts as no shift, so the all-days box
                 ' is restored only for a real shift.
-                If StrItem > 0 Then
-                    cbxShift.SelectedRow = StrItem
+                If iRowIndex > 0 Then
+                    cbxShift.SelectedRow = iRowIndex
                     If Session.CNAIncludeAllDaysFlag = True Then
                         chkAllDays.CheckState = CheckState.Checked
                     Else
@@ -319,7 +319,7 @@ Partial Public Class frmSelectAssignment
                 Else
                     cbxShift.SelectedRow = 0
                 End If
-                cbxShift.SelectedRow = StrItem
+                cbxShift.SelectedRow = iRowIndex
             End If
 
             cbxShift.Enabled = True
@@ -329,16 +329,16 @@ Partial Public Class frmSelectAssignment
             OnShiftSelected()
 
             '*** Changes to handle the assignment dropdown
-            StrItem = 0
+            iRowIndex = 0
             'some reason strComboText was not return the value on the assignment caused it to default to the firstone
             If Not IsNothing(Session.CNAGroupCode) And Session.CNAGroupCode <> "" Then
                 ' An unmatched group code falls back to the blank row.
-                StrItem = clsCNAHelper.FindStringExact(cbxAssign.List, Session.CNAGroupCode, 0)
-                If StrItem < 0 Then
-                    StrItem = 0
+                iRowIndex = clsCNAHelper.FindStringExact(cbxAssign.List, Session.CNAGroupCode, 0)
+                If iRowIndex < 0 Then
+                    iRowIndex = 0
                 End If
             End If
-            cbxAssign.SelectedRow = StrItem
+            cbxAssign.SelectedRow = iRowIndex
             cbxAssign.Enabled = True
         End If
 
