@@ -128,18 +128,17 @@ Public Class frmResidentCNALog
         'Required for Windows Form Designer support
         InitializeComponent()
 
-        ' Columns take their text from row positions per enumResidentRow: 1 is the name, 2 the
-        ' room/bed, 4 the not-documented count and 3 the due count. The counts are shown as
-        ' "notdoc - due".
+        ' Columns take their text from the row positions of enumResidentRow. The counts are shown
+        ' as "notdoc - due".
         Me.lbxResident.Columns = New Table.Columns
-        Me.lbxResident.Columns.Add(New Table.ColumnTextSimpleRowTextColor("Resident", 1, 100))
-        Me.lbxResident.Columns.Add(New Table.ColumnTextSimpleRowTextColor("RoomBed", 2, 60))
-        Dim colText As Table.ColumnText = New Table.ColumnTextSimpleRowTextColor("CountNotDoc", 4, 20)
+        Me.lbxResident.Columns.Add(New Table.ColumnTextSimpleRowTextColor("Resident", enumResidentRow.Resident_Name, 100))
+        Me.lbxResident.Columns.Add(New Table.ColumnTextSimpleRowTextColor("RoomBed", enumResidentRow.RoomBed, 60))
+        Dim colText As Table.ColumnText = New Table.ColumnTextSimpleRowTextColor("CountNotDoc", enumResidentRow.Count_NotDoc, 20)
         ' Counts are clipped to 20 pixels rather than spilling into the next column.
         colText.TextOverflowStyle = TextOverflowStyles.Clip
         Me.lbxResident.Columns.Add(colText)
         Me.lbxResident.Columns.Add(New Table.ColumnTextConstant("-", 6))
-        colText = New Table.ColumnTextSimpleRowTextColor("CountDue", 3, 20)
+        colText = New Table.ColumnTextSimpleRowTextColor("CountDue", enumResidentRow.Count_Due, 20)
         colText.TextOverflowStyle = TextOverflowStyles.Clip
         Me.lbxResident.Columns.Add(colText)
         With Me.lbxResident.Columns(0)
@@ -1217,7 +1216,7 @@ Public Class frmResidentCNALog
 
             'set CNAData object to current resident selected and pass backward relevant selections
             Me.CNAData.Clear()
-            Me.CNAData.Resident_ID = CType(Me.lbxResident.List.Item(Me.lbxResident.SelectedRow).Item(0), String)
+            Me.CNAData.Resident_ID = Me.lbxResident.List.Item(Me.lbxResident.SelectedRow).Item(enumResidentRow.Resident_ID)
             ' The gone flag arrives as a string. VB turns "1" into True and "0" into False, while
             ' a blank or non-numeric value throws InvalidCastException.
             Me.CNAData.Resident_LOA = CType(Me.lbxResident.List.Item(Me.lbxResident.SelectedRow).Item(enumResidentRow.Resident_GoneFlag), Boolean)
