@@ -25,8 +25,7 @@ namespace RENBEBEX.Classes.Table
 
 		public override string RetrieveExternal(Row row)
 		{
-			object oValue = row[iColumnPointer];
-			return oValue == null ? string.Empty : oValue.ToString();
+			return Helper.ConvString(row[iColumnPointer], string.Empty);
 		}
 
 	}

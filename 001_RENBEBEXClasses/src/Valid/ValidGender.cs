@@ -54,12 +54,12 @@ namespace RENBEBEX.Classes.Valid
 
 		public override string OConv(object objInternal)
 		{
-			return StaticOConv(objInternal == null ? "" : objInternal.ToString());
+			return StaticOConv(Helper.ConvString(objInternal, ""));
 		}
 	
 		public override void OConv(ValidValue val)
 		{
-			val.strExternal = StaticOConv(val.objInternal == null ? "" : val.objInternal.ToString());
+			val.strExternal = StaticOConv(Helper.ConvString(val.objInternal, ""));
 		}
 	
 		/// <summary>

@@ -146,7 +146,7 @@ namespace RENBEBEX.Classes.Valid
 		
 		public override string OConv(object objInternal)
 		{
-			return StaticOConv(objInternal == null ? "" : objInternal.ToString());
+			return StaticOConv(Helper.ConvString(objInternal, ""));
 		}
 
         /// <summary>
