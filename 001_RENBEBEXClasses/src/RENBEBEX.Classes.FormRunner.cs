@@ -499,18 +499,7 @@ namespace RENBEBEX.Classes
                     form = null;
                     // A constructor that throws passes its exception on to the caller. Only the
                     // first public constructor is used, and it must take no parameters.
-                    while (form == null)
-                    {
-                        try
-                        {
-                            form = (Form)constructor.Invoke(null);
-                        }
-                        catch
-                        {
-                            form = null;
-                            throw;
-                        }
-                    }
+                    form = (Form)constructor.Invoke(null);
                     // The device makes a form's handle as it is built; so here, or a transaction
                     // answered before Show would run its response off this thread.
                     IntPtr handle = form.Handle;
