@@ -131,7 +131,7 @@ Public Class clsCNACurrent
                         IsChecked = rowTempAnswer(clsCNAHelper.enumCNAAutoAnswerRow.CNADataPointAnswer_CheckboxValue_Target)
 
                         If IsChecked And clsCNAHelper.SearchList(DataPointAnswerList, DataPoint_Code_Target, clsCNAHelper.enumCNADataPointAnswerRow.CNADataPoint_Code, _
-                                                                    AnswerCode_Answer, clsCNAHelper.enumCNADataPointAnswerRow.CNADataPointAnswer_Code) >= 0 Then          '20.14.02.025
+                                                                    DataPointAnswer_Code, clsCNAHelper.enumCNADataPointAnswerRow.CNADataPointAnswer_Code) >= 0 Then          '20.14.02.025
 
                             'Check for duplicate entry to prevent error
                             If Not ResidentCNACurrentAnswerCollection.ContainsKey(DataPoint_Code_Target) Then                   '20.12.05.028 - may not need this since its previously validating the entries
