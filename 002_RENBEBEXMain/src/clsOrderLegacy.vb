@@ -385,7 +385,11 @@ Public Class clsOrderLegacy
             If m_AltTypeSet = False Then
                 ' This is computed once per FormData value, and a missing element gives 0. The
                 ' FormData setter clears m_AltTypeSet so this is read again.
-                m_AltType = ConvInt(m_aFormData.GetValue(2), 0)
+                If m_aFormData Is Nothing OrElse m_aFormData.Length < 3 Then
+                    m_AltType = 0
+                Else
+                    m_AltType = ConvInt(m_aFormData.GetValue(2), 0)
+                End If
                 m_AltTypeSet = True
             End If
             Return m_AltType
