@@ -355,6 +355,9 @@ Partial Public Class frmAdminRecordDetailList
         Me.Controls.Add(Me.ResidentBar)
         Me.Controls.Add(Me.btnDocument)
         Me.Text = "Admin Details"
+        Me.pnlCustomDrugBar.ResumeLayout(False)
+        Me.pnlSchedule.ResumeLayout(False)
+        Me.ResumeLayout(False)
 
     End Sub
 
