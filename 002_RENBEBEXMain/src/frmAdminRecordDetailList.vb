@@ -289,6 +289,9 @@ Partial Public Class frmAdminRecordDetailList
                 rowDetails = Me.Order.Item(0)
                 RebuildOrderDetailData(rowDetails)
                 LoadCustomDrugBar(rowDetails)
+                If Me.ARList.Count <= 0 Then
+                    btnDocument.Enabled = False
+                End If
             End If
 
             ' Called last on success and first on error, so every response ends the wait
