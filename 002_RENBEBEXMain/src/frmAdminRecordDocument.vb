@@ -322,6 +322,9 @@ Partial Public Class frmAdminRecordDocument
     ''' then returns to the tab that was selected before the form was left.
     ''' </summary>
     Public Sub FormRedisplayed() Implements Classes.FormTypes.IFormReusable.FormRedisplayed
+        ' Clearing and re-adding the tabs fires tabMain_SelectedIndexChanged, which overwrites
+        ' iSelectedTab, so the tab to return to is kept first.
+        Dim iReturnTab As Integer = iSelectedTab
         tabMain.Controls.Clear()
         tabMain.Controls.Add(tabOrderInfo)
         tabMain.Controls.Add(tabMonitor)
@@ -329,7 +332,7 @@ Partial Public Class frmAdminRecordDocument
         tabOrderInfo.Text = OrderInfoTabText
         tabMonitor.Text = MonitorTabText
         tabDocument.Text = DocumentTabText
-        tabMain.SelectedIndex = iSelectedTab
+        tabMain.SelectedIndex = iReturnTab
     End Sub
     ''' <summary>
     ''' RedisplayForm sets blnSuppressPageLoad, so coming back skips every query and keeps the
@@ -457,7 +460,11 @@ Partial Public Class frmAdminRecordDocument
     Private Sub ResetDocumentTabForm(ByVal row As Classes.Table.Row) 'DOC-AREA
 
         'always reset
-        cbxDocument.SelectedRow = Me.clsAdminRecord.DefaultDocumentation
+        If Me.clsAdminRecord.DefaultDocumentation < cbxDocument.List.Count Then
+            cbxDocument.SelectedRow = Me.clsAdminRecord.DefaultDocumentation
+        Else
+            cbxDocument.SelectedRow = 0
+        End If
         cbxReason.SelectedRow = 0
 
         ' Date and time are prefilled with now unless the occurrence lies in the future and
@@ -594,6 +601,7 @@ Partial Public Class frmAdminRecordDocument
             arrList(0, 1) = "0"
         End If
         For iCtr = 0 To iColumns
+            If arrList(iCtr, 0) Is Nothing Then Exit For
             Dim DocStats As Classes.Table.Row
             DocStats = New Classes.Table.Row(1)
             DocStats.Add(arrList(iCtr, 0))
@@ -654,13 +662,13 @@ Partial Public Class frmAdminRecordDocument
         If iIndex = -1 Then
             Exit Sub
         Else
-            iSelectedTab = iIndex
             ' With no monitor items the Monitor tab is removed, so index 1 is then the Document
-            ' tab. Adding one maps it back onto enumTabs. iSelectedTab keeps the raw index for
-            ' FormRedisplayed.
+            ' tab. Adding one maps it back onto enumTabs. iSelectedTab keeps the mapped index for
+            ' FormRedisplayed, which re-adds all three tabs.
             If Not AllTabsExist() And iIndex >= enumTabs.Monitor Then
                 iIndex = iIndex + 1
             End If
+            iSelectedTab = iIndex
             ' While the comment panel is open, its own Save and Cancel buttons set the button
             ' state, so nothing changes here.
             If pnlComment.Visible = False Then
@@ -714,8 +722,8 @@ Partial Public Class frmAdminRecordDocument
     End Sub
 
     Private Sub btnCommentCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommentCancel.Click
-        DetermineCommentBTNColor()
         txtComment.Text = CurrentCommentText
+        DetermineCommentBTNColor()
         pnlComment.Visible = False
         btnComment.Enabled = True
         btnSave.Enabled = True
@@ -763,13 +771,16 @@ Partial Public Class frmAdminRecordDocument
 #End Region
 
     ''' <summary>
-    ''' Compares the schedule window start of the first order row against DateTime.UtcNow. OrderInfo
-    ''' must hold at least one row.
+    ''' Compares the schedule window start of the first order row against DateTime.UtcNow. With no
+    ''' order rows it returns False.
     ''' </summary>
     Private Function OccurrenceScheduledInFuture() As Boolean
         Dim strSchedStartDate As String
         Dim dtSchedStartDate As DateTime
 
+        If OrderInfo.Count <= 0 Then
+            Return False
+        End If
         strSchedStartDate = OrderInfo(0).Item(OrderInfoQueryColumns.AdminScheduleWindowStartOn)
         dtSchedStartDate = AdminRecConvertStringToDateTime(strSchedStartDate)
 
@@ -1019,13 +1030,13 @@ Partial Public Class frmAdminRecordDocument
         Else
             lbxMonitor.List = MonitorValues
             MonitorListRow = lbxMonitor.List(0)
-            ' Row 0 is selected before MonitorFlagList is rebuilt, so the selection handler sees
-            ' Nothing and leaves the Not Collected checkbox alone.
+            OriginalMonitorList = DeepCopyList(MonitorValues)
+            MonitorFlagList = BuildMonitorFlagList(MonitorValues)
+            ' Row 0 is selected after MonitorFlagList is rebuilt, so the selection handler sets the
+            ' Not Collected checkbox and the edit buttons from the new flags.
             lbxMonitor.ClickItem(0)
             RefreshMonitorControlData(MonitorListRow)
             tabMonitor.Text = "Monitor (" + MonitorValues.Count.ToString + ")"
-            OriginalMonitorList = DeepCopyList(MonitorValues)
-            MonitorFlagList = BuildMonitorFlagList(MonitorValues)
         End If
         FinishedTrans()
 
@@ -1338,7 +1349,8 @@ Partial Public Class frmAdminRecordDocument
         ElseIf strArrAtom.Length = 7 Then
             indx = 6
         Else
-            MsgBox("An order start value is not available. Contact client support for further assistance.", MsgBoxStyle.Exclamation, "Error")
+            MsgBox("A date or time value is not in a recognised format.", MsgBoxStyle.Exclamation, "Error")
+            Return DateTime.MinValue
         End If
 
         ' Check to see the hour value and time of day.
