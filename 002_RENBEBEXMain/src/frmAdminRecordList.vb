@@ -328,21 +328,23 @@ Public Class frmAdminRecordList
     Public Class DueColumn
         Inherits RENBEBEX.Classes.Table.ColumnTextSimple
 
+        Private Shared ReadOnly fontdefault As System.Drawing.Font = New System.Drawing.Font("Tahoma", 9, System.Drawing.FontStyle.Regular)
+        Private Shared ReadOnly fontDueBold As System.Drawing.Font = New System.Drawing.Font(fontdefault.Name, fontdefault.Size, System.Drawing.FontStyle.Bold)
+
         Public Sub New()
             MyBase.New("Due", AdminRecordQueryColumns.Due, 13)
         End Sub
 
         Public Overrides Function RetrieveExternal(ByVal row As RENBEBEX.Classes.Table.Row) As String
             Dim strValue As String
-            Dim fontdefault As System.Drawing.Font = New System.Drawing.Font("Tahoma", 9, System.Drawing.FontStyle.Regular)
             ' Any Due value other than "0", including an empty one, turns the column bold and
             ' green. The column-wide font and colour are set again for each row just before its
             ' text is returned.
             If (row(AdminRecordQueryColumns.Due) <> "0") Then
-                MyBase.Font = New System.Drawing.Font(fontdefault.Name, fontdefault.Size, System.Drawing.FontStyle.Bold)
+                MyBase.Font = fontDueBold
                 MyBase.ForeColor = Color.Green
             Else
-                MyBase.Font = New System.Drawing.Font(fontdefault.Name, fontdefault.Size, System.Drawing.FontStyle.Regular)
+                MyBase.Font = fontdefault
                 MyBase.ForeColor = Color.Black
             End If
             strValue = row(Me.iColumnPointer).ToString()
@@ -733,11 +735,18 @@ Public Class frmAdminRecordList
 
         Data = trans.getParameter(AdminRecordResponseParams.Data)
 
-        ' An empty page ends the search and shows the search instructions again with no row
-        ' selected.
+        ' An empty first page ends the search and shows the no-results message with no row
+        ' selected. An empty later page keeps the loaded rows and drops the trailing message row.
         If Data.Count <= 0 Then
             FinishedTrans()
-            ResetFilterResults()
+            If pageNumber = 0 Then
+                lbxAdminRecord.DisplayHelperText(strNoResults)
+                lbxAdminRecord.SelectedRow = -1
+                ResetControlProperties()
+            Else
+                lbxAdminRecord.List.RemoveAt(lbxAdminRecord.List.Count - 1)
+                lbxAdminRecord.List = lbxAdminRecord.List
+            End If
             Exit Sub
         End If
         moreFlag = trans.getBoolParameter(AdminRecordResponseParams.MoreFlag, False)
