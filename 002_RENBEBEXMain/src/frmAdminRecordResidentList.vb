@@ -174,7 +174,7 @@ Public Class frmAdminRecordResidentList
         If Me.clsAdminRecord.DefaultTab = enumTabs.Schedule + 1 Then
             Me.tabMain.SelectedIndex = enumTabs.Schedule
         ElseIf Me.clsAdminRecord.DefaultTab = enumTabs.PRN + 1 Then
-            Me.tabMain.SelectedIndex = enumTabs.Monitor
+            Me.tabMain.SelectedIndex = enumTabs.PRN
         End If
 
         If Me.clsAdminRecord.SelectedAdminRecordType <> 0 Then
