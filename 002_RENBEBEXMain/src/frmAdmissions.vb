@@ -193,7 +193,7 @@ Partial Public Class frmAdmissions
         RebuildDetailData(row)
         SetDetailRow(row)
         SelectResident(row)
-        ' Next is enabled for any positive flag, but activating a row requires exactly 1.
+        ' Next is enabled for any positive flag, the same rule as activating a row.
         If CInt(row(AdmissionsQueryColumns.CompleteFlag)) > 0 Then
             btnNext.Enabled = True
         Else
@@ -214,8 +214,8 @@ Partial Public Class frmAdmissions
     End Sub
 
     Private Sub lbxAdmissions_ItemActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbxAdmissions.ItemActivated
-        ' Only a flag of 1 opens the summary; other values do nothing on activation.
-        If CInt(lbxAdmissions.List(lbxAdmissions.SelectedRow)(AdmissionsQueryColumns.CompleteFlag)) = 1 Then GotoResidentSummary()
+        ' Activating a row follows the same rule as Next: any positive flag opens the summary.
+        If CInt(lbxAdmissions.List(lbxAdmissions.SelectedRow)(AdmissionsQueryColumns.CompleteFlag)) > 0 Then GotoResidentSummary()
     End Sub
 
 #End Region
