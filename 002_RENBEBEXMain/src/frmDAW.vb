@@ -166,7 +166,7 @@ Public Class frmDAW
         With Me.pnlSign
             ' Drawn on the form one pixel outside the panel. For a panel at (8,120) sized 224x80,
             ' the border runs from (7,119) to (232,200).
-            e.Graphics.DrawRectangle(New Pen(Color.Gray), .Location.X - 1, .Location.Y - 1, .Size.Width + 1, .Size.Height + 1)
+            e.Graphics.DrawRectangle(Pens.Gray, .Location.X - 1, .Location.Y - 1, .Size.Width + 1, .Size.Height + 1)
         End With
 
     End Sub
