@@ -257,6 +257,8 @@ Public Class frmDURAlert
         Else
             btnDetails.Enabled = False
             lbxDURAlerts.DisplayHelperText(strNoResults)
+            DrugBarCurrent.DrugData = Nothing
+            btnAlt.Enabled = False
         End If
 
         DrugBarCurrent.Refresh()
