@@ -313,17 +313,20 @@ Public Class frmDiagnosis
             End If
 
             Dim LibraryID As List = trans.getParameter(4)
-            ' The library ID is the first field of the first row. An empty list leaves the
-            ' previous value, which is 0 until a library is found.
+            ' The library ID is the first field of the first row. An empty list means no
+            ' library, so the ID is 0.
             If LibraryID.Count > 0 Then
                 DiagnosisLibrary_ID = RENBEBEX.Classes.Helper.ConvLong(LibraryID(0)(0), 0)
+            Else
+                DiagnosisLibrary_ID = 0
             End If
 
             'enable tab if a Library_ID was passed
             rdoLibrary.Enabled = DiagnosisLibrary_ID > 0
 
             'if library doesn't exist, don't show error message
-            If DiagnosisLibrary_ID = 0 Then bSuppressLibraryLogic = True
+            bSuppressLibraryLogic = (DiagnosisLibrary_ID = 0)
+            bRedisplay = False
 
             FinishedTrans()
         End If
@@ -641,9 +644,9 @@ Public Class frmDiagnosis
 
     Private Sub btnHxAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHxAdd.Click
 
-        If SelectedRow Is Nothing Then
-            ' If no selection reached SelectRow, the list's highlighted row is used instead; -1
-            ' means none.
+        If SelectedRow Is Nothing OrElse lbxHx.SelectedRow >= 0 Then
+            ' The list's highlighted row is used when there is one, or when no selection reached
+            ' SelectRow; -1 means none.
             Dim count As Integer = lbxHx.SelectedRow
             If count < 0 Then Exit Sub
             SelectRow(lbxHx.List(count))
