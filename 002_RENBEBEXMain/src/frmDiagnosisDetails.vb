@@ -106,11 +106,9 @@ Public Class frmDiagnosisDetails
   ''' without having to display the form.
   ''' </remarks>
   Public Sub PreDisplay() Implements RENBEBEX.Classes.FormTypes.IFormPreDisplay.PreDisplay
-    ' The physician list is fetched only once per form instance and is reused when the form is
-    ' redisplayed.
-    If PhysicianList Is Nothing Then
-      PerformRetrievePhysicians()
-    End If
+    ' The physician list is fetched each time the form is displayed, because the current resident
+    ' may have changed since the form was last shown.
+    PerformRetrievePhysicians()
     If Not DetailRow Is Nothing Then
       ' Edit an existing Resident Diagnosis
       txtCodeDescription.Text = DetailRow(1)
@@ -125,6 +123,7 @@ Public Class frmDiagnosisDetails
         chkPrimary.Enabled = True
       Else
         chkInactivated.Checked = True
+        txtDateInactiveValue.Text = DetailRow(5)
         chkPrimary.Checked = False
         chkPrimary.Enabled = False
       End If
@@ -141,7 +140,6 @@ Public Class frmDiagnosisDetails
       txtCodeDescription.Text = DxStr
       btnSearch.Enabled = True
       txtDateActiveValue.Text = Date.Today.ToShortDateString
-      txtCodeDescription.Text = Nothing
       txtICD9.Text = Nothing
       txtDateInactiveValue.Text = Nothing
       txtNotes.Text = Nothing
@@ -234,6 +232,10 @@ Public Class frmDiagnosisDetails
   Private Sub PerformResidentDiagnosisSave()
     Dim trans As RENBEBEX.Classes.Comm.Transaction
 
+    If Not ValidateCode("Diagnosis") OrElse Not ValidateDateIdentified() OrElse Not ValidateInactive() Then
+      Return
+    End If
+
     PrepareForTrans()
 
     trans = New RENBEBEX.Classes.Comm.Transaction("ResidentDiagnosisSave", 10, 4)
@@ -307,6 +309,7 @@ Public Class frmDiagnosisDetails
       End If
       If Not DetailRow Is Nothing Then
         ' Editing an existing Diagnosis
+        SelectIDFromCbx(cbxPhysician, DetailRow(6), DetailRow(7), 1, PhysicianID)
       Else
         If CInt(RENBEBEX.Classes.Session.Users_Type) = 10 Then
           ' New Diagnosis and user is resident, default physician
@@ -322,7 +325,7 @@ Public Class frmDiagnosisDetails
   ' ----------------------------------------------------------------------------
 #Region " IFormFullScreenEdit Implementation "
   Public Sub SIPEnabledChanged() Implements RENBEBEX.Classes.FormTypes.IFormFullScreenEdit.SIPEnabledChanged
-    If TypeOf RENBEBEX.Classes.FormRunner.CurrentFormRunner.form Is frmResidentClinicalMonitorDetail Then
+    If TypeOf RENBEBEX.Classes.FormRunner.CurrentFormRunner.form Is frmDiagnosisDetails Then
       If inputPanel1.Enabled Then
         ' The bounds are saved each time the input panel opens, so the else branches can put the
         ' notes box back when it closes.
