@@ -153,7 +153,7 @@ Public Class frmDrugInfo
             idx = paramList.Count
             Dim strInfoType As String = ""
             ' Go through the table of results
-            If idx > 0 Then
+            If idx > 0 OrElse Convert.ToString(trans.getParameter(3)) <> "" Then
                 ' Data was found
                 drugList = Nothing
                 ' One column, matching the single column defined for the combo box in the
@@ -179,6 +179,7 @@ Public Class frmDrugInfo
                 End If
                 'Set Printing options patient monograph
                 rdoPrintMono.Enabled = strInfoType.Equals("Patient Monograph")
+                If Not rdoPrintMono.Enabled Then rdoPrintAll.Checked = True
                 ' All done, mark the control list as loaded
                 bLoaded = True
                 ' Set up list of Drug Info
@@ -191,8 +192,8 @@ Public Class frmDrugInfo
             End If
         End If
 
-        ' Runs whatever the error code, including when no rows came back, in which case bLoaded
-        ' stays False and the list is left as it was.
+        ' Runs whatever the error code, including when neither rows nor a monograph came back, in
+        ' which case bLoaded stays False and the list is left as it was.
         FinishedTrans()
 
     End Sub
