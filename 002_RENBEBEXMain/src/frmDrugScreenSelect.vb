@@ -69,7 +69,7 @@ Partial Public Class frmDrugScreenSelect
     Private SelectedPanelRow As Row
     Private Sub SelectPanelRow(ByVal Row As Row)
         SelectedPanelRow = Row
-        btnAdd.Enabled = lbxPanel.List IsNot Nothing
+        btnAdd.Enabled = Not IsNothing(Row)
     End Sub
     Private Sub ClearDrugSearch()
         pnlAdvanced.Visible = False
@@ -185,7 +185,7 @@ Partial Public Class frmDrugScreenSelect
             End If
             Dim List As List = CType(trans.getParameter(5), List)
             Dim iNumRows As Integer = List.Count
-            ' A response with zero rows shows the no-results helper text.
+            ' A first-page response with zero rows shows the no-results helper text.
             If iNumRows > 0 Then
                 If (trans.getBoolParameter(4, False)) Then
                     ' Estimates the point handed to the list box for requesting the next page:
@@ -216,8 +216,14 @@ Partial Public Class frmDrugScreenSelect
                     lbxDrugSearch.AddList(List)
                 End If
             Else
-                'No results 
-                SetDrugSearchHelper(strNoResults)
+                If DrugSearchPageNum = 0 Then
+                    'No results 
+                    SetDrugSearchHelper(strNoResults)
+                Else
+                    'Remove the Search message and keep the rows already shown
+                    lbxDrugSearch.List.RemoveAt(lbxDrugSearch.List.Count - 1)
+                    lbxDrugSearch.List = lbxDrugSearch.List
+                End If
             End If
         Else
             If trans.getErrorText <> "" Then
