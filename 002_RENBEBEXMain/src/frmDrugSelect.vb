@@ -271,9 +271,15 @@ Public Class frmDrugSelect
                     'add new search rows
                     Me.lbxDrugSearch.AddList(listDrugSearch)
                 End If
-            Else
+            ElseIf Me.DrugSearchPageNum = 0 Then
                 ' Also clears the selection, so Next stays disabled when nothing is found.
                 SetDrugSearchHelper(Me.strNoResults)
+            Else
+                'remove the old 'Search in Progress' row - it's the last one in the list, at (# of rows - 1)
+                Me.lbxDrugSearch.List.RemoveAt(Me.lbxDrugSearch.List.Count - 1)
+
+                'keep the rows already shown
+                Me.lbxDrugSearch.List = Me.lbxDrugSearch.List
             End If
 
         Else
