@@ -224,6 +224,7 @@ Public Class frmMessageDetailStandard
                 MainHelper.PermissionDenied(trans.getErrorText)
                 FormLock()
                 frmMessageList.DisplayForm(True)
+                Exit Sub
             End If
 
             If gotoMessageList Then
