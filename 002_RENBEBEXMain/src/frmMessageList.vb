@@ -336,10 +336,16 @@ Public Class frmMessageList
         moreFlag = trans.getBoolParameter(MessageQueryResponseParams.MoreFlag, False)
 
         Dim theList As RENBEBEX.Classes.Table.List = trans.getParameter(MessageQueryResponseParams.MessageData)
-        ' On an empty result the helper text is shown and the detail panel is cleared. moreFlag is
-        ' not acted on.
+        ' On an empty first page the helper text is shown and the detail panel is cleared. An empty
+        ' later page only drops the searching row. moreFlag is not acted on.
         If theList.Count <= 0 Then
-            SetMessageSearchHelper(strNoResults)
+            If pageNumber > 0 Then
+                'Get rid of the 'searching message row
+                lbxMessages.List.RemoveAt(lbxMessages.List.Count - 1)
+                lbxMessages.List = lbxMessages.List
+            Else
+                SetMessageSearchHelper(strNoResults)
+            End If
             FinishedTrans()
             Return
         End If
