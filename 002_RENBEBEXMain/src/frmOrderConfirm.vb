@@ -172,7 +172,7 @@ Public Class frmOrderConfirm
         ' of queue.
         chkPhone.Visible = (myOrder.PermissionLevel = 2)
         chkCloseBatch.Checked = False
-        chkCloseBatch.Visible = ((CInt(myOrder.OrderBatchWaitPeriod) <> 0) Or (myOrder.PermissionLevel = 3))
+        chkCloseBatch.Visible = ((Helper.ConvInt(myOrder.OrderBatchWaitPeriod, 0) <> 0) Or (myOrder.PermissionLevel = 3))
         ' StockType 2 forces stock on and hides the box. Type 1 starts checked but can be cleared.
         ' Type 0 follows ClinicalOrder_Stock.
         chkStock.Checked = ((myOrder.ClinicalOrder_Stock = True) Or (myOrder.StockType = 1) Or (myOrder.StockType = 2))
@@ -420,7 +420,7 @@ Public Class frmOrderConfirm
         trans.setParameter(24, chkDAW.Checked)
         trans.setParameter(25, chkAutoDC.Checked)
         ' Row 0 is the blank entry and goes out as an empty string.
-        trans.setParameter(26, IIf(cbxOffFormulary.SelectedRow <> 0, cbxOffFormulary.SelectedRow, ""))
+        trans.setParameter(26, IIf(cbxOffFormulary.SelectedRow <> 0, cbxOffFormulary.List(cbxOffFormulary.SelectedRow)(0), ""))
         trans.setParameter(27, IIf(txtJustification.Text <> sJustificationDefaultText, txtJustification.Text, ""))
         trans.setParameter(28, chkCloseBatch.Checked)
         'Discretized order billing
