@@ -35,12 +35,12 @@ Public Class frmOrderDAW
         vsSignature.Clear()
 
         ' Clear the image in the panel
-        gfx.FillRectangle(New SolidBrush(Color.White), 0, 0, bmp.Size.Width, bmp.Size.Height)
+        gfx.FillRectangle(Brushes.White, 0, 0, bmp.Size.Width, bmp.Size.Height)
 
         '' Draw the line
         Dim m As Integer = bmp.Size.Height * 0.7
         ' The guide line sits at 70% of the height, so an 80-pixel panel puts it at y 56.
-        gfx.DrawLine(New Pen(Color.Gray), 10, m, bmp.Size.Width - 10, m)
+        gfx.DrawLine(Pens.Gray, 10, m, bmp.Size.Width - 10, m)
 
         pnlSign.Invalidate()
 
@@ -150,7 +150,7 @@ Public Class frmOrderDAW
         Dim oSize = pnlSign.Size
 
         ' Panel has no border, so draw one around it
-        e.Graphics.DrawRectangle(New Pen(Color.Gray), oPoint.X - 1, oPoint.Y - 1, _
+        e.Graphics.DrawRectangle(Pens.Gray, oPoint.X - 1, oPoint.Y - 1, _
                                                       oSize.Width + 1, oSize.Height + 1)
 
     End Sub
