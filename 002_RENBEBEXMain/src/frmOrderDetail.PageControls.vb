@@ -158,7 +158,7 @@ Partial Public Class frmOrderDetail
                 .ClinicalOrder_ClinicalFindings = ConvString(myRow(18), "")
                 .ClinicalOrder_Protocol = ConvString(myRow(19), "")
                 .DEAClass = ConvInt(myRow(23), 0)
-                .StateRegWarning = ConvString(OrderDetailOrderDataFields.StateRegWarning, "")
+                .StateRegWarning = ConvString(myRow(OrderDetailOrderDataFields.StateRegWarning), "")
                 .ClinicalOrderRx_SIG = ConvString(myRow(21), "")
                 .ClinicalOrderRx_NightPharmacy = ConvBool(myRow(26), False)
                 .ClinicalOrderRx_DosageTaken = ConvString(myRow(27), "")
