@@ -806,9 +806,8 @@ Partial Public Class frmOrderDetail
 
             ' Build string theory
             sNewText = sFirstHalf & " " & sNewNote & " " & sSecondHalf
-            ' SelectionStart is still the caret in the old text here, because the text is only
-            ' replaced further down.
-            iNewCursorPosition = txtSIG.SelectionStart + sNewText.Length
+            ' The caret goes just after the inserted note in the trimmed text.
+            iNewCursorPosition = (sFirstHalf & " " & sNewNote).Trim.Length
         Else
             ' The item is being ummarked.  Remove it's current text from the SIG text.
             Dim sb As New StringBuilder(txtSIG.Text.Trim)
@@ -822,8 +821,8 @@ Partial Public Class frmOrderDetail
             ' Regurgtate anus
             sNewText = sb.ToString
 
-            ' Adjust cursor poisitioning by new length
-            iNewCursorPosition = txtSIG.SelectionStart - sNewText.Length
+            ' Adjust cursor poisitioning by removed length
+            iNewCursorPosition = Math.Max(0, txtSIG.SelectionStart - (txtSIG.Text.Length - sNewText.Length))
         End If
 
         ' Clean up base text
