@@ -46,7 +46,7 @@ Partial Public Class frmOrderDetail
             Me.txtSIG.Text = lbxSIGSelect.List(lbxSIGSelect.SelectedRow)(0)
             lbxSIGSelect.UnselectAll()
             'Position cursor
-            txtSIG.SelectionStart = txtSIG.Text.Length - 1
+            txtSIG.SelectionStart = txtSIG.Text.Length
             Me.ResetSIGBuildPanel(Me.lbxSIGSelect.List)
         End If
     End Sub
@@ -584,11 +584,11 @@ Partial Public Class frmOrderDetail
         Dim sData As String = selRow(4)
         ' Each monitor item is split on commas and read as value, monitor id, method id, text.
         ' "5,12,3,Check BP" gives 5, 12, 3 and "Check BP". An item with fewer than four fields
-        ' throws IndexOutOfRangeException, and text after a fourth comma is dropped.
+        ' throws IndexOutOfRangeException, and any commas after the third stay in the text.
         Dim aMonitorItems As String() = Me.GetMonitorItemsFromList(sData)
         For i As Integer = 0 To aMonitorItems.Length - 1
             Dim currItem As String = aMonitorItems(i)
-            Dim aItemInfo As String() = currItem.Split(",".ToCharArray)
+            Dim aItemInfo As String() = currItem.Split(",".ToCharArray, 4)
             Dim strValue As String = aItemInfo(0)
             Dim strMonId As String = aItemInfo(1)
             Dim strMethodId As String = aItemInfo(2)
