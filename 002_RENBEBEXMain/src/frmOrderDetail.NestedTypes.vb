@@ -792,7 +792,9 @@ Partial Public Class frmOrderDetail
         ' Handle incoming data
         If strInput = "<" Then
             ' Backspace - Remove character before cursor, if cursor is beyond position 0, and text exists
-            If iTextLength > 0 And iCursorPosition > 0 Then
+            If iSelectionLength > 0 Then
+                txtNumPadTarget.SelectionStart = iCursorPosition
+            ElseIf iTextLength > 0 And iCursorPosition > 0 Then
                 txtNumPadTarget.Text = txtNumPadTarget.Text.Remove(iCursorPosition - 1, 1)
                 ' Assigning Text resets the caret, so the cursor position is restored explicitly
                 ' after every edit.
