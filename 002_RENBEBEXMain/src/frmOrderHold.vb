@@ -273,8 +273,8 @@ Public Class frmOrderHold
         transHoldSave.setParameter(7, cbxReason.List(cbxReason.SelectedRow)(GenericCBXItem.enumColumns.Code))
         ' When the hold is being cancelled, all four boxes are empty, so both values go out as
         ' empty strings.
-        transHoldSave.setParameter(8, CStr(txtStartDate.Text + " " + txtStartTime.Text).Trim())
-        transHoldSave.setParameter(9, CStr(txtEndDate.Text + " " + txtEndTime.Text).Trim())
+        transHoldSave.setParameter(8, CStr(IIf(txtStartDate.Text = sStartDateDefaultText, "", txtStartDate.Text).ToString + " " + IIf(txtStartTime.Text = sStartTimeDefaultText, "", txtStartTime.Text).ToString).Trim())
+        transHoldSave.setParameter(9, CStr(IIf(txtEndDate.Text = sEndDateDefaultText, "", txtEndDate.Text).ToString + " " + IIf(txtEndTime.Text = sEndTimeDefaultText, "", txtEndTime.Text).ToString).Trim())
         transHoldSave.setParameter(10, CStr(txtFindings.Text))
         transHoldSave.setParameter(11, CBool(chkPhone.Checked))
 
