@@ -612,7 +612,7 @@ Partial Public Class frmOrderInfo
         If sDURIcon = "" Or sOrderInfoCount = "" Then
             MsgBox("Could not initialize custom drug bar.", MsgBoxStyle.Critical, "Error")
         Else
-            If orderRow(OrderInfoQueryColumns.DURIcon) <> "" Then
+            If sDURIcon <> "" Then
                 ' The file name is built from the column value, so a DURIcon of "3" loads
                 ' "IconDur3.gif".
                 pictDURIcon.ImageName = "IconDur" & sDURIcon & ".gif"
@@ -669,10 +669,13 @@ Partial Public Class frmOrderInfo
             Dim orderRow As Table.Row
             orderRow = Me.OrderInfo(0)
             Me.FormLock()
-            ' Columns 0 and 1 are read by position. For a clinical order they are
-            ' ClinicalOrderRx_MedID and Order_Desc; for a library order they are OrderLibrary_ID
-            ' and ClinicalOrder_Type. CType throws if column 0 is not numeric.
-            frmDrugInfo.DisplayDrugInfo(CType(orderRow(0), Integer), CType(orderRow(1), String))
+            ' For a clinical order the med ID and Order_Desc are passed; for a library order
+            ' OrderLibraryRx_MedID and DrugDesc. CType throws if the med ID is not numeric.
+            If OrderFromLibrary = 0 Then
+                frmDrugInfo.DisplayDrugInfo(CType(orderRow(OrderInfoQueryColumns.ClinicalOrderRx_MedID), Integer), CType(orderRow(OrderInfoQueryColumns.Order_Desc), String))
+            Else
+                frmDrugInfo.DisplayDrugInfo(CType(orderRow(OrderInfoLibraryQueryColumns.OrderLibraryRx_MedID), Integer), CType(orderRow(OrderInfoLibraryQueryColumns.DrugDesc), String))
+            End If
         End If
     End Sub
 
