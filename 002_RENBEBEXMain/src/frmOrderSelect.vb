@@ -947,7 +947,7 @@ Partial Public Class frmOrderSelect
         FormLock()
         ' A missing or non-numeric order ID becomes 0.
         myOrder.ClinicalOrder_ID = Helper.ConvInt(selectedRow.Item(OrderHistorySearchFields.OrderID), 0)
-        myOrder.ClinicalOrder_Type = Helper.ConvInt(selectedRow.Item(OrderHistorySearchFields.OrderSelectType), 0)
+        myOrder.ClinicalOrder_Type = Helper.ConvInt(selectedRow.Item(OrderHistorySearchFields.OrderTypeID), 0)
 
         frmOrderDC.DisplayForm(myOrder, Me.GetType.Name)
     End Sub
@@ -1181,8 +1181,13 @@ Partial Public Class frmOrderSelect
             FinishedTrans()
             DeterminePageButtonsBasedOnRow(Nothing)
             ' SelectedRow -1 leaves no row selected while the "No results found." text is shown.
-            Me.lbxBasicSearch.SelectedRow = -1
-            Me.lbxBasicSearch.DisplayHelperText(strNoResults)
+            If Me.iDrugSearchPageNumber = 0 Then
+                Me.lbxBasicSearch.SelectedRow = -1
+                Me.lbxBasicSearch.DisplayHelperText(strNoResults)
+            Else
+                Me.lbxBasicSearch.List.RemoveAt(Me.lbxBasicSearch.List.Count - 1)
+                Me.lbxBasicSearch.List = Me.lbxBasicSearch.List
+            End If
         Else
             If bMorePagesAvailable Then
                 ' When the server reports more pages, the list is told how many rows to expect so
