@@ -44,11 +44,11 @@ Public Class frmOrderSignature
     Private Sub ClearSignature()
         vsSignature.Clear()
 
-        gfx.FillRectangle(New SolidBrush(Color.White), 0, 0, bmp.Size.Width, bmp.Size.Height)
+        gfx.FillRectangle(Brushes.White, 0, 0, bmp.Size.Width, bmp.Size.Height)
         Dim iLineX As Integer = 10
         ' With an 80-pixel panel the guide line sits at y = 56.
         Dim iLineY As Integer = bmp.Size.Height * 0.7
-        gfx.DrawLine(New Pen(Color.Gray), iLineX, iLineY, bmp.Size.Width - iLineX, iLineY)
+        gfx.DrawLine(Pens.Gray, iLineX, iLineY, bmp.Size.Width - iLineX, iLineY)
 
         pnlSign.Invalidate()
 
@@ -151,7 +151,7 @@ Public Class frmOrderSignature
         Dim s As Size = pnlSign.Size
 
         ' One pixel outside the panel so the frame isn't covered by it.
-        e.Graphics.DrawRectangle(New Pen(Color.Gray), p.X - 1, p.Y - 1, s.Width + 1, s.Height + 1)
+        e.Graphics.DrawRectangle(Pens.Gray, p.X - 1, p.Y - 1, s.Width + 1, s.Height + 1)
     End Sub
 
     Private Sub btnClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClear.Click
