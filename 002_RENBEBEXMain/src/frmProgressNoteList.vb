@@ -169,6 +169,7 @@ Public Class frmProgressNoteList
                 ' The saved criteria and page belong to the previous resident.
                 ResetSearchSettings()
                 lbxProgNotes.DisplayHelperText(strNoSearch)
+                Me.btnNext.Enabled = False
             End If
 
             'Re-select proper discipline if needed
