@@ -144,6 +144,7 @@ Partial Public Class frmResidentAllergyDetail
             Else
                 chkInactivated.Checked = True
             End If
+            txtDateInactiveValue.Text = DetailRow.Item(11)
 
             txtReaction.Text = DetailRow.Item(9)
             txtNotes.Text = DetailRow.Item(8)
@@ -176,6 +177,7 @@ Partial Public Class frmResidentAllergyDetail
             txtDateInactiveValue.Text = Nothing
             txtNotes.Text = Nothing
             CodeID = Nothing
+            newFormNeeded = False
             cbxType.Enabled = True
             cbxType.SelectedRow = 0
             cbxType.Text = Nothing
@@ -382,9 +384,9 @@ Partial Public Class frmResidentAllergyDetail
         If DetailRow Is Nothing Then
             trans.setParameter(5, txtAllergicTo.Text)
         Else
-            ' Uses the type stored in DetailRow, not the combo. Allergen and Drug send the
+            ' Uses the type selected in the combo. Allergen and Drug send the
             ' searched CodeID, and the other types send the typed text.
-            Select Case CInt(DetailRow(2))
+            Select Case CInt(cbxType.List.Item(cbxType.SelectedRow)(1))
                 Case AllergyTypeCodes.Allergen, AllergyTypeCodes.Drug
                     trans.setParameter(5, CodeID.ToString)
                 Case Else
