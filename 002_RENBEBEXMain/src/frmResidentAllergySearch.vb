@@ -265,12 +265,15 @@ Public Class frmResidentAllergySearch
                 ' FinishedTrans is called on every path, including this early return and the error
                 ' branch.
                 FinishedTrans()
-                ' Only an empty first page shows "No results". An empty later page leaves the
-                ' existing list text alone.
+                ' Only an empty first page shows "No results". An empty later page keeps the
+                ' existing rows and drops the trailing "Searching" row.
                 If PageNumber = 0 Then
                     SetAllergySearchHelper(strNoResults)
+                    btnSave.Enabled = False
+                Else
+                    Me.lbxAllergy.List.RemoveAt(Me.lbxAllergy.List.Count - 1)
+                    lbxAllergy.List = lbxAllergy.List
                 End If
-                btnSave.Enabled = False
                 Return
             Else
                 btnSave.Enabled = True
