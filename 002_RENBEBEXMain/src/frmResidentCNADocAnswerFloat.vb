@@ -138,10 +138,14 @@ Public Class frmResidentCNADocAnswerFloat
 
         Dim CurrentValue As String = txtValue.strExternal
 
-        Dim DA As Double = CDbl(CurrentValue)
-        Dim strAnswerVal As String
-        ' "F" gives two decimal places, so 3.5 is stored as "3.50".
-        strAnswerVal = DA.ToString("F")
+        ' An empty entry passes validation only where the data point is not required. It is
+        ' stored as "", as the integer form does, so it replaces an earlier answer.
+        Dim strAnswerVal As String = ""
+        If CurrentValue.Length > 0 Then
+            Dim DA As Double = CDbl(CurrentValue)
+            ' "F" gives two decimal places, so 3.5 is stored as "3.50".
+            strAnswerVal = DA.ToString("F")
+        End If
 
         ' Replacing an existing answer keeps one answer per data point code.
         If Not clsCNACurrent.ResidentCNACurrentAnswerCollection.ContainsKey(CNAData.CNADataPoint_Code) Then
@@ -214,6 +218,10 @@ Public Class frmResidentCNADocAnswerFloat
 
             Dim ValParsed() As String = strValidationOptions.Split("*"c)
 
+            ' A blank sub-answer type gives no range, so any entered value passes.
+            If strValidationOptions.Trim.Length = 0 Then
+                returnValue = True
+            Else
             valMin = CInt(ValParsed(0))
             valMax = CInt(ValParsed(1))
 
@@ -229,6 +237,7 @@ Public Class frmResidentCNADocAnswerFloat
                 txtValue.strExternal = CurrentValue.ToString("F")
                 txtValue.ValidationOptions = ""
                 txtValue.SelectAll()
+            End If
             End If
 
         End If
