@@ -131,7 +131,12 @@ Public Class frmResidentCNADocAnswerInteger
                 MsgBox("Please enter a value before saving.", MsgBoxStyle.OkOnly, "Missing Information")
             End If
         Else
-            Dim txtVal As Integer = CType(txtValue.Text, Integer)
+            Dim txtVal As Integer
+            If Not Integer.TryParse(txtValue.Text, txtVal) Then
+                MsgBox("Please enter a whole number.", MsgBoxStyle.OkOnly, "Invalid Value")
+                txtValue.SelectAll()
+                Return False
+            End If
             Dim sValueSpan As String = strValidationOptions
             Dim sValues() As String = sValueSpan.Split("*")
             ' Needs at least two "*"-separated parts in strValidationOptions. The first part is
