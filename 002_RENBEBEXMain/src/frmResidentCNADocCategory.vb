@@ -202,7 +202,7 @@ Public Class frmResidentCNADocCategory
 
         ' With no list, or an empty one, every picture stays hidden by DisableControls.
         If IsNothing(listCategoryQuestion) Then
-
+            btnNext.Visible = False
         Else
             If CType(listCategoryQuestion, System.Collections.Generic.List(Of RENBEBEX.Classes.Table.Row)).Count > 0 Then
                 ' Pages hold nine questions. Page 2 covers rows 18 to 26; with 20 questions the
