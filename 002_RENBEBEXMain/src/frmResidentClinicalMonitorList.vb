@@ -572,12 +572,14 @@ Partial Public Class frmResidentClinicalMonitorList
 					lbxClinical.AddList(data)
 				End If
 				
-				' The detail panel and DetailRow go back to the first row after every page,
-				' not just the first.
-				Dim FirstRow As Classes.Table.Row = lbxClinical.List(0)
+				' The detail panel and DetailRow go back to the first row after the first page
+				' only.
+				If (pageNumber = 0) Then
+					Dim FirstRow As Classes.Table.Row = lbxClinical.List(0)
 					
-				RebuildDetailData(FirstRow)
-				SetDetailRow(FirstRow)
+					RebuildDetailData(FirstRow)
+					SetDetailRow(FirstRow)
+				End If
 
 				FinishedTrans
 				runTrans = False
@@ -631,9 +633,9 @@ Partial Public Class frmResidentClinicalMonitorList
 				frmResidentClinicalMonitorDetail.DisplayForm(DetailRow, True)
 			End If
 			
-			' In the Current view the toggled row no longer belongs in the list, so it is
-			' removed. The other rows stay without a new query.
-			If (rdoCurrent.Checked) Then
+			' In the Current and Inactive views the toggled row no longer belongs in the list,
+			' so it is removed. The other rows stay without a new query.
+			If (rdoCurrent.Checked OrElse rdoInactive.Checked) Then
 				lbxClinical.List.Remove( lbxClinical.List(lbxClinical.SelectedRow))
 				If (lbxClinical.List.Count > 0) Then
 					lbxClinical.List = lbxClinical.List
