@@ -287,6 +287,9 @@ Public Class frmResidentDetails
         If Not IsNothing(bmp) Then
             bmp.Dispose()
         End If
+        If Not IsNothing(pctImageSmall.Image) Then
+            pctImageSmall.Image.Dispose()
+        End If
     End Sub
 
 End Class
