@@ -181,6 +181,9 @@ Public Class frmResidentDiagnosisDetail
         DetailRow(6) = PhysicianID
         DetailRow(7) = Me.cbxPhysician.Text
         DetailRow(4) = Me.txtDateActiveValue.Text
+        DetailRow(3) = Me.txtNotes.Text
+        DetailRow(5) = Me.txtDateInactiveValue.Text
+        DetailRow(10) = Me.chkPrimary.Checked.ToString
 
         Me.FormLock()
         frmResidentDiagnosisSearch.DisplayForm(DetailRow)
