@@ -213,9 +213,15 @@ Public Class frmResidentDiagnosisList
 		readPermissionStr = trans.getParameter(ResidentDiagnosisResponseParams.ReadPermissionStr).ToString()
 		Dim list As Table.List = trans.getParameter(ResidentDiagnosisResponseParams.Data)
 
-		' With no rows, the buttons that need a selection are disabled and the detail panel is
-		' cleared.
+		' With no rows on the first page, the buttons that need a selection are disabled and the
+		' detail panel is cleared. A later empty page only removes the searching row.
 		If Not list.Count > 0 Then
+			If pageNumber > 0 Then
+				FinishedTrans()	  'clean up the status flag for transactions
+				lbxDiagnosis.List.RemoveAt(lbxDiagnosis.List.Count - 1)
+				lbxDiagnosis.List = lbxDiagnosis.List
+				Return
+			End If
 			FinishedTrans()	  'clean up the status flag for transactions
 			lbxDiagnosis.DisplayHelperText(strNoResults)
 			btnNext.Enabled = False
@@ -255,14 +261,13 @@ Public Class frmResidentDiagnosisList
 			lbxDiagnosis.List = list
 			lbxDiagnosis.ClickItem(0)
 			lbxDiagnosis.Focus()
+			Dim row As Table.Row = lbxDiagnosis.List(0)
+			RebuildDetailData(row)
+			SetDetailRow(row)
 		Else
 			lbxDiagnosis.List.RemoveAt(lbxDiagnosis.List.Count - 1)
 			lbxDiagnosis.AddList(list)
 		End If
-
-		Dim row As Table.Row = lbxDiagnosis.List(0)
-        RebuildDetailData(row)
-        SetDetailRow(row)
 
 		FinishedTrans()	  'clean up the status flag for transactions
 	End Sub
@@ -325,10 +330,12 @@ Public Class frmResidentDiagnosisList
             If btnInactivate.Text = InactivateText Then
                 lblGrayDateInactiveValue.Text = DateTime.Today.ToShortDateString
                 lbxDiagnosis.List.Item(lbxDiagnosis.SelectedRow).Item(DiagnosisQueryColumns.ResidentDiagnosis_DateInactivated) = DateTime.Today.ToShortDateString()
+                lbxDiagnosis.List.Item(lbxDiagnosis.SelectedRow).Item(DiagnosisQueryColumns.ResidentDiagnosis_Status) = "1"
                 btnInactivate.Text = "Activate"
             Else
                 lblGrayDateInactiveValue.Text = ""
                 lbxDiagnosis.List.Item(lbxDiagnosis.SelectedRow).Item(DiagnosisQueryColumns.ResidentDiagnosis_DateInactivated) = ""
+                lbxDiagnosis.List.Item(lbxDiagnosis.SelectedRow).Item(DiagnosisQueryColumns.ResidentDiagnosis_Status) = "0"
                 btnInactivate.Text = InactivateText
             End If
         End If
@@ -397,9 +404,8 @@ Public Class frmResidentDiagnosisList
 			bPrimary = RENBEBEX.Classes.Helper.ConvBool(row(DiagnosisQueryColumns.ResidentDiagnosis_Primary), False)
 			bNoSort = Not RENBEBEX.Classes.Helper.ConvBool(row(DiagnosisQueryColumns.Move), False)
 
-			' The up arrow is disabled for a primary row at the top, or when the row's Move flag
-			' is false.
-			If (iPointer = 0 And bPrimary) Or bNoSort Then
+			' The up arrow is disabled on the top row, or when the row's Move flag is false.
+			If iPointer = 0 Or bNoSort Then
 				Return "IconArrowUpDisabled.gif"
 			Else
 				Return "IconArrowUp.gif"
@@ -410,11 +416,12 @@ Public Class frmResidentDiagnosisList
             'default action for column is to toggle the sorting
             e.Cancel = True
 
+            bNoSort = Not RENBEBEX.Classes.Helper.ConvBool(e.List.Item(e.RowPointer).Item(DiagnosisQueryColumns.Move), False)
             If bNoSort Then Return
 
             Dim listcount As Integer = e.List.Count
 
-            If e.RowPointer <= 0 And bPrimary Then Return
+            If e.RowPointer <= 0 Then Return
 
             Dim tmpForm As frmResidentDiagnosisList = e.lbxControl.TopLevelControl
             ' The reorder uses DetailRow, the last selected row, not e.RowPointer. 0 means up and
@@ -443,6 +450,7 @@ Public Class frmResidentDiagnosisList
             'ActionDownArrow
             'default action for column is to toggle the sorting
             e.Cancel = True
+            bNoSort = Not RENBEBEX.Classes.Helper.ConvBool(e.List.Item(e.RowPointer).Item(DiagnosisQueryColumns.Move), False)
             If bNoSort Then Return
 
             Dim listcount As Integer = e.List.Count
