@@ -151,8 +151,9 @@ Public Class frmResidentDiagnosisSearch
         ' Page 0 makes the response replace the list instead of appending to it.
         PageNumber = 0
         ' The criteria are kept here so later pages repeat the original search even if the
-        ' boxes are edited; the Containing box is read again on every page.
+        ' boxes or the Containing box are edited.
         SearchCriteria.Clear()
+        SearchCriteria.Add("Containing", chkContaining.Checked)
         If txtCode.Text <> "" Then
             SearchCriteria.Add("Diagnosis_Code", txtCode.Text)
         End If
@@ -181,7 +182,7 @@ Public Class frmResidentDiagnosisSearch
         If SearchCriteria.ContainsKey("Description") = True Then
             trans.setParameter(5, SearchCriteria("Description"))
         End If
-        trans.setParameter(6, chkContaining.Checked)
+        trans.setParameter(6, CBool(SearchCriteria("Containing")))
         trans.setParameter(7, PageNumber)
         trans.setParameter(8, 1)
         trans.setParamIn(5, New ParamList(50, 6))
@@ -216,9 +217,12 @@ Public Class frmResidentDiagnosisSearch
             If PageNumber = 0 Then
                 'Display the date to the searching screen
                 SetDiagnosisSearchHelper(strNoResults)
+                Me.btnSave.Enabled = False
+            Else
+                'Remove the trailing searching row
+                lbxDiagnosis.List.RemoveAt(lbxDiagnosis.List.Count - 1)
+                lbxDiagnosis.List = lbxDiagnosis.List
             End If
-
-            Me.btnSave.Enabled = False
 
         Else 'If there IS data returned
             Me.btnSave.Enabled = True
