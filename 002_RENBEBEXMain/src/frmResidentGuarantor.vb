@@ -86,8 +86,10 @@ Public Class frmResidentGuarantor
             'get data
             Dim rl As Classes.Table.List = CType(trans.getParameter(ResidentGuarantorResponseParams.ResidentData), Classes.Table.List)
             ' Only the first row is shown; any further rows are ignored.
-            Dim row As Classes.Table.Row = rl(0)
-            RebuildDetailData(row)
+            If rl.Count > 0 Then
+                Dim row As Classes.Table.Row = rl(0)
+                RebuildDetailData(row)
+            End If
 
             FinishedTrans()
         End If
