@@ -150,7 +150,7 @@ Public Class frmResidentOrderHistory
                     ' the whole list.
                     bookmark = orderList.Count - 25
                     If bookmark < 25 Then bookmark = orderList.Count / 2
-                    If Not IsNothing(lbxOrders.List) Then
+                    If pageNumber > 0 AndAlso Not IsNothing(lbxOrders.List) Then
                         bookmark += lbxOrders.List.Count
                     End If
                     lbxOrders.SetAdditionalRowsAvailable(bookmark, AddressOf OrderHistoryQueryRequestNewPage)
