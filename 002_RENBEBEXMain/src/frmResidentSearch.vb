@@ -993,6 +993,8 @@ Public Class frmResidentSearch
         Else
             cbxUnit.SelectedRow = 0
         End If
+        ' A unit passed by the caller takes precedence over the session unit.
+        If Not IsNothing(unitID) Then MainHelper.SelectIDFromCbx(Me.cbxUnit, unitID, Nothing, 0, Nothing)
         MainHelper.SetDropDownHeight(Me.cbxUnit, 120)
         Me.FormUnlock()
 
@@ -1020,6 +1022,7 @@ Public Class frmResidentSearch
             FinishedTrans()
         Else
             If strNextForm = "Order" Then
+                clsResident.Current = Resident
                 Dim resStatus As Integer = RENBEBEX.Classes.Helper.ConvInt(clsResident.Current.Resident_Status, 10)
                 If resStatus > 1 Then
                     MsgBox("The resident is not active, and orders cannot be created at this time", MsgBoxStyle.Critical, "Inactive Resident")
