@@ -177,8 +177,8 @@ Partial Public Class frmResidentSummary
     End Enum
 
     Private Sub ResidentSummaryRetrieve()
-        ' The form is reusable, so the admin record permission is reset to "none" before each
-        ' query and a failed query cannot reuse an earlier grant.
+        ' The form is reusable, so the admin record and diagnosis permissions are reset to "none"
+        ' before each query and a failed query cannot reuse an earlier grant.
         ClearQueryRelatedData()
         PrepareForTrans()
         Dim CommTimeout As Integer = 0
@@ -201,10 +201,11 @@ Partial Public Class frmResidentSummary
         End If
     End Sub
     ''' <summary>
-    ''' Only the admin record permission is reset here.
+    ''' The admin record and diagnosis permissions are reset here.
     ''' </summary>
     Private Sub ClearQueryRelatedData()
         sAdminRecordIconPermission = "none"
+        sDiagnosisIconPermission = "none"
     End Sub
     Private Sub DisplayQueryErrorMsgBox(ByVal trans As RENBEBEX.Classes.Comm.Transaction)
         If (trans.getErrorText() <> "") Then
