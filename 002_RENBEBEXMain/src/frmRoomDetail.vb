@@ -156,6 +156,10 @@ Public Class frmRoomDetail
             lbxBedInfo.ClickItem(0)
             lbxBedInfo.Focus()
         Else
+            lbxBedInfo.List = BedList
+            lblGrayTypeValue.Text = ""
+            lblGrayGenderValue.Text = ""
+            lblGrayAgeValue.Text = ""
             FinishedTrans()
             MsgBox("Bed information for this room could not be located.", MsgBoxStyle.Exclamation, "Room Detail Error")
             Return
