@@ -50,11 +50,11 @@ Public Class frmSignature
     Dim iYPos As Integer
 
     vsSignature.Clear()
-    gfx.FillRectangle(New SolidBrush(Color.White), 0, 0, bmp.Size.Width, bmp.Size.Height)
+    gfx.FillRectangle(Brushes.White, 0, 0, bmp.Size.Width, bmp.Size.Height)
     ' The baseline sits at 70% of the height. For an 80 px panel it is at y=56, from x=10 to
     ' 214.
     iYPos = CInt(bmp.Size.Height * 0.7)
-    gfx.DrawLine(New Pen(Color.Gray), 10, iYPos, bmp.Size.Width - 10, iYPos)
+    gfx.DrawLine(Pens.Gray, 10, iYPos, bmp.Size.Width - 10, iYPos)
     pnlSign.Invalidate()
     ' Next stays disabled until a stroke has ended with a pen lift.
     Me.btnContinue.Enabled = False
@@ -163,7 +163,7 @@ Public Class frmSignature
     With pnlSign
       ' Frames the panel one pixel outside on every side. A panel at (8,120) sized 224x80 gives
       ' corners (7,119) and (232,200).
-      e.Graphics.DrawRectangle(New Pen(Color.Gray), .Location.X - 1, .Location.Y - 1, .Size.Width + 1, .Size.Height + 1)
+      e.Graphics.DrawRectangle(Pens.Gray, .Location.X - 1, .Location.Y - 1, .Size.Width + 1, .Size.Height + 1)
     End With
   End Sub
 
