@@ -301,7 +301,9 @@ Partial Public Class frmTranscribedDetails
             ' A session status of "3" shows the permission message using the error text.
             If trans.getSessionInvalid = "3" Then
                 ' sorry you don't have permission to do this
+                FinishedTrans()
                 MainHelper.PermissionDenied(trans.getErrorText)
+                Return
             End If
 
             ' Updating all orders does not patch rows. It ends the busy state and returns to the
