@@ -178,6 +178,7 @@ Public Class frmTransfer
     Private Function TransferValidation() As Boolean
         Dim bReasonRequired As Boolean
         Dim dtStart As Date
+        Dim bValidDate As Boolean = False
         ' Column 1 of the type row holds the TransferType value as text. The blank row 0 gives 0,
         ' which falls to Case Else.
         Dim iValue As Integer = CInt(Me.cbxType.List(Me.cbxType.SelectedRow)(1))
@@ -186,13 +187,13 @@ Public Class frmTransfer
         bReasonRequired = True
         dtStart = Nothing
 
-        ' Date.Parse runs only when both boxes hold text. Otherwise dtStart stays Nothing, which
-        ' is Date.MinValue.
+        ' Date.TryParse runs only when both boxes hold text. Otherwise, or when the text does not
+        ' parse, dtStart is Date.MinValue.
         If Me.txtDateValue.Text <> "" And Me.txtTimeValue.Text <> "" Then
-            dtStart = Date.Parse(Me.txtDateValue.Text & " " & Me.txtTimeValue.Text)
+            bValidDate = Date.TryParse(Me.txtDateValue.Text & " " & Me.txtTimeValue.Text, dtStart)
         End If
 
-        If Not IsDate(dtStart) Or Me.txtDateValue.Text = Nothing Or Me.txtTimeValue.Text = Nothing Then
+        If Not bValidDate Or Me.txtDateValue.Text = Nothing Or Me.txtTimeValue.Text = Nothing Then
             strError = "Valid ADT date and time required."
         End If
 
@@ -217,7 +218,7 @@ Public Class frmTransfer
             Case TransferType.LOAStart
                 If Not IsDate(Me.txtExpReturn.Text) Then
                     strError = IIf(Len(strError) > 0, strError & vbCrLf, "").ToString & "Expected Return Date missing."
-                Else
+                ElseIf bValidDate Then
                     ' The expected return takes the start time because its box holds only a date.
                     ' A return on the start day therefore equals the start and passes.
                     Dim dtExpReturn As Date = Date.Parse(Me.txtExpReturn.Text & " " & Me.txtTimeValue.Text)
@@ -241,7 +242,7 @@ Public Class frmTransfer
                 End If
                 ' For a hospital stay the expected return is optional and checked only when it
                 ' reads as a date.
-                If IsDate(Me.txtExpReturn.Text) Then
+                If IsDate(Me.txtExpReturn.Text) AndAlso bValidDate Then
                     Dim dtExpReturn As Date = Date.Parse(Me.txtExpReturn.Text & " " & Me.txtTimeValue.Text)
                     If dtExpReturn < dtStart Then
                         strError = "Expected Return Date later than Start Date."
@@ -718,8 +719,8 @@ Public Class frmTransfer
         MainHelper.SelectIDFromCbx(Me.cbxBed, clsResident.Current.Bed_ID, clsResident.Current.Bed_Desc, 1, Nothing)
         MainHelper.SelectIDFromCbx(Me.cbxPhys, clsResident.Current.Attending_ID, "", 1, Nothing)
 
-        ' Date and time default to now in the device's short formats, which the later Date.Parse
-        ' reads back.
+        ' Date and time default to now in the device's short formats, which the later
+        ' Date.TryParse reads back.
         Me.txtDateValue.Text = Date.Now.ToShortDateString
         Me.txtTimeValue.Text = Date.Now.ToShortTimeString
         Me.txtReason.Text = Nothing
