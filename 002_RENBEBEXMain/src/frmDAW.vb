@@ -48,11 +48,11 @@ Public Class frmDAW
         vsSignature.Clear()
 
         'ready to draw a new signature
-        gfx.FillRectangle(New SolidBrush(Color.White), 0, 0, bmp.Size.Width, bmp.Size.Height)
+        gfx.FillRectangle(Brushes.White, 0, 0, bmp.Size.Width, bmp.Size.Height)
 
         'draw the signature line
         Dim iGraphY As Integer = CInt(bmp.Size.Height * 0.7)
-        gfx.DrawLine(New Pen(Color.Gray), 10, iGraphY, bmp.Size.Width - 10, iGraphY)
+        gfx.DrawLine(Pens.Gray, 10, iGraphY, bmp.Size.Width - 10, iGraphY)
 
         'redraw the panel with the signature
         Me.pnlSign.Invalidate()
