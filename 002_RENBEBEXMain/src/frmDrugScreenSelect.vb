@@ -321,7 +321,7 @@ Partial Public Class frmDrugScreenSelect
             btnNext.Enabled = False
             btnAdd.Text = "Add"
         Else
-            btnAdd.Enabled = True
+            btnAdd.Enabled = False
             btnNext.Enabled = lbxPanel.List.Count > 1
         End If
     End Sub
