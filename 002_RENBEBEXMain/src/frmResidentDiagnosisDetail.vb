@@ -72,6 +72,7 @@ Public Class frmResidentDiagnosisDetail
                 Me.chkPrimary.Enabled = True
             Else
                 Me.chkInactivated.Checked = True
+                Me.txtDateInactiveValue.Text = DetailRow(5)
                 Me.chkPrimary.Checked = False
                 Me.chkPrimary.Enabled = False
 
