@@ -95,7 +95,6 @@ Public Class frmResidentDiagnosisDetail
             Me.btnSearch.Enabled = True
             PhysicianID = ""
             Me.txtDateActiveValue.Text = DateTime.Today.ToShortDateString
-            Me.txtCodeDescription.Text = Nothing
             Me.strICD9 = ""
             Me.txtDateInactiveValue.Text = Nothing
             Me.txtNotes.Text = Nothing
