@@ -349,12 +349,16 @@ Partial Public Class frmResidentAllergyDetail
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
         Dim searchType As Integer = CType(cbxType.List.Item(cbxType.SelectedRow)(1), Integer)
 
-        ' This replaces any loaded row with a fresh one that carries only id "0", the type and the
-        ' date identified. The other fields of the old row are not kept in it.
+        ' This replaces any loaded row with a fresh one with id "0" that carries the type and the
+        ' fields typed so far, so they come back with the chosen allergen.
         DetailRow = New Table.Row(12)
         DetailRow.Item(0) = "0"
         DetailRow.Item(2) = searchType.ToString
         DetailRow.Item(10) = txtDateActiveValue.Text
+        DetailRow.Item(7) = cbxSeverity.List.Item(cbxSeverity.SelectedRow)(1)
+        DetailRow.Item(8) = txtNotes.Text
+        DetailRow.Item(9) = txtReaction.Text
+        DetailRow.Item(11) = txtDateInactiveValue.Text
 
         FormLock()
         frmResidentAllergySearch.DisplayForm(searchType, DetailRow)
