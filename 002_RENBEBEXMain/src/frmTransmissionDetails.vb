@@ -321,7 +321,11 @@ Partial Public Class frmTransmissionDetails
             Exit Sub
         End If
 
-        MsgBox("You have canceled the transmission of the batch.  The orders remain active.   Please make sure the Vendor has received the orders.", MsgBoxStyle.OkOnly, "Transmission Canceled")
+        If trans.getSessionInvalid() = "3" Then
+            MainHelper.PermissionDenied(trans.getErrorText())
+        Else
+            MsgBox("You have canceled the transmission of the batch.  The orders remain active.   Please make sure the Vendor has received the orders.", MsgBoxStyle.OkOnly, "Transmission Canceled")
+        End If
         GotoTransmissionList()
     End Sub
 
