@@ -282,6 +282,9 @@ Partial Public Class frmDischarge
         If txtTimeValue.Text = "" Then
             MsgBox("Please enter the time before saving.", MsgBoxStyle.OkOnly, "Missing Information")
             bValid = False
+        ElseIf Not IsDate(txtDateValue.Text & " " & txtTimeValue.Text) Then
+            MsgBox("Valid ADT date and time required.", MsgBoxStyle.OkOnly, "Invalid Information")
+            bValid = False
         Else
             bValid = True
         End If
