@@ -358,11 +358,12 @@ Public Class frmResidentAllergyList
             lbxAllergy.List.RemoveAt(lbxAllergy.List.Count - 1)
             lbxAllergy.AddList(mostRecentAllergyList)
         End If
-        ' After every page, including appended ones, the detail pane and DetailRow go back to the
-        ' first row.
-        Dim firstRow As Table.Row = lbxAllergy.List(0)
-        RebuildDetailData(firstRow)
-        SetDetailRow(firstRow)
+        ' Only the first page resets the detail pane and DetailRow to the first row.
+        If pageNumber = 0 Then
+            Dim firstRow As Table.Row = lbxAllergy.List(0)
+            RebuildDetailData(firstRow)
+            SetDetailRow(firstRow)
+        End If
         FinishedTrans()
         runTrans = False
     End Sub
