@@ -452,10 +452,12 @@ Public Class frmResidentAllergyList
                 ' The row cell is updated as well as the label, so reselecting the row later shows
                 ' the new inactive date.
                 lbxAllergy.List(lbxAllergy.SelectedRow)(AllergyQueryColumns.ResidentAllergy_DateInactivated) = Date.Today.ToShortDateString
+                lbxAllergy.List(lbxAllergy.SelectedRow)(AllergyQueryColumns.ResidentAllergy_Status) = "1"
                 btnInactivate.Text = "Activate"
             Else
                 lblGrayDateInactiveValue.Text = ""
                 lbxAllergy.List(lbxAllergy.SelectedRow)(AllergyQueryColumns.ResidentAllergy_DateInactivated) = ""
+                lbxAllergy.List(lbxAllergy.SelectedRow)(AllergyQueryColumns.ResidentAllergy_Status) = "0"
                 btnInactivate.Text = InactivateText
             End If
         End If
