@@ -781,11 +781,12 @@ Public Class frmAdminRecordList
             lbxAdminRecord.List.RemoveAt(lbxAdminRecord.List.Count - 1)
             lbxAdminRecord.AddList(Data)
         End If
-        ' The detail state is always rebuilt from the first row of the whole list, even when a
-        ' later page was appended.
-        row = lbxAdminRecord.List(0)
-        RebuildDetailData(row)
-        SetDetailRow(row)
+        ' The detail state is rebuilt from the first row after the first page only.
+        If pageNumber = 0 Then
+            row = lbxAdminRecord.List(0)
+            RebuildDetailData(row)
+            SetDetailRow(row)
+        End If
         FinishedTrans()
         runTrans = False
     End Sub
