@@ -137,6 +137,8 @@ Public Class frmResidentCNADocAnswerInteger
                 txtValue.SelectAll()
                 Return False
             End If
+            ' A blank sub-answer type gives no range, so any whole number passes.
+            If strValidationOptions.Trim.Length = 0 Then Return True
             Dim sValueSpan As String = strValidationOptions
             Dim sValues() As String = sValueSpan.Split("*")
             ' Needs at least two "*"-separated parts in strValidationOptions. The first part is
