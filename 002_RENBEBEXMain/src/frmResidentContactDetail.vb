@@ -134,8 +134,10 @@ Partial Public Class frmResidentContactDetail
             Dim resultList As RENBEBEX.Classes.Table.List = CType(trans.getParameter(ResidentContactInfoResponseParams.ListData), RENBEBEX.Classes.Table.List)
 
             ' Only the first row is read, so any further rows are ignored.
-            Dim row As RENBEBEX.Classes.Table.Row = resultList(0) 'device will only return 1 row
-            PopulateScreenFromRow(row)
+            If resultList.Count > 0 Then
+                Dim row As RENBEBEX.Classes.Table.Row = resultList(0) 'device will only return 1 row
+                PopulateScreenFromRow(row)
+            End If
 
             ' FinishedTrans runs only after the labels are filled.
             FinishedTrans()

@@ -141,9 +141,11 @@ Public Class frmResidentDemographics
 
         Dim resultList As List = trans.getParameter(ResidentDemographicsResponseParams.ResidentData)
 
-        ' Only the first row is displayed, and at least one row is expected.
-        Dim resultRow As Row = resultList(0)
-        RebuildDetailData(resultRow)
+        ' Only the first row is displayed; with no row the labels stay as they are.
+        If resultList.Count > 0 Then
+            Dim resultRow As Row = resultList(0)
+            RebuildDetailData(resultRow)
+        End If
 
         FinishedTrans()
 
