@@ -841,7 +841,7 @@ Public Class frmAdminRecordResidentList
             ' Page 0 replaces the whole list, which drops the rows and any placeholder left by an
             ' earlier query.
             Me.lbxMonitor.List = listMonitor
-        Else
+        ElseIf listMonitor.Count > 0 Then
             ' Reached only for page 1 and up. Those pages are requested only after an earlier page
             ' set the more flag and appended the placeholder, so the last row here is that
             ' placeholder.
@@ -852,9 +852,15 @@ Public Class frmAdminRecordResidentList
         'If no results for the MONITOR tab
         If listMonitor.Count <= 0 Then
             ' When the more flag is set, listMonitor already holds the placeholder row. So this
-            ' branch runs only when no rows came back and no more flag was set.
-            Me.lbxMonitor.DisplayHelperText(strNoResults)
-            ResetMonitorDetailData()
+            ' branch runs only when no rows came back and no more flag was set. A later page then
+            ' only drops the previous page's placeholder.
+            If Me.monitorPageNumber = 0 Then
+                Me.lbxMonitor.DisplayHelperText(strNoResults)
+                ResetMonitorDetailData()
+            Else
+                Me.lbxMonitor.List.RemoveAt(Me.lbxMonitor.List.Count - 1)
+                Me.lbxMonitor.List = Me.lbxMonitor.List
+            End If
         Else
             'Select and Update the first row of the new data
             sRow = Me.lbxMonitor.List.Item(0)

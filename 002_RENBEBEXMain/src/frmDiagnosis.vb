@@ -545,7 +545,12 @@ Public Class frmDiagnosis
 
             Else
                 FinishedTrans()
-                lbxSearch.DisplayHelperText(strNoResults)
+                If PageNumber = 0 Then
+                    lbxSearch.DisplayHelperText(strNoResults)
+                Else
+                    lbxSearch.List.RemoveAt(lbxSearch.List.Count - 1)
+                    lbxSearch.List = lbxSearch.List
+                End If
 
             End If
 
@@ -962,10 +967,13 @@ Public Class frmDiagnosis
 
             Else
                 FinishedTrans()
-                ' An empty page after the first leaves the rows already shown. Only an empty first
-                ' page shows the no-library text.
+                ' An empty page after the first leaves the rows already shown and only drops the
+                ' Searching row. Only an empty first page shows the no-library text.
                 If LibraryPageNumber = 0 Then
                     SetLibrarySearchHelper(strNoResultsLibrary)
+                Else
+                    lbxLibrary.List.RemoveAt(lbxLibrary.List.Count - 1)
+                    lbxLibrary.List = lbxLibrary.List
                 End If
 
             End If

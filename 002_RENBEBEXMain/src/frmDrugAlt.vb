@@ -307,10 +307,16 @@ Public Class frmDrugAlt
 
         Dim count As Integer = tblDrugAltList.Count
 
-        ' An empty page shows the no-results text in the list instead of rows.
+        ' An empty first page shows the no-results text in the list instead of rows. An empty
+        ' later page only drops the searching row.
         If count <= 0 Then
 
-            SetAlternateHelper(strNoResults)
+            If DrugAltPageNum = 0 Then
+                SetAlternateHelper(strNoResults)
+            Else
+                lbxAlternatives.List.RemoveAt(lbxAlternatives.List.Count - 1)
+                lbxAlternatives.List = lbxAlternatives.List
+            End If
 
             FinishedTrans()
 

@@ -142,10 +142,16 @@ Partial Public Class frmOrderDetail
 
             ' Do we have any data?  If so is it the first time there is data?
             If listData.Count <= 0 Then
-                ' An empty result shows helper text and does not enable the list, so a list
-                ' disabled by an earlier failure stays disabled.
+                ' An empty first page shows helper text (an empty later page only drops the
+                ' searching row) and does not enable the list, so a list disabled by an earlier
+                ' failure stays disabled.
                 FinishedTrans()
-                lbxProtSelect.DisplayHelperText(sNoResults)
+                If iProtocolFilterPageNumber = 0 Then
+                    lbxProtSelect.DisplayHelperText(sNoResults)
+                Else
+                    lbxProtSelect.List.RemoveAt(lbxProtSelect.List.Count - 1)
+                    lbxProtSelect.List = lbxProtSelect.List
+                End If
             Else
                 ' Enable the list for input.
                 lbxProtSelect.Enabled = True
@@ -428,7 +434,12 @@ Partial Public Class frmOrderDetail
             ' Do we have any data?  If so is it the first time there is data?
             If listData.Count <= 0 Then
                 FinishedTrans()
-                lbxDxLibrary.DisplayHelperText(sNoResults)
+                If iDxLibraryFilterPageNumber = 0 Then
+                    lbxDxLibrary.DisplayHelperText(sNoResults)
+                Else
+                    lbxDxLibrary.List.RemoveAt(lbxDxLibrary.List.Count - 1)
+                    lbxDxLibrary.List = lbxDxLibrary.List
+                End If
             Else
                 ' Enable the list for input.
                 lbxDxLibrary.Enabled = True
@@ -548,7 +559,12 @@ Partial Public Class frmOrderDetail
             ' Do we have any data?  If so is it the first time there is data?
             If listData.Count <= 0 Then
                 FinishedTrans()
-                lbxDxSearch.DisplayHelperText(sNoResults)
+                If iDxSearchFilterPageNumber = 0 Then
+                    lbxDxSearch.DisplayHelperText(sNoResults)
+                Else
+                    lbxDxSearch.List.RemoveAt(lbxDxSearch.List.Count - 1)
+                    lbxDxSearch.List = lbxDxSearch.List
+                End If
             Else
                 ' Enable the list for input.
                 lbxDxSearch.Enabled = True

@@ -373,9 +373,15 @@ Partial Public Class frmOrderDetail
             Dim bMoreAvailable As Boolean = trans.getBoolParameter(3, False)
 
             If dat.Count <= 0 Then
-                'No data returned - set the helper text in the list and normal finished trans processing.
+                'No data returned - set the helper text in the list on the first page (a later page only drops
+                'the searching row) and normal finished trans processing.
                 FinishedTrans()
-                lbxSchedLibrary.DisplayHelperText(sNoResults)
+                If iScheduleLibraryFilterPageNumber = 0 Then
+                    lbxSchedLibrary.DisplayHelperText(sNoResults)
+                Else
+                    lbxSchedLibrary.List.RemoveAt(lbxSchedLibrary.List.Count - 1)
+                    lbxSchedLibrary.List = lbxSchedLibrary.List
+                End If
             Else
                 lbxSchedLibrary.Enabled = True
                 'Search icon should go on the first page of a batch - the total number would be the half of the batch (25).

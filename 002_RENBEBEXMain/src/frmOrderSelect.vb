@@ -1297,9 +1297,12 @@ Partial Public Class frmOrderSelect
             FinishedTrans()
             DeterminePageButtonsBasedOnRow(Nothing)
             ' A later page that comes back empty keeps the rows already listed instead of
-            ' replacing them with the no-results text.
+            ' replacing them with the no-results text, and only drops the searching row.
             If iLibraryPageNumber = 0 Then
                 Me.lbxLibrarySearch.DisplayHelperText(strNoResultsLibrary)
+            Else
+                Me.lbxLibrarySearch.List.RemoveAt(Me.lbxLibrarySearch.List.Count - 1)
+                Me.lbxLibrarySearch.List = Me.lbxLibrarySearch.List
             End If
         Else
             If bMorePagesAvailable Then
@@ -1420,6 +1423,9 @@ Partial Public Class frmOrderSelect
             DeterminePageButtonsBasedOnRow(Nothing)
             If iHxPageNumber = 0 Then
                 Me.lbxHxSearch.DisplayHelperText(strNoResults)
+            Else
+                Me.lbxHxSearch.List.RemoveAt(Me.lbxHxSearch.List.Count - 1)
+                Me.lbxHxSearch.List = Me.lbxHxSearch.List
             End If
         Else
             If bMorePagesAvailable Then

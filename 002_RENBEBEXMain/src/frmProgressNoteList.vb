@@ -326,12 +326,15 @@ Public Class frmProgressNoteList
         Else
             Dim noteList As Table.List = trans.getParameter(ProgressNoteResponseParams.ProgressNoteData)
 
-            ' An empty later page leaves the list as it was. Only an empty first page shows
-            ' the no-results text.
+            ' An empty later page keeps the list and only drops the searching row. Only an empty
+            ' first page shows the no-results text.
             If noteList.Count <= 0 Then
                 If Me.ProgNotePageNumber = 0 Then
                     'If this is thefirst page request, display a helper message in the listbox.
                     Me.lbxProgNotes.DisplayHelperText(strNoResults)
+                Else
+                    Me.lbxProgNotes.List.RemoveAt(Me.lbxProgNotes.List.Count - 1)
+                    Me.lbxProgNotes.List = Me.lbxProgNotes.List
                 End If
 
                 'Finished the transaction.

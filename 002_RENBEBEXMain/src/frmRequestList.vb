@@ -204,10 +204,15 @@ Partial Class frmRequestList
             ' Each branch calls FinishedTrans to pair with the PrepareForTrans in
             ' PerformNewRequestQuery.
             If myList.Count <= 0 Then
-                lbxResidents.DisplayHelperText(strNoResults)
-                lblPhysicianValue.Text = ""
-                lblOrdersValue.Text = ""
-                btnNext.Enabled = False
+                If pageNumber = 0 Then
+                    lbxResidents.DisplayHelperText(strNoResults)
+                    lblPhysicianValue.Text = ""
+                    lblOrdersValue.Text = ""
+                    btnNext.Enabled = False
+                Else
+                    lbxResidents.List.RemoveAt(lbxResidents.List.Count - 1)
+                    lbxResidents.List = lbxResidents.List
+                End If
                 FinishedTrans()
 
             Else

@@ -311,16 +311,21 @@ Public Class frmResidentAllergyList
 
         Dim mostRecentAllergyList As Table.List = CType(trans.getParameter(ResidentAllergyResponseParams.Data), Table.List)
 
-        ' An empty result clears the list and the details and disables the row actions. The
-        ' success path below enables them again.
+        ' An empty first page clears the list and the details and disables the row actions; an
+        ' empty later page only drops the searching row. The success path below enables them again.
         If mostRecentAllergyList.Count <= 0 Then
             FinishedTrans()
-            lbxAllergy.DisplayHelperText(strNoResults)
-            btnNext.Enabled = False
-            btnInactivate.Enabled = False
-            lblGrayDateActiveValue.Text = ""
-            lblGrayDateInactiveValue.Text = ""
-            lblGrayReactionValue.Text = ""
+            If pageNumber = 0 Then
+                lbxAllergy.DisplayHelperText(strNoResults)
+                btnNext.Enabled = False
+                btnInactivate.Enabled = False
+                lblGrayDateActiveValue.Text = ""
+                lblGrayDateInactiveValue.Text = ""
+                lblGrayReactionValue.Text = ""
+            Else
+                lbxAllergy.List.RemoveAt(lbxAllergy.List.Count - 1)
+                lbxAllergy.List = lbxAllergy.List
+            End If
             Return
         End If
 

@@ -580,14 +580,17 @@ Public Class frmResidentCNALog
         End If
 
         Dim liResidentData As Table.List = CType(trans.getParameter(ResidentCNALogResponseParams.ResidentData), Table.List)
-        ' When a later page comes back with no rows, the existing list is kept; only page 0 shows
-        ' "No results found."
+        ' When a later page comes back with no rows, the existing list is kept and only its
+        ' searching row is dropped; only page 0 shows "No results found." and disables the buttons.
         If liResidentData.Count <= 0 Then
-            Me.btnResDetails.Enabled = False
-            Me.btnNext.Enabled = False
-
             If Me.pageNumber = 0 Then
+                Me.btnResDetails.Enabled = False
+                Me.btnNext.Enabled = False
+
                 Me.lbxResident.DisplayHelperText(strNoResults)
+            Else
+                Me.lbxResident.List.RemoveAt(Me.lbxResident.List.Count - 1)
+                Me.lbxResident.List = Me.lbxResident.List
             End If
 
             Me.FinishedTrans()

@@ -529,9 +529,14 @@ Partial Public Class frmResidentClinicalMonitorList
 
 			If data.Count <= 0 Then
 				FinishedTrans
-				lbxClinical.DisplayHelperText(strNoResults)
+				If (pageNumber = 0) Then
+					lbxClinical.DisplayHelperText(strNoResults)
 
-				ResetControls()
+					ResetControls()
+				Else
+					lbxClinical.List.RemoveAt(lbxClinical.List.Count - 1)
+					lbxClinical.List = lbxClinical.List
+				End If
 			Else
 				btnNext.Enabled = True
 				If Not blnIgnoreToggleLogic Then

@@ -261,16 +261,21 @@ Partial Public Class frmResidentContactList
 
             objList = CType(trans.getParameter(ResidentContactResponseParams.ListData), List)
 
-            ' An empty result clears the details and disables Next. DetailRow keeps its previous
-            ' value.
+            ' An empty first page clears the details and disables Next; an empty later page only
+            ' drops the "Searching" row. DetailRow keeps its previous value.
             If objList.Count() <= 0 Then
-                lbxResidentContact.DisplayHelperText(strNoResults)
+                If QueryPageNumber = 0 Then
+                    lbxResidentContact.DisplayHelperText(strNoResults)
 
-                ' Reset the detail data...
-                ResetDetailData()
+                    ' Reset the detail data...
+                    ResetDetailData()
 
-                'disable next buttons
-                btnNext.Enabled = False
+                    'disable next buttons
+                    btnNext.Enabled = False
+                Else
+                    lbxResidentContact.List.RemoveAt(lbxResidentContact.List.Count - 1)
+                    lbxResidentContact.List = lbxResidentContact.List
+                End If
 
                 'finished updating detail region
                 FinishedTrans()

@@ -138,8 +138,13 @@ Public Class frmResidentOrderHistory
         Else
             Dim orderList As Table.List = trans.GetParameter(OrderHistoryResponseParams.OrderData)
             If orderList.Count <= 0 Then
-                lbxOrders.DisplayHelperText(strNoResults)
-                ValidateButtons()
+                If pageNumber = 0 Then
+                    lbxOrders.DisplayHelperText(strNoResults)
+                    ValidateButtons()
+                Else
+                    lbxOrders.List.RemoveAt(lbxOrders.List.Count - 1)
+                    lbxOrders.List = lbxOrders.List
+                End If
                 FinishedTrans()
             Else
                 moreFlag = trans.GetBoolParameter(OrderHistoryResponseParams.MoreFlag, False)

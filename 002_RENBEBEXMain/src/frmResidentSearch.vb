@@ -567,6 +567,9 @@ Public Class frmResidentSearch
             ' *** no results from search
             If ResPageNumber = 0 Then
                 SetResidentSearchHelper(strNoResultsPt)
+            Else
+                Me.lbxResident.List.RemoveAt(Me.lbxResident.List.Count - 1)
+                Me.lbxResident.List = Me.lbxResident.List
             End If
             FinishedTrans()
             Return

@@ -205,8 +205,13 @@ Public Class frmTranscribedList
         Dim data As Table.List = trans.getParameter(6)
         If (data.Count <= 0) Then
             ' No results
-            lbxResidents.DisplayHelperText(strNoResults)
-            btnNext.Enabled = False
+            If pageNumber = 0 Then
+                lbxResidents.DisplayHelperText(strNoResults)
+                btnNext.Enabled = False
+            Else
+                lbxResidents.List.RemoveAt(lbxResidents.List.Count - 1)
+                lbxResidents.List = lbxResidents.List
+            End If
 
             FinishedTrans()
             Return

@@ -244,10 +244,16 @@ Partial Public Class frmTransmissionList
             FormRunner.DisplayForm(GetType(frmHome))
         Else
             Dim results As Classes.Table.List = trans.getParameter(QueryColumns.BatchData)
-            ' With no rows, Next is disabled because there is nothing to open.
+            ' With no rows on the first page, Next is disabled because there is nothing to open.
+            ' An empty later page only drops the placeholder row.
             If results.Count <= 0 Then
-                lbxBatches.DisplayHelperText(strNoResults)
-                btnNext.Enabled = False
+                If pageNumber = 0 Then
+                    lbxBatches.DisplayHelperText(strNoResults)
+                    btnNext.Enabled = False
+                Else
+                    lbxBatches.List.RemoveAt(lbxBatches.List.Count - 1)
+                    lbxBatches.List = lbxBatches.List
+                End If
                 FinishedTrans()
             Else
                 btnNext.Enabled = True
