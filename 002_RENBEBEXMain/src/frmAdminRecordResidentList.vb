@@ -820,7 +820,7 @@ Public Class frmAdminRecordResidentList
             End If
 
             'Offset by the rows already in the list
-            If Not IsNothing(Me.lbxMonitor.List) Then
+            If Me.monitorPageNumber > 0 AndAlso Not IsNothing(Me.lbxMonitor.List) Then
                 ' The rows already shown are added on, so 20 computed against 50 rows already in
                 ' the list becomes 70.
                 iMoreResults = iMoreResults + Me.lbxMonitor.List.Count

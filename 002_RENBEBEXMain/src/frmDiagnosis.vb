@@ -515,7 +515,7 @@ Public Class frmDiagnosis
                     If iRowsLeft < 25 Then
                         iRowsLeft = resultList.Count / 2
                     End If
-                    If Not IsNothing(lbxSearch.List) Then
+                    If PageNumber > 0 AndAlso Not IsNothing(lbxSearch.List) Then
                         ' The estimate includes rows already shown, because pages after the first
                         ' are appended to them.
                         iRowsLeft += lbxSearch.List.Count
@@ -938,7 +938,7 @@ Public Class frmDiagnosis
                     If iRowsLeft < 25 Then
                         iRowsLeft = resultList.Count / 2
                     End If
-                    If Not IsNothing(lbxLibrary.List) Then
+                    If LibraryPageNumber > 0 AndAlso Not IsNothing(lbxLibrary.List) Then
                         iRowsLeft += lbxLibrary.List.Count
                     End If
                     lbxLibrary.SetAdditionalRowsAvailable(iRowsLeft, AddressOf DiagnosisLibraryQueryRequestNewPage)

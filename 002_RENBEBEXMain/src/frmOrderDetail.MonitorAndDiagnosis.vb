@@ -171,7 +171,7 @@ Partial Public Class frmOrderDetail
                     ' Adding the rows already shown turns the offset into a position in the whole
                     ' list. On a later page this count still includes the previous page's
                     ' searching row, which is only removed further down.
-                    If Not IsNothing(lbxProtSelect.List) Then iResultMax = iResultMax + lbxProtSelect.List.Count
+                    If iProtocolFilterPageNumber > 0 AndAlso Not IsNothing(lbxProtSelect.List) Then iResultMax = iResultMax + lbxProtSelect.List.Count
                     lbxProtSelect.SetAdditionalRowsAvailable(iResultMax, AddressOf PerformProtocolFilterRequestNewPage)
 
                     ' Add a Message row to include a searching image
@@ -454,7 +454,7 @@ Partial Public Class frmOrderDetail
                     Dim iResultMax As Integer = listData.Count - 25
                     ' Same placement rule as the protocol list: 50 rows give 25, 40 rows give 20.
                     If iResultMax < 25 Then iResultMax = CInt(listData.Count / 2)
-                    If Not IsNothing(lbxDxLibrary.List) Then iResultMax = iResultMax + lbxDxLibrary.List.Count
+                    If iDxLibraryFilterPageNumber > 0 AndAlso Not IsNothing(lbxDxLibrary.List) Then iResultMax = iResultMax + lbxDxLibrary.List.Count
                     lbxDxLibrary.SetAdditionalRowsAvailable(iResultMax, AddressOf PerformDxLibraryQueryRequestNewPage)
 
                     ' Add a Message row to include a searching image
@@ -579,7 +579,7 @@ Partial Public Class frmOrderDetail
                     Dim iResultMax As Integer = listData.Count - 25
                     ' Same placement rule as the protocol list: 50 rows give 25, 40 rows give 20.
                     If iResultMax < 25 Then iResultMax = CInt(listData.Count / 2)
-                    If Not IsNothing(lbxDxSearch.List) Then iResultMax = iResultMax + lbxDxSearch.List.Count
+                    If iDxSearchFilterPageNumber > 0 AndAlso Not IsNothing(lbxDxSearch.List) Then iResultMax = iResultMax + lbxDxSearch.List.Count
                     lbxDxSearch.SetAdditionalRowsAvailable(iResultMax, AddressOf PerformDxSearchQueryRequestNewPage)
 
                     ' Add a Message row to include a searching image

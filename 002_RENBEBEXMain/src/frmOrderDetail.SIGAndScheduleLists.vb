@@ -394,7 +394,7 @@ Partial Public Class frmOrderDetail
                     If iBatchSize < 25 Then iBatchSize = CInt(dat.Count / 2)
                     ' The trigger position counts across the whole list box, so rows already shown
                     ' from earlier pages are added. A second batch of 50 after 50 shown gives 75.
-                    If Not IsNothing(lbxSchedLibrary.List) Then iBatchSize += lbxSchedLibrary.List.Count
+                    If iScheduleLibraryFilterPageNumber > 0 AndAlso Not IsNothing(lbxSchedLibrary.List) Then iBatchSize += lbxSchedLibrary.List.Count
 
                     lbxSchedLibrary.SetAdditionalRowsAvailable(iBatchSize, AddressOf PerformSchedLibraryFilterRequestNewPage)
                     ' This is added after the trigger position is worked out, so the searching row

@@ -355,7 +355,7 @@ Public Class frmProgressNoteList
 
                     'However we also need to take into consideration that if we are adding additional
                     'records, that we have already retrieved records and filter that out.
-                    If Not IsNothing(Me.lbxProgNotes.List) Then reqRows += Me.lbxProgNotes.List.Count
+                    If Me.ProgNotePageNumber > 0 AndAlso Not IsNothing(Me.lbxProgNotes.List) Then reqRows += Me.lbxProgNotes.List.Count
 
                     'Set the requested additional rows.
                     Me.lbxProgNotes.SetAdditionalRowsAvailable(reqRows, AddressOf ProgressNoteQueryRequestNewPage)

@@ -345,7 +345,7 @@ Public Class frmResidentAllergyList
 
             ' Adds the rows already in the list, so the offset counts from the top of the whole
             ' list and not just this page.
-            If Not IsNothing(lbxAllergy.List) Then triggerOffset = triggerOffset + lbxAllergy.List.Count
+            If pageNumber > 0 AndAlso Not IsNothing(lbxAllergy.List) Then triggerOffset = triggerOffset + lbxAllergy.List.Count
 
             lbxAllergy.SetAdditionalRowsAvailable(triggerOffset, AddressOf AllergyQueryRequestNewPage)
             ' While more pages exist, the last row is always this placeholder. The next page's

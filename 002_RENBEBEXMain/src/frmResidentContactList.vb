@@ -295,7 +295,7 @@ Partial Public Class frmResidentContactList
                     intShowMore = CInt(objList.Count() / 2)
                 End If
 
-                If Not IsNothing(lbxResidentContact.List) Then
+                If QueryPageNumber > 0 AndAlso Not IsNothing(lbxResidentContact.List) Then
                     intShowMore = intShowMore + lbxResidentContact.List.Count
                 End If
                 lbxResidentContact.SetAdditionalRowsAvailable(intShowMore, New EventHandler(AddressOf ResidentContactQueryNewPage))

@@ -248,7 +248,7 @@ Public Class frmResidentDiagnosisList
 				subSequentAvailable = list.Count / 2
 			End If
 
-			If Not IsNothing(lbxDiagnosis.List) Then
+			If pageNumber > 0 AndAlso Not IsNothing(lbxDiagnosis.List) Then
 				subSequentAvailable = subSequentAvailable + lbxDiagnosis.List.Count
 			End If
 
