@@ -42,8 +42,8 @@ Public Class frmResidentAllergySearch
     Private DetailRow As Table.Row
 
     ''' <summary>
-    ''' Kept so that later pages repeat the description the search started with, even if the text
-    ''' box has changed since. The Containing checkbox is read again for every page.
+    ''' Kept so that later pages repeat the description and the Containing choice the search
+    ''' started with, even if the text box or the checkbox has changed since.
     ''' </summary>
     Private SearchCriteria As New Hashtable
 
@@ -189,7 +189,7 @@ Public Class frmResidentAllergySearch
     End Enum
 
     ''' <summary>
-    ''' A new search always restarts at page 0 and rebuilds the criteria from the text box.
+    ''' A new search always restarts at page 0 and rebuilds the criteria from the text box and checkbox.
     ''' </summary>
     Private Sub NewResidentAllergySearch()
 
@@ -204,6 +204,7 @@ Public Class frmResidentAllergySearch
 
         ' Reset search criteria hashtable.
         SearchCriteria.Clear()
+        SearchCriteria.Add("Containing", IIf(chkContaining.Checked = True, "1", "0"))
 
         ' Only a non-empty description is sent. The Search button is enabled only while the text
         ' box has text.
@@ -228,7 +229,7 @@ Public Class frmResidentAllergySearch
         If SearchCriteria.ContainsKey("Description") = True Then Trans.setParameter(4, SearchCriteria.Item("Description"))
 
         ' The checkbox selects a search for descriptions containing X instead of beginning with X.
-        Trans.setParameter(5, IIf(chkContaining.Checked = True, "1", "0"))
+        Trans.setParameter(5, SearchCriteria.Item("Containing"))
 
 
         ' Execute the New Resident Allergy Search.
