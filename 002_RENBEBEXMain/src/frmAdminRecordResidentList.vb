@@ -911,9 +911,9 @@ Public Class frmAdminRecordResidentList
     End Sub
 
     Private Sub MonitorQueryRequestNewPage(ByVal sender As Object, ByVal e As System.EventArgs)
-        'request the next page of results
+        'request the next page of results, with the status and type the search started with
         Me.monitorPageNumber += 1
-        NewMonitorTabQuery(GetMonitorStatusSelection(), Me.cbxMonitorType.SelectedRow, False)
+        NewMonitorTabQuery(Me.AdminRecordCriteria.Item("Status"), Me.AdminRecordCriteria.Item("Type"), False)
     End Sub
 #End Region
 
