@@ -114,6 +114,12 @@ Public Class AdminRecordTests
         Program.TapLater(doc, "btnSave")
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Assert.Equal("2", Occurrence("8015")("Status"))
+        ' A comment typed and then cancelled is no comment.
+        Program.Tap(doc, "btnComment")
+        Program.Type(doc, "txtComment", "Lab draw first")
+        Program.Tap(doc, "btnCommentCancel")
+        Program.TapLater(doc, "btnSave")
+        Assert.Equal("Missing Information", Program.AnswerMessageBox())
 
         Program.Tap(doc, "btnComment")
         Program.Type(doc, "txtComment", "Lab draw first")
@@ -121,5 +127,9 @@ Public Class AdminRecordTests
         Program.Tap(doc, "btnSave")
         Listed("lbxSchedule", "7012", 8, "0")
         Assert.Equal({"3", "1", "Lab draw first"}, {Occurrence("8015")("Status"), Occurrence("8015")("Reason"), Occurrence("8015")("Comment")})
+        ' With no occurrence left open, the order's list has nothing to document.
+        Program.Tap(Program.WaitFor(GetType(frmAdminRecordResidentList)), "btnScheduleNextDoc")
+        Dim detail = Program.WaitFor(GetType(frmAdminRecordDetailList))
+        Assert.False(Program.Read(detail, Function() Program.Find(detail, "btnDocument").Enabled))
     End Sub
 End Class

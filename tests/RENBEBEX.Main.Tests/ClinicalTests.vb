@@ -83,6 +83,24 @@ Public Class ClinicalTests
         Program.OnForm(list, Sub() CType(Program.Find(list, "rdoAll"), RadioButton).Checked = True)
         Program.WaitUntil(Function() Rows(list, "lbxAllergy") = 1)
         Assert.Equal("Activate", Program.Read(list, Function() Program.Find(list, "btnInactivate").Text))
+
+        ' A type changed to Other after a search saves the typed text, not the allergen found.
+        Program.Tap(list, "btnAdd")
+        detail = Program.WaitFor(GetType(frmResidentAllergyDetail))
+        Program.Choose(detail, "cbxType", 1)
+        Program.Tap(detail, "btnSearch")
+        search = Program.WaitFor(GetType(frmResidentAllergySearch))
+        Program.Type(search, "txtDesc", "lat")
+        Program.Tap(search, "btnSearch")
+        Program.WaitUntil(Function() Rows(search, "lbxAllergy") = 1)
+        Program.Tap(search, "btnSave")
+        detail = Program.WaitFor(GetType(frmResidentAllergyDetail))
+        Program.Choose(detail, "cbxType", 3)
+        Program.Type(detail, "txtAllergicTo", "Feathers")
+        Program.Choose(detail, "cbxSeverity", 2)
+        Program.Tap(detail, "btnSave")
+        Program.WaitFor(GetType(frmResidentAllergyList))
+        Assert.Equal("Feathers", Store("allergies").Where(Function(a) a("Resident_ID") = "1002" AndAlso a("Type") = "3").Single()("AllergicTo"))
     End Sub
 
     <Fact>
@@ -106,6 +124,7 @@ Public Class ClinicalTests
         For Each code In {"401.9", "250.00"}
             Program.Tap(list, "btnAdd")
             Dim detail = Program.WaitFor(GetType(frmResidentDiagnosisDetail))
+            Program.Type(detail, "txtNotes", "Noted " & code)
             Program.Tap(detail, "btnSearch")
             Dim search = Program.WaitFor(GetType(frmResidentDiagnosisSearch))
             Program.Type(search, "txtCode", code)
@@ -120,6 +139,7 @@ Public Class ClinicalTests
         Dim added = Store("diagnoses").Where(Function(d) d("Resident_ID") = "1003").ToList()
         Dim first = added.Single(Function(d) d("ICD9_Code") = "401.9"), second = added.Single(Function(d) d("ICD9_Code") = "250.00")
         Assert.True(Val(first("SequenceNumber")) < Val(second("SequenceNumber")))
+        Assert.Equal("Noted 401.9", first("Comment"))
 
         Program.TapCell(list, "lbxDiagnosis", 1, 3)
         Program.WaitUntil(Function() Val(first("SequenceNumber")) > Val(second("SequenceNumber")))
@@ -130,6 +150,18 @@ Public Class ClinicalTests
         Program.Tap(list, "btnInactivate")
         Program.WaitUntil(Function() Rows(list, "lbxDiagnosis") = 1)
         Assert.Equal("1", second("Status"))
+
+        ' In the list of all, a diagnosis activated there offers Inactivate when chosen again.
+        Program.OnForm(list, Sub() CType(Program.Find(list, "rdoAllDx"), RadioButton).Checked = True)
+        Program.WaitUntil(Function() Rows(list, "lbxDiagnosis") = 2)
+        Dim row = Program.List(list, "lbxDiagnosis").FindIndex(Function(r) r(2) = "250.00")
+        SelectRow(list, "lbxDiagnosis", row)
+        Program.Tap(list, "btnInactivate")
+        Program.WaitUntil(Function() second("Status") = "0")
+        Program.WaitFor(GetType(frmResidentDiagnosisList))
+        SelectRow(list, "lbxDiagnosis", 1 - row)
+        SelectRow(list, "lbxDiagnosis", row)
+        Assert.Equal("Inactivate", Program.Read(list, Function() Program.Find(list, "btnInactivate").Text))
     End Sub
 
     <Fact>
@@ -154,6 +186,16 @@ Public Class ClinicalTests
         Dim saved = Store("monitors").Find("Resident_ID", "1004")
         Assert.Equal({"9", "150.50", "kg", "0"}, {saved("Type"), saved("Value1"), saved("Unit"), saved("Status")})
         Assert.Equal("150.50 kg", Program.List(list, "lbxClinical")(0)(7))
+
+        ' An inactivated monitor is listed among the inactive ones until it is activated there.
+        Program.Tap(list, "btnInactivate")
+        Program.WaitUntil(Function() Rows(list, "lbxClinical") = 0)
+        Program.OnForm(list, Sub() CType(Program.Find(list, "rdoInactive"), RadioButton).Checked = True)
+        Program.Tap(list, "btnSearch")
+        Program.WaitUntil(Function() Rows(list, "lbxClinical") = 1)
+        Program.Tap(list, "btnInactivate")
+        Program.WaitUntil(Function() Rows(list, "lbxClinical") = 0)
+        Assert.Equal("0", saved("Status"))
     End Sub
 
     <Fact>

@@ -31,6 +31,19 @@ Public Class DrugTests
         Program.WaitUntil(Function() Program.Server.Triggers > triggers)
         Dim job = Program.Server.Store("printjobs").Rows.Last()
         Assert.Equal({"1", "DrugInfo5", "101", "Printed"}, {"Printer_ID", "Type", "Ref_ID", "Status"}.Select(Function(c) job(c)))
+
+        ' A drug without a patient leaflet prints all its other information.
+        Program.Tap(info, "btnBack")
+        drugs = Program.WaitFor(GetType(frmDrugSelect))
+        Search(drugs, "aspirin")
+        Program.Tap(drugs, "btnNext")
+        info = Program.WaitFor(GetType(frmDrugInfo))
+        triggers = Program.Server.Triggers
+        Program.Tap(info, "btnPrint")
+        Program.Tap(info, "btnPOPrint")
+        Program.WaitUntil(Function() Program.Server.Triggers > triggers)
+        job = Program.Server.Store("printjobs").Rows.Last()
+        Assert.Equal({"DrugInfo15", "102", "Printed"}, {"Type", "Ref_ID", "Status"}.Select(Function(c) job(c)))
     End Sub
 
     <Fact>

@@ -123,12 +123,14 @@ Public Class OrderFollowUpTests
             Program.Type(hold, f, day)
         Next
         Program.Type(hold, "txtStartTime", "9:00 AM")
-        Program.Type(hold, "txtEndTime", "5:00 PM")
+        ' An end given as a date alone is taken as that day's midnight.
+        Dim endDay = Date.Today.AddDays(2).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
+        Program.Type(hold, "txtEndDate", endDay)
         Program.TapLater(hold, "btnQueueComplete")
         sel = Program.WaitFor(GetType(frmOrderSelect))
         Program.WaitUntil(Function() Program.List(sel, "lbxHxSearch") IsNot old)
         Dim o = Store("orders").Find("ClinicalOrder_ID", "1")
-        Assert.Equal(day & " 9:00 AM", o("HoldStart"))
+        Assert.Equal({day & " 9:00 AM", endDay & " 12:00 AM"}, {o("HoldStart"), o("HoldEnd")})
         Program.Pick(sel, "lbxHxSearch", 7, "1")
         Program.Tap(sel, "btnHold")
         hold = Program.WaitFor(GetType(frmOrderHold))

@@ -89,8 +89,17 @@ Public Class ResidentTests
 
     <Fact>
     Public Sub AWristbandScannedOnHomeOpensThatResidentsSummary()
-        Summary("1005")
+        Dim sum = Summary("1005")
         Assert.Equal("Evans, Edith", clsResident.Current.Resident_Name)
+        ' On the resident search for an order, a wristband opens order entry for its resident.
+        Program.OnForm(sum, Sub()
+                                CType(sum, Controls.FormExt).FormLock()
+                                frmResidentSearch.DisplayResidentSearchForm("Next", "Order")
+                            End Sub)
+        Program.WaitFor(GetType(frmResidentSearch))
+        Barcode.BarcodeReceiver.Scan("1100001003")
+        Program.WaitFor(GetType(frmOrderSelect))
+        Assert.Equal("1003", clsResident.Current.Resident_ID)
     End Sub
 
     <Fact>
