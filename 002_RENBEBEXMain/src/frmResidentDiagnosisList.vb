@@ -395,13 +395,8 @@ Public Class frmResidentDiagnosisList
 	Private Class ColumnSequenceUp
 		Inherits Table.ColumnImage
 		Private bNoSort As Boolean
-		Private bPrimary As Boolean
 
 		Public Overrides Function RetrieveExternal(ByVal list As Table.List, ByVal iPointer As Integer, ByVal row As Table.Row) As String
-			'disabled if primary (ie cannot move up a prirmary code)
-			'disabled if pointer=0
-
-			bPrimary = RENBEBEX.Classes.Helper.ConvBool(row(DiagnosisQueryColumns.ResidentDiagnosis_Primary), False)
 			bNoSort = Not RENBEBEX.Classes.Helper.ConvBool(row(DiagnosisQueryColumns.Move), False)
 
 			' The up arrow is disabled on the top row, or when the row's Move flag is false.
