@@ -1024,8 +1024,8 @@ Public Class frmResidentSearch
             MsgBox("The scanned resident is currently not active. To view resident information, please go to the resident summary.", MsgBoxStyle.Exclamation, "Resident Not Active")
             FinishedTrans()
         Else
+            clsResident.Current = Resident
             If strNextForm = "Order" Then
-                clsResident.Current = Resident
                 Dim resStatus As Integer = RENBEBEX.Classes.Helper.ConvInt(clsResident.Current.Resident_Status, 10)
                 If resStatus > 1 Then
                     MsgBox("The resident is not active, and orders cannot be created at this time", MsgBoxStyle.Critical, "Inactive Resident")
@@ -1034,7 +1034,6 @@ Public Class frmResidentSearch
                     RENBEBEX.Main.frmOrderSelect.DisplayForm()
                 End If
             Else
-                clsResident.Current = Resident
                 frmResidentSummary.DisplayForm()
             End If
         End If
