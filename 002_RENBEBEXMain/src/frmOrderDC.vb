@@ -394,6 +394,7 @@ Partial Public Class frmOrderDC
                 Dim dcOrderRow As Table.Row = oOrder(0)
                 myOrder.DCReason = Helper.ConvInt(dcOrderRow(DCOrderList.DCReason), 0)
                 myOrder.ClinicalOrder_ClinicalFindings = Helper.ConvString(dcOrderRow(DCOrderList.ClinicalOrder_ClinicalFindings), Nothing)
+                txtFindings.Text = myOrder.ClinicalOrder_ClinicalFindings
                 myOrder.ClinicalOrder_Phone = Helper.ConvBool(dcOrderRow(DCOrderList.Phone), False)
 
                 If myOrder.DCReason > 0 Then

@@ -94,10 +94,17 @@ Public Class OrderFollowUpTests
         Program.Tap(HistoryRow("1"), "btnDiscontinue")
         Dim dc = Program.WaitFor(GetType(frmOrderDC))
         Program.Choose(dc, "cboDCReason", 1)
+        Program.Type(dc, "txtFindings", "Rash")
         Program.TapCell(dc, "lbxVendor", 1, 1)
         Program.Tap(dc, "btnComplete")
-        Program.WaitFor(GetType(frmOrderSelect))
+        Dim sel = Program.WaitFor(GetType(frmOrderSelect))
         Assert.Equal("1,2", Store("orders").Rows.Last()("Destinations"))
+
+        ' The queued discontinue opens again with its findings.
+        Program.Pick(sel, "lbxHxSearch", 7, "1")
+        Program.Tap(sel, "btnDiscontinue")
+        dc = Program.WaitFor(GetType(frmOrderDC))
+        Assert.Equal("Rash", Program.Read(dc, Function() Program.Find(dc, "txtFindings").Text))
     End Sub
 
     <Fact>
