@@ -364,6 +364,7 @@ Partial Public Class frmOrderDC
             If PhysicianList.Count <= 0 Then
                 cboPhysician.Enabled = False
             Else
+                cboPhysician.Enabled = True
                 'Fill Physician List
                 cboPhysician.List = PhysicianList
                 cboPhysician.TextColumnPointer = 1
