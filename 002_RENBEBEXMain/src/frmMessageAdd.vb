@@ -94,11 +94,7 @@ Partial Public Class frmMessageAdd
         ' Validation checks the combo text, not Users_ID_Recipient.
         If Me.PageIsValid() = True Then
 
-            Me.FormLock()
-
             Me.PerformMessageAdd()
-
-            frmMessageList.DisplayForm(False)
 
         End If
     End Sub
@@ -285,17 +281,16 @@ Partial Public Class frmMessageAdd
             End If
         Else
             Dim sessionReturnCode As String = trans.getSessionInvalid()
-            ' Session code "3" means permission was denied; the user is returned to the message
-            ' list. Other success codes need nothing here, since btnSend has already opened the
-            ' list.
+            ' Session code "3" means permission was denied. Either way the user is returned to the
+            ' message list; a failed send stays on this form so it can be sent again.
             If sessionReturnCode = "3" Then
                 MainHelper.PermissionDenied(trans.getErrorText)
-
-                Me.FormLock()
-
-                frmMessageList.DisplayForm(False)
-
             End If
+
+            Me.FormLock()
+
+            frmMessageList.DisplayForm(False)
+
         End If
     End Sub
 

@@ -70,5 +70,14 @@ Public Class MessageTests
         Assert.Equal("Missing Information", Program.AnswerMessageBox())
         Assert.Same(add, Program.WaitFor(GetType(frmMessageAdd)))
         Assert.Equal(count, Program.Server.Store("messages").Rows.Count)
+
+        ' A send the server refuses keeps the message on screen to send again.
+        Dim users = Program.List(add, "cmbTo")
+        Program.Choose(add, "cmbTo", Enumerable.Range(0, users.Count).First(Function(i) users(i)(0) = "6"))
+        Program.Server.Store("users").Find("Users_ID", "6")("Account_Code") = "OTHER"
+        Program.TapLater(add, "btnSend")
+        Assert.Equal("Send Message Failed", Program.AnswerMessageBox())
+        Assert.Same(add, Program.WaitFor(GetType(frmMessageAdd)))
+        Assert.Equal("Please check the cart.", Program.Read(add, Function() Program.Find(add, "txtDescription").Text))
     End Sub
 End Class
