@@ -1460,6 +1460,8 @@ namespace RENBEBEX.Classes
                         else
                             this.ListData.List = value;
                     }
+                    else
+                        this.ListData.List = null;
 					
                     if (this.ListData.List != null)
                     {

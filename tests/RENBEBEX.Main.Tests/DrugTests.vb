@@ -53,6 +53,11 @@ Public Class DrugTests
         Dim screen = Program.WaitFor(GetType(frmDrugScreenSelect))
         Search(screen, "warf")
         Program.Tap(screen, "btnAdd")
+        ' The only drug taken out of the panel can be added again.
+        Program.Pick(screen, "lbxPanel")
+        Program.Tap(screen, "btnAdd")
+        Assert.Equal("Add", Program.Read(screen, Function() Program.Find(screen, "btnAdd").Text))
+        Program.Tap(screen, "btnAdd")
         Search(screen, "aspirin")
         Program.Tap(screen, "btnAdd")
         Program.Tap(screen, "btnNext")
