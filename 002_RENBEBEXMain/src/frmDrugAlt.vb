@@ -410,6 +410,7 @@ Public Class frmDrugAlt
     End Sub
 
     Private Sub DrugBarCurrent_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DrugBarCurrent.MouseDown
+        myOrderSelected = myOrderOriginal.CreateDeepCopy()
         btnDUR.Enabled = (myOrderSelected.DURIcon < 9)
 
         HighlightPanel()

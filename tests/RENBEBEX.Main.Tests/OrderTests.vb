@@ -65,6 +65,16 @@ Public Class OrderTests
         Dim alt = Program.WaitFor(GetType(frmDrugAlt))
         Program.WaitUntil(Function() Program.List(alt, "lbxAlternatives") IsNot Nothing)
         Assert.Equal({"114", "113"}, Program.List(alt, "lbxAlternatives").Cast(Of Table.Row).Select(Function(r) r(0)).ToArray())
+
+        ' A tap on the current drug's bar after an alternative shows the current drug's DUR again.
+        Program.Pick(alt, "lbxAlternatives", 0, "114")
+        Program.OnForm(alt, Sub()
+                                Dim bar = Program.Find(alt, "DrugBarCurrent")
+                                Program.Press(bar, bar.Width \ 2, 5)
+                            End Sub)
+        Program.Tap(alt, "btnDUR")
+        dur = Program.WaitFor(GetType(frmDURAlert))
+        Assert.Equal("Amoxicillin 500 mg capsule", Program.Read(dur, Function() CType(CType(Program.Find(dur, "DrugBarCurrent"), DrugBar).DrugData, Order).DrugDesc))
     End Sub
 
     <Fact>
