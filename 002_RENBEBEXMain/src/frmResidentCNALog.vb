@@ -379,7 +379,7 @@ Public Class frmResidentCNALog
 
                 'determine how many assignments exist for the selected unit, shift combination
                 intResult = clsCNAHelper.SearchList(Me.listUnitShift, strUnitValue, 0, strShiftValue, 3)
-                strUnitShiftAssign = Me.listUnitShift.Item(intResult).Item(5)
+                If intResult < 0 Then strUnitShiftAssign = "0" Else strUnitShiftAssign = Me.listUnitShift.Item(intResult).Item(5)
 
                 ' The unit code must be numeric for CInt. With a unit code of 0 no rows are added,
                 ' the list stays empty and the assignment dropdown stays disabled.
@@ -1004,6 +1004,7 @@ Public Class frmResidentCNALog
         Me.chkAllDays.Enabled = False
         If intResult < 0 Then
             Me.cbxUnit.SelectedRow = 0
+            Me.OnShiftSelected()
         Else
             Me.cbxUnit.SelectedRow = intResult
             'default to current shift
@@ -1018,7 +1019,7 @@ Public Class frmResidentCNALog
                         Me.chkAllDays.CheckState = CheckState.Unchecked
                     End If
                 Else
-                    Me.cbxShift.SelectedRow = 0
+                    intResult = 0
 
                 End If
                 'If assignment doesn't exist then default to first assignment

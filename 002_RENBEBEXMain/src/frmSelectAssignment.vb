@@ -317,7 +317,7 @@ Partial Public Class frmSelectAssignment
                         chkAllDays.CheckState = CheckState.Unchecked
                     End If
                 Else
-                    cbxShift.SelectedRow = 0
+                    iRowIndex = 0
                 End If
                 cbxShift.SelectedRow = iRowIndex
             End If
@@ -438,7 +438,7 @@ Partial Public Class frmSelectAssignment
                 ' matches the shift ID. Column 5 of that row holds the number of assistant groups.
                 IndexList = clsCNAHelper.SearchList(listUnitShift, unitID, 0, shiftID, 3)
 
-                NumCNAGroups = listUnitShift(IndexList)(5)
+                If IndexList < 0 Then NumCNAGroups = "0" Else NumCNAGroups = listUnitShift(IndexList)(5)
                 ' For a unit ID of 0 or less no groups are built, the list stays empty and the
                 ' assignment dropdown remains disabled.
                 If CInt(unitID) > 0 Then
