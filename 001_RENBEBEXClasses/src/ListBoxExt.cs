@@ -927,7 +927,7 @@ namespace RENBEBEX.Classes
                         int iMinRow;
 
                         iMinRow = this.iStartRowDrawn + 1;
-                        for (iRow = iMinRow; iRow < ListData.iLastYRow; ++iRow)
+                        for (iRow = iMinRow; iRow <= ListData.iLastYRow; ++iRow)
                         {
                             iRowY = ListData.iARowY[iRow];
                             iRowY += iAdjustRows;
@@ -970,7 +970,7 @@ namespace RENBEBEX.Classes
                         int iMinRow;
 
                         iMinRow = this.iStartRowDrawn + this.iNumRowsDrawn;
-                        for (iRow = iMinRow; iRow < ListData.iLastYRow; ++iRow)
+                        for (iRow = iMinRow; iRow <= ListData.iLastYRow; ++iRow)
                         {
                             iRowY = ListData.iARowY[iRow];
                             iRowY += iAdjustRows;
