@@ -1190,7 +1190,10 @@ namespace RENBEBEX.Classes
                     this.Graphics.FillRectangle(ListData.BrushHighlightBack, this.RowArea);
 
                     this.DrawArea.X  = ListData.MarginLeft;
-                    ListData.Columns.Draw(this, this.Graphics, this.DrawArea);
+                    if (this.Row.Columns == null)
+                        ListData.Columns.Draw(this, this.Graphics, this.DrawArea);
+                    else
+                        this.Row.Columns.Draw(this, this.Graphics, this.DrawArea);
 
                     this.Graphics.Clip = new Region();
                 }
