@@ -137,6 +137,7 @@ Public Class clsOrderLegacy
         orderClone.DURIcon = DURIcon
         orderClone.DxActive = DxActive
         If Not IsNothing(DxList) Then
+            orderClone.DxList = New List(DxList.Count, DxList.iNumColumns)
             For Each dxRow As Row In DxList
                 orderClone.DxList.Add(dxRow)
             Next
